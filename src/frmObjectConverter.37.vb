@@ -1,0 +1,245 @@
+Imports Microsoft.Office.Core
+Imports Microsoft.Office.Interop
+Imports VB = Microsoft.VisualBasic
+Imports System.io
+Imports Microsoft.VisualBasic.ControlChars
+
+Partial Friend Class frmObjectConverter
+	Inherits System.Windows.Forms.Form
+
+	''' <summary>
+	''' This parameter hides the field of the same name, so the With block uses the argument.
+	''' </summary>
+	Public Sub PrintFormAsDataRepeater(ByRef mctlCurr As Object)
+		Dim intPrevLeft As Short
+		Dim intPrevTop As Short
+		
+		Err.Clear()
+		
+		' Any failing property read or conversion skips only its own statement, so output
+		' continues with that line left out. A Short overflow leaves the variable at its previous
+		' value.
+		On Error Resume Next
+		
+		' File number 3 must already be open for output. This writes a comment header naming the
+		' control.
+		PrintLine(3, "'")
+		PrintLine(3, "'" & mstrObjName & "")
+		PrintLine(3, "'")
+		
+		With mctlCurr
+			PrintLine(3, "    Me." & mstrObjName & ".Controls.Add(DataRepeater1)")
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Enabled        = " & IIf(.Enabled, "True", "False"))
+			
+			intPrevLeft = GetControlLeft(mctlCurr)
+			' Converts to pixels with floating division, then rounds on assignment to Short. For
+			' example, 2700 becomes 2700 / 27 * 2 = 200, and 1000 becomes 74.07, which rounds to
+			' 74.
+			intPrevLeft = ((intPrevLeft / 27) * 2)
+			
+			intPrevTop = GetFormSection(mctlCurr)
+			intPrevTop = ((intPrevTop / 27) * 2)
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intPrevLeft & "," & intPrevTop & ")")
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
+			
+			' Sizes the repeater from the stored sub-form dimensions, not from the control. Those
+			' fields must be set before this is called.
+			intPrevLeft = ((mintSubFormWidth / 27) * 2)
+			intPrevTop = ((mintSubFormHeight / 27) * 2)
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
+			
+			If mblnIsReport Then
+				PrintLine(3, mstrNumSpcs & "      Top            = " & GetReportSection(mctlCurr))
+			End If
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Visible        = " & IIf(.Visible, "True", "False"))
+		End With
+		
+		' The repeater's own properties are written after the container lines.
+		PrintDataRepeaterProps(mctlCurr)
+	End Sub
+	
+	Public Sub PrintSubFormAsDataRepeater(ByRef mctlCurr As Object)
+		Dim intPrevLeft As Short
+		Dim intPrevTop As Short
+		
+		Err.Clear()
+		
+		On Error Resume Next
+		
+		PrintLine(3, "'")
+		PrintLine(3, "'" & mstrObjName & "")
+		PrintLine(3, "'")
+		
+		With mctlCurr
+			PrintLine(3, "    Me." & mstrObjName & ".Controls.Add(DataRepeater1)")
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Enabled        = " & IIf(.Enabled, "True", "False"))
+			
+			intPrevLeft = GetControlLeft(mctlCurr)
+			intPrevLeft = ((intPrevLeft / 27) * 2)
+			
+			intPrevTop = GetFormSection(mctlCurr)
+			intPrevTop = ((intPrevTop / 27) * 2)
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intPrevLeft & "," & intPrevTop & ")")
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
+			
+			intPrevLeft = ((mintSubFormWidth / 27) * 2)
+			intPrevTop = ((mintSubFormHeight / 27) * 2)
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
+			
+			If mblnIsReport Then
+				PrintLine(3, mstrNumSpcs & "      Top            = " & GetReportSection(mctlCurr))
+			End If
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Visible        = " & IIf(.Visible, "True", "False"))
+		End With
+		
+		PrintDataRepeaterProps(mctlCurr)
+		
+	End Sub
+	
+	Public Sub PrintSubFormFrameProps(ByRef mctlCurr As Object)
+		Dim strBackColor As String
+		Dim intPrevTop As Short
+		Dim intPrevLeft As Short
+		
+		strBackColor = ""
+		
+		Err.Clear()
+		
+		On Error Resume Next
+		
+		PrintLine(3, "'")
+		PrintLine(3, "'" & mstrObjName & "")
+		PrintLine(3, "'")
+		
+		With mctlCurr
+			' A BackStyle of 0 takes the colour of the control's section instead of the control's
+			' own BackColor.
+			PrintLine(3, mstrNumSpcs & "    Me." & mstrObjName & ".BackColor     = " & IIf(.BackStyle = 0, mfrmCurr.Section(.Section).BackColor, .BackColor))
+			
+			If .ControlType = Access.AcControlType.acBoundObjectFrame And mblnDataCtl Then
+			End If
+			
+			PrintLine(3, mstrNumSpcs & "    Me." & mstrObjName & ".Enabled       = " & IIf(.Enabled, "True", "False"))
+			
+			intPrevLeft = GetControlLeft(mctlCurr)
+			intPrevLeft = ((intPrevLeft / 27) * 2)
+			
+			intPrevTop = GetFormSection(mctlCurr)
+			intPrevTop = ((intPrevTop / 27) * 2)
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intPrevLeft & "," & intPrevTop & ")")
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
+			
+			intPrevLeft = ((.Width / 27) * 2)
+			intPrevTop = ((.Height / 27))
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
+			
+			If (Not IsDBNull(.SourceDoc)) And Len(.SourceDoc) Then
+			End If
+			
+			If mblnIsReport Then
+			End If
+			
+			PrintLine(3, mstrNumSpcs & "    Me." & mstrObjName & ".Visible       = " & IIf(.Visible, "True", "False"))
+			
+		End With
+	End Sub
+	
+	Public Sub PrintMSHFlexGridProps(ByRef mctlCurr As Object)
+		
+		Err.Clear()
+		
+		On Error Resume Next
+		
+		With mctlCurr
+			
+			' Writes raw unscaled units as form-text properties, unlike the pixel-based designer
+			' lines elsewhere in this file.
+			PrintLine(3, mstrNumSpcs & "   Begin MSDataGridLib.MSHFlexGrid " & mstrObjName)
+			PrintLine(3, mstrNumSpcs & "      Height         = " & CStr(mintSubFormHeight))
+			PrintLine(3, mstrNumSpcs & "      Left           = " & GetControlLeft(mctlCurr))
+			If mblnIsReport Then
+				PrintLine(3, mstrNumSpcs & "      Top            = " & GetReportSection(mctlCurr))
+			Else
+				PrintLine(3, mstrNumSpcs & "      Top            = " & GetFormSection(mctlCurr))
+			End If
+			' This format writes True as -1 and False as 0.
+			PrintLine(3, mstrNumSpcs & "      Visible        = " & IIf(.Visible, "-1", "0"))
+			
+			PrintLine(3, mstrNumSpcs & "      Width          = " & CStr(mintSubFormWidth))
+			PrintLine(3, mstrNumSpcs & "      Cols           = 0")
+			PrintLine(3, mstrNumSpcs & "      FixedCols      = 0")
+			PrintLine(3, mstrNumSpcs & "      AllowUserResizing= 3")
+			' Uses the last recordset name. If the array was never dimensioned, UBound raises, and
+			' Resume Next skips this whole line.
+			PrintLine(3, mstrNumSpcs & "      DataMember     = " & marrRecordsetNames(UBound(marrRecordsetNames)))
+			PrintLine(3, mstrNumSpcs & "      _NumberOfBands = 0")
+		End With
+		
+	End Sub
+	
+	
+	Public Sub PrintTabControlProps(ByRef mctlCurr As Object)
+		Dim intPrevTab As Short
+		Dim intPrevTop As Short
+		Dim intPrevLeft As Short
+		
+		Err.Clear()
+		
+		On Error Resume Next
+		
+		PrintLine(3, "'")
+		PrintLine(3, "'" & mstrObjName & "")
+		PrintLine(3, "'")
+		
+		With mctlCurr
+			PrintLine(3, "    Me." & mstrObjName & ".Enabled       = " & IIf(.Enabled, "True", "False"))
+			
+			PrintLine(3, "    Me." & mstrObjName & ".TabIndex      = " & .TabIndex)
+			PrintLine(3, "    Me." & mstrObjName & ".TabStop       = " & IIf(.TabStop, "True", "False"))
+			
+			
+			If mblnIsReport Then
+			Else
+				intPrevTop = GetFormSection(mctlCurr)
+			End If
+			PrintLine(3, "    Me." & mstrObjName & ".Visible       = " & IIf(.Visible, "True", "False"))
+			
+			' Kept in a field rather than a local, so the width stays available after this routine
+			' returns.
+			mintTabWidth = .Width
+			
+			intPrevLeft = GetControlLeft(mctlCurr)
+			intPrevLeft = ((intPrevLeft / 27) * 2)
+			
+			' Adds 240 to the top when inside a sub-form, before scaling. For example, 1200 + 240
+			' = 1440 becomes 1440 / 27 * 2 = 106.67, which rounds to 107.
+			intPrevTop = IIf(mblnInSubForm, intPrevTop + 240, intPrevTop)
+			
+			intPrevTop = ((intPrevTop / 27) * 2)
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intPrevLeft & "," & intPrevTop & ")")
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Name =  """ & mstrObjName & """")
+			
+			
+			intPrevLeft = ((mintTabWidth / 27) * 2)
+			intPrevTop = ((.Height / 27) * 2)
+			
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
+			
+			
+		End With
+		
+	End Sub
+End Class
