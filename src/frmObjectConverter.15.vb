@@ -1,7 +1,6 @@
 Imports CustAccess = Microsoft.Office.Interop.Access
 Imports GigaAccess = Microsoft.Office.Interop.Access 'Microsoft Access Primary Interop Assembly from Microsoft.
 Imports MSForms = System.Windows.Forms
-Imports scripting = Scripting
 Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class frmObjectConverter
@@ -85,7 +84,7 @@ Partial Friend Class frmObjectConverter
                     Case GigaAccess.AcControlType.acTextBox
                         ' A text box whose source starts with "=" is written as a calculated item
                         ' (13). Any other text box is a bound field (4).
-                        intCtrlType = IIf(VB.Left(oExistingCtls.ControlSource, 1) = "=" And Not VB.Left(oExistingCtls.ControlSource, 2) = Chr$(34), 13, 4)
+                        intCtrlType = IIf(VB.Left(oExistingCtls.ControlSource, 1) = "=" And Not VB.Left(oExistingCtls.ControlSource, 2) = Chr(34), 13, 4)
 
                     Case GigaAccess.AcControlType.acLine
                         intCtrlType = 5
@@ -158,7 +157,7 @@ Partial Friend Class frmObjectConverter
                         strLabel = StripCRLF(oExistingCtls.Caption)
                         ' Double quotes in the caption are replaced because the caption is written
                         ' inside double quotes.
-                        strLabel = IIf(InStr(strLabel, Chr$(34)) > 0, ReplaceDoubleQuotes(strLabel), strLabel)
+                        strLabel = IIf(InStr(strLabel, Chr(34)) > 0, ReplaceDoubleQuotes(strLabel), strLabel)
                         PrintLine(1, "         Object.Caption  = """ & strLabel & """")
                         PrintLine(1, "         Alignment       = " & oExistingCtls.TextAlign)
                     End If

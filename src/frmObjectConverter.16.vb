@@ -1,7 +1,6 @@
 Imports VB = Microsoft.VisualBasic
 Imports Microsoft.Office.Core
 Imports System.Text.RegularExpressions
-Imports DAO = dao
 Imports Microsoft.Office.Interop
 
 

@@ -1,3 +1,4 @@
+Imports ADODB.CommandTypeEnum
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 

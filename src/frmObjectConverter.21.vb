@@ -1,7 +1,7 @@
 Imports Microsoft.Office.Interop
 Imports Microsoft.VisualBasic.Compatibility
 
-Partial Public Class frmObjectConverter
+Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 
 	' Used to see if a form is in a tab control, or not

@@ -28,7 +28,6 @@ Module modObjectConverter
 
 	Public Declare Function GetForegroundWindow Lib "User32" () As Integer
 
-	Public Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Integer) As Integer
 
 	Public Const VK_CRSEL = &HF7 'CRSEL key
 	Public Const WM_CLOSE = &H10
@@ -53,9 +52,6 @@ Module modObjectConverter
 	Public Const SW_SHOWNORMAL As Short = 1
 	Public Const SW_SHOWMINIMIZED As Short = 2
 	Public Const SW_SHOWMAXIMIZED As Short = 3
-	Declare Function SHBrowseForFolder Lib "shell32" (ByRef lpbi As BrowseInfo) As Integer
-	Declare Function SHGetPathFromIDList Lib "shell32" (ByVal pidList As Integer, ByVal lpBuffer As String) As Integer
-	Declare Function lstrcat Lib "kernel32" Alias "lstrcatA" (ByVal lpString1 As String, ByVal lpString2 As String) As Integer
 	Declare Function GetVersionEx Lib "kernel32" Alias "GetVersionExA" (ByRef lpVersionInformation As OSVERSIONINFO) As Integer
 	Declare Sub keybd_event Lib "User32" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As Integer)
 	Declare Function SetKeyboardState Lib "User32" (ByRef lppbKeyState As Byte) As Integer
@@ -112,18 +108,13 @@ Module modObjectConverter
 	Public Declare Function WinExec Lib "kernel32" Alias "WinExec" (ByVal lpCmdLine As String, ByVal nCmdShow As Integer) As Integer
 	Public Declare Function ShellAbout Lib "shell32.dll" Alias "ShellAboutA" (ByVal hWnd As Integer, ByVal szApp As String, ByVal szOtherStuff As String, ByVal hIcon As Integer) As Integer
 	Public Declare Function FindExecutable Lib "shell32.dll" Alias "FindExecutableA" (ByVal lpFile As String, ByVal lpDirectory As String, ByVal lpResult As String) As Integer
-	Public Declare Function FindWindow Lib "User32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As Integer) As Integer
-	Public Declare Function PostMessage Lib "User32" Alias "PostMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
-	Public Declare Function SendMessage Lib "User32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 	Public Declare Function SendInput Lib "user32.dll" (ByVal cInputs As Integer, ByRef pInputs As INPUT, ByVal cbSize As Integer) As Integer
 	Public Declare Function CloseWindow Lib "User32" (ByVal hWnd As Integer) As Integer
 	Public Declare Function GetWindowText Lib "User32" Alias "GetWindowTextA" (ByVal hWnd As Integer, ByVal lpString As String, ByVal cch As Integer) As Integer
-	Public Declare Function ShowWindow Lib "User32" (ByVal hWnd As Integer, ByVal nCmdShow As Integer) As Integer
 
 	Private Const SW_SHOW As Short = 5
 	Const VALROREL_URL As String = "http://www.miretro.example"
 
-	Public Declare Function DestroyWindow Lib "User32" (ByVal hWnd As Integer) As Integer
 
 	Public Enum KEYEVENTF
 		EXTENDEDKEY = 1
