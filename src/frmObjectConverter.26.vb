@@ -354,4 +354,69 @@ GetControlLeft_Err:
 
     End Function
 
+    ''' <summary>
+    ''' Returns the control's Top on the converted form, the twin of GetControlLeft. A control in
+    ''' an option group or on a tab page is measured from the group or the tab control, chosen by
+    ''' the same parent types; callers then add 9 or take off 18. Any other control is placed below
+    ''' the sections stacked above its own: header, page header, detail, page footer, footer, and
+    ''' on a report the group headers before the detail and their footers after it.
+    ''' </summary>
+    Public Function GetFormSection(ByRef ctl As Object) As Integer
+
+        Dim intReturn As Integer
+        Dim intParentTop As Integer
+        Dim intParentType As Short
+        Dim intGParentTop As Integer
+        Dim intGParentType As Short
+        Dim intGGParentTop As Integer
+        Dim intSect As Short
+
+        intReturn = 0
+        intParentTop = 0
+        intParentType = 0
+        intGParentTop = 0
+        intGParentType = 0
+        intGGParentTop = 0
+
+        ' A value that cannot be read stays 0; a control on the form has no parent type.
+        On Error Resume Next
+
+        With ctl
+            intReturn = .Top
+            intParentTop = .Parent.Top
+            intParentType = .Parent.ControlType
+            intGParentTop = .Parent.Parent.Top
+            intGParentType = .Parent.Parent.ControlType
+            intGGParentTop = .Parent.Parent.Parent.Top
+
+            If intParentType = 107 And (.ControlType = 106 Or .ControlType = 105 Or .ControlType = 122 Or .ControlType = 100) Then
+                intReturn = IIf((intReturn - intParentTop) < 0, 0, (intReturn - intParentTop))
+            ElseIf (intParentType = acOptionButton Or intParentType = acCheckBox) And .ControlType = acLabel And intGParentType = 107 Then
+                intReturn = IIf((intReturn - intGParentTop) < 0, 0, (intReturn - intGParentTop))
+            ElseIf intParentType = 124 Then
+                intReturn = intReturn - intGParentTop
+            ElseIf intGParentType = 124 Then
+                ' A label attached to a control on a page.
+                intReturn = intReturn - intGGParentTop
+            Else
+                ' Section numbers in the order they are stacked; Choose takes a height by number.
+                For Each intSect In IIf(mblnIsReport, New Short() {1, 3, 5, 7, 9, 11, 0, 12, 10, 8, 6, 4, 2}, New Short() {1, 3, 0, 4, 2})
+                    If intSect = .Section Then Exit For
+                    intReturn = intReturn + Choose(intSect + 1, mintFrmDetail, mintFrmHdr, mintFrmFooter, mintFrmPgHdr, mintFrmPgFtr, mintGroupLevel1Hdr, mintGroupLevel1Ftr, mintGroupLevel2Hdr, mintGroupLevel2Ftr, mintGroupLevel3Hdr, mintGroupLevel3Ftr, mintGroupLevel4Hdr, mintGroupLevel4Ftr)
+                Next
+            End If
+        End With
+
+        GetFormSection = intReturn
+
+    End Function
+
+    ''' <summary>
+    ''' Its callers run only when mblnIsReport is set, so GetFormSection stacks the report's
+    ''' sections with the group levels.
+    ''' </summary>
+    Public Function GetReportSection(ByRef ctl As Object) As Integer
+        GetReportSection = GetFormSection(ctl)
+    End Function
+
 End Class

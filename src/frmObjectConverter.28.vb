@@ -10,7 +10,7 @@ Partial Friend Class frmObjectConverter
     ''' and for each control inside an embedded sub-form. The second gathers each page control's
     ''' properties. The parameter shadows the mctlCurr field.
     ''' </summary>
-    Public Sub GetTabPageProps(ByVal mctlCurr As Object)
+    Public Sub GetTabControlProps(ByVal mctlCurr As Object)
 
         Dim mctlCtrls As Object = Nothing
         Dim mfrmSub As Object = Nothing

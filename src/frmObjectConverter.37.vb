@@ -242,4 +242,47 @@ Partial Friend Class frmObjectConverter
 		End With
 		
 	End Sub
+
+	''' <summary>
+	''' Returns the DefaultView of the form shown in a subform control, 0 single and 1 continuous,
+	''' and keeps that form in mfrmSub, whose controls InitFormControls and SetupWithEvents read.
+	''' </summary>
+	Public Function GetSubFormDefaultView(ByRef ctl As Object) As Short
+		
+		On Error Resume Next
+		
+		mfrmSub = Nothing
+		mfrmSub = ctl.Form
+		GetSubFormDefaultView = mfrmSub.DefaultView
+		
+	End Function
+	
+	''' <summary>
+	''' Writes a subform control's property lines as InitFormControls created it: the GroupBox
+	''' alone for a single form, else with DataGridViewN (optContinuous(0)) or DataRepeater1.
+	''' </summary>
+	Public Sub GetSubFormProps(ByVal mctlCurr As Object)
+		
+		On Error Resume Next
+		
+		' The grid and repeater writers size the GroupBox from these fields.
+		mintSubFormWidth = mctlCurr.Width
+		mintSubFormHeight = mctlCurr.Height
+		
+		If GetSubFormDefaultView(mctlCurr) = 0 Then
+			PrintSubFormFrameProps(mctlCurr)
+		ElseIf optContinuous(0).Checked Then
+			PrintSubFormAsSheet(mctlCurr)
+		Else
+			PrintSubFormAsDataRepeater(mctlCurr)
+		End If
+		
+	End Sub
+	
+	''' <summary>
+	''' Nothing is created for a subreport (InitFormControls, SetupWithEvents), so it has no
+	''' property lines.
+	''' </summary>
+	Public Sub GetSubReportProps(ByVal mctlCurr As Object)
+	End Sub
 End Class

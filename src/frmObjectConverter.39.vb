@@ -183,5 +183,20 @@ Partial Friend Class frmObjectConverter
 
     End Sub
 	
+	''' <summary>
+	''' Writes the control's font as one line, e.g. New System.Drawing.Font("Tahoma", 8!,
+	''' System.Drawing.FontStyle.Regular Or System.Drawing.FontStyle.Bold); a font property the
+	''' control lacks leaves the line out.
+	''' </summary>
+	Public Sub GetFontProps(ByRef mctlCurr As Object)
+		
+		On Error Resume Next
+		
+		With mctlCurr
+            PrintLine(3, "    Me." & mstrObjName & ".Font           = New System.Drawing.Font(""" & .FontName & """, " & .FontSize & "!, System.Drawing.FontStyle.Regular" & IIf(.FontBold, " Or System.Drawing.FontStyle.Bold", "") & IIf(.FontItalic, " Or System.Drawing.FontStyle.Italic", "") & IIf(.FontUnderline, " Or System.Drawing.FontStyle.Underline", "") & ")")
+		End With
+		
+	End Sub
+	
 #End Region
 End Class

@@ -139,6 +139,11 @@ Imports Microsoft.Office.Interop
     ''' </summary>
     Const DBL_QUOTES As String = """"
     Const IMG_PATH As String = ""
+    ''' <summary>
+    ''' File number of the form's .Designer.vb: CreateVBForm opens it as file 3 and calls
+    ''' InitFormControls between its own lines to that file.
+    ''' </summary>
+    Const mconFFCloseSub As Short = 3
 
 #End Region
 
