@@ -223,12 +223,12 @@ Module modObjectConverter
 
 		If Len(strDir) Then
 			intNumChars = Len(strDir)
-			' InStr from position n finds a backslash at or after n, so scanning down from the end
+			' InStr from position n finds a backslash (or slash) at or after n, so scanning down from the end
 			' stops at the last one. "c:\Data\F.TXT" gives 8 and the result "F.TXT". With no
-			' backslash intSlash stays 0 and the whole string is returned; an empty string returns
+			' separator intSlash stays 0 and the whole string is returned; an empty string returns
 			' empty.
 			For intCharPos = intNumChars To 1 Step -1
-				If InStr(intCharPos, strDir, "\") Then
+				If InStr(intCharPos, strDir, "\") Or InStr(intCharPos, strDir, "/") Then
 					intSlash = intCharPos
 					Exit For
 				End If
@@ -338,7 +338,7 @@ PROC_ERR:
 		' Same backward scan. With no backslash the loop runs out at 0 and an empty string is
 		' returned.
 		For intCharPos = Len(strDirPath) To 1 Step -1
-			If InStr(intCharPos, strDirPath, "\") Then
+			If InStr(intCharPos, strDirPath, "\") Or InStr(intCharPos, strDirPath, "/") Then
 				Exit For
 			End If
 		Next intCharPos
@@ -356,7 +356,7 @@ PROC_ERR:
 		Dim intCharPos As Short
 
 		For intCharPos = Len(strDirPath) To 1 Step -1
-			If InStr(intCharPos, strDirPath, "\") Then
+			If InStr(intCharPos, strDirPath, "\") Or InStr(intCharPos, strDirPath, "/") Then
 				Exit For
 			End If
 		Next intCharPos
