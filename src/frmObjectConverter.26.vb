@@ -379,7 +379,7 @@ GetControlLeft_Err:
         intGGParentTop = 0
 
         ' A value that cannot be read stays 0; a control on the form has no parent type.
-        On Error Resume Next
+        On Error GoTo GetFormSection_Err
 
         With ctl
             intReturn = .Top
@@ -408,6 +408,12 @@ GetControlLeft_Err:
         End With
 
         GetFormSection = intReturn
+
+        Exit Function
+
+GetFormSection_Err:
+        ' Resume Next also clears Err, which callers test after this call.
+        Resume Next
 
     End Function
 
