@@ -158,7 +158,7 @@ Partial Friend Class frmObjectConverter
                         .DoCmd.Echo(False)
                         .DoCmd.SetWarnings(False)
                         ' Open report.
-                        .DoCmd.OpenReport(strRptName, AcView.acDesign)
+                        .DoCmd.OpenReport(strRptName, AcView.acViewDesign)
 
                         ' Hide Access window.
                         .DoCmd.Minimize()
