@@ -1,6 +1,8 @@
 Imports System.Reflection
 Imports System.Threading
-Imports VBObjectConverter.My
+
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Runs the tests on one thread with a message loop, as the program runs: the default form
@@ -81,7 +83,15 @@ Friend Module Ui
                 Case "MessageBoxForm"
                     Messages.Add(CStr(Field(frm, "msgbox_text").GetValue(frm)))
                     Dim answer As Object = If(Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is DialogResult, Answers.Dequeue(), Nothing)
-                    frm.DialogResult = If(answer, CType(Field(frm, "buttons").GetValue(frm), Button())(0).DialogResult)
+                    If answer Is Nothing Then
+                        Select Case CType(Field(frm, "msgbox_buttons").GetValue(frm), MessageBoxButtons)
+                            Case MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel : answer = DialogResult.Yes
+                            Case MessageBoxButtons.AbortRetryIgnore : answer = DialogResult.Abort
+                            Case MessageBoxButtons.RetryCancel : answer = DialogResult.Retry
+                            Case Else : answer = DialogResult.OK
+                        End Select
+                    End If
+                    frm.DialogResult = answer
                 Case "DialogForm"
                     Dim dlg As Object = Field(frm, "owner").GetValue(frm)
                     Dim path As String = NextAnswer()
@@ -102,15 +112,14 @@ Friend Module Ui
 
     ''' <summary>The program's main form, started as the program starts it: the splash, then its timer.</summary>
     Public Function MainForm() As frmObjectConverter
-        If Not MyProject.Forms.frmObjectConverter.Visible Then
-            MyProject.Forms.frmObjectConverterStartup.Show()
-            WaitFor(Function() MyProject.Forms.frmObjectConverter.Visible)
+        If Not VBObjectConverter.My.MyProject.Forms.frmObjectConverter.Visible Then
+            VBObjectConverter.My.MyProject.Forms.frmObjectConverterStartup.Show()
+            WaitFor(Function() VBObjectConverter.My.MyProject.Forms.frmObjectConverter.Visible)
         End If
-        Return MyProject.Forms.frmObjectConverter
+        Return VBObjectConverter.My.MyProject.Forms.frmObjectConverter
     End Function
 End Module
 
-<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>Stand-in databases copied from tests/data into a folder of their own.</summary>
 Friend Module Data
