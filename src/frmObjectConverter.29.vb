@@ -311,7 +311,6 @@ Partial Friend Class frmObjectConverter
 								Else
 									PrintLine(1, mvntFileData)
 								End If
-								PrintLine(1, "End '" & mvntFileData)
 
 							Case Else
 								PrintLine(1, "'OC: " & mvntFileData)

@@ -197,6 +197,7 @@ QueryError:
 		intCNTRL_PROBLEM_FORM = 0
 		
 		ReDim mstrArrAcForms(1)
+		Me.cboFormNames.Items.Clear()
 		
 		On Error GoTo FormError
 		ctrCurrent = mdbsCurr.Containers("Forms")

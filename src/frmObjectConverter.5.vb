@@ -595,7 +595,7 @@ Error_Handler:
             lblPct.Text = "Macro: " & strOldObject
             lblPercent.Text = VB6.Format(intCtr / mintNumMacros * 100, "##") & "%"
 
-            If lstMacros.Items.Item(intCtr).Selected Then
+            If blnConvertAllMacs Or lstMacros.Items.Item(intCtr).Selected Then
                 With pAccessApp
                     ' Screen updates and warning prompts are turned off only while the macro
                     ' converts. Both are turned back on after the window is hidden.
