@@ -535,7 +535,6 @@ SkpBlnkLine:
 		mstrArrComboItems = Nothing
 		mstrArrListBoxItems = Nothing
 		PrintLine(1, "End Class  ' Class " & mstrConvName)
-		PrintLine(2, "End Class  ' Class " & mstrConvName)
 		
 		FileClose(2) ' Close input file.
 		' The scratch file is deleted only after file 2 is closed.

@@ -74,7 +74,7 @@ Partial Friend Class frmObjectConverter
         PrintLine(1, "    <ProjectVersion>9.0.30729</ProjectVersion>")
         PrintLine(1, "    <SchemaVersion>2.0</SchemaVersion>")
         ' The GUID is a fixed literal, so every generated project carries the same ProjectGuid.
-        PrintLine(1, "    <ProjectGuid>>{486C5169-B7F7-478E-9F4D-F34AB0EC1747}</ProjectGuid>")
+        PrintLine(1, "    <ProjectGuid>{486C5169-B7F7-478E-9F4D-F34AB0EC1747}</ProjectGuid>")
         PrintLine(1, "    <Configuration Condition="" '$(Configuration)' == '' "">Debug</Configuration>")
         PrintLine(1, "    <Platform Condition="" '$(Platform)' == '' "">AnyCPU</Platform>")
         PrintLine(1, "    <DefaultClientScript>JScript</DefaultClientScript>")

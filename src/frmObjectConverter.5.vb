@@ -119,6 +119,7 @@ Partial Friend Class frmObjectConverter
         mstrArrFormNames = New String(1) {}
         mstrArrDesigners = New String(1) {}
         mstrArrContForms = New String(1) {}
+        mblnAddMod = False
         '----- Initialize Variables -----
         strOldForm = ""
         ' This is the number of all listed forms, not just the selected ones. It sets the progress
@@ -233,7 +234,6 @@ Partial Friend Class frmObjectConverter
                                     Call GetAccFormProps()
                                     Call CreateVBForm()
 
-                                    FileClose(1)
 
                                     ' This count only decides whether the note about Continuous
                                     ' Forms is added.
@@ -257,6 +257,7 @@ Partial Friend Class frmObjectConverter
                             End If
 
 
+                            mblnDataCtl = False
                             If Len(Trim(mfrmCurr.RecordSource)) Then
                                 mblnDataCtl = True
                                 mlngNumDataCtls = CShort(mlngNumDataCtls + 1)
