@@ -219,6 +219,7 @@ Partial Friend Class frmObjectConverter
 
         End With
 
+        mblnInTabCtl = False
         ' Only the last sub-form name recorded is checked and closed, without saving.
         If IsLoaded(mstrCtrlName) Then
             pAccessApp.DoCmd.Close(Microsoft.Office.Interop.Access.AcObjectType.acForm, mstrCtrlName, Microsoft.Office.Interop.Access.AcCloseSave.acSaveNo)

@@ -253,6 +253,7 @@ CreateOptionGroupProps_Err:
         End If
     End With
 
+        mblnInFrameCtl = False
         mctlFrameObj = Nothing
         mctlFrameObj.Dispose()
 

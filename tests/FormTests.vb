@@ -1,0 +1,113 @@
+Public Class FormTests
+    <Fact> Public Sub FormsGiveClassDesignerAndProject()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   Dim dir As String = Path.GetDirectoryName(db)
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 1
+                   frm.optContinuous(0).Checked = True
+                   SelectItems(frm.lstForms, "Orders", "Suppliers")
+                   frm.cmdConvertFrm.PerformClick()
+                   Assert.StartsWith("Successfully converted 2 Access Forms to VB.NET Forms.", Messages.Single())
+
+                   Dim designer As String = File.ReadAllText(Path.Combine(dir, "Orders.Designer.vb"))
+                   ' Header, detail and footer stack; twips become pixels at 2/27.
+                   Assert.Contains("    Me.ShipName.Location = New System.Drawing.Point(111,53)", designer)
+                   Assert.Contains("    Me.cmdClose.Location = New System.Drawing.Point(7,384)", designer)
+                   ' Option buttons sit inside their group, page controls on their page.
+                   Assert.Contains("    Me.ShipVia.Location = New System.Drawing.Point(7,80)", designer)
+                   Assert.Contains("    Me.ShipVia.Controls.Add(Me.Speedy)", designer)
+                   Assert.Contains("    Me.Speedy.Location = New System.Drawing.Point(7,23)", designer)
+                   Assert.Contains("    Me.General.Controls.Add(Me.Freight)", designer)
+                   Assert.Contains("    Me.Freight.Location = New System.Drawing.Point(15,26)", designer)
+                   ' The continuous subform becomes a grid in its group box.
+                   Assert.Contains("    Me.OrderLines.Controls.Add(Me.DataGridView1)", designer)
+                   Assert.Contains("    Me.OrderLines.Location       =  New System.Drawing.Point(7,259)", designer)
+                   For Each field As String In {"Title", "ShipName", "ShipVia", "Speedy", "United", "Shipped", "Details", "General", "Freight", "Notes", "ShipCountry", "OrderLines", "cmdClose"}
+                       Assert.Contains("Friend WithEvents " & field & " As System.Windows.Forms.", designer)
+                   Next
+
+                   Dim code As String = File.ReadAllText(Path.Combine(dir, "Orders.vb"))
+                   Assert.Contains("Friend Class Orders" & vbCrLf & "    Inherits System.Windows.Forms.Form", code)
+                   Assert.Contains("New OleDbCommand(""SELECT * FROM Orders"", oleConn)", code)
+                   Assert.EndsWith("Private Sub cmdClose_Click()" & vbCrLf & "'OC:     DoCmd.Close" & vbCrLf & "End Sub" & vbCrLf & vbCrLf & "End Class  ' Class Orders" & vbCrLf, code)
+                   ' A form without a RecordSource gets no data code.
+                   Assert.DoesNotContain("OleDb", File.ReadAllText(Path.Combine(dir, "Suppliers.vb")))
+
+                   Dim project As String = File.ReadAllText(Path.Combine(dir, "Orders.vbproj"))
+                   Assert.Contains("<ProjectGuid>{486C5169-B7F7-478E-9F4D-F34AB0EC1747}</ProjectGuid>", project)
+                   Assert.Contains("<Compile Include=""Suppliers.vb"">", project)
+                   Assert.Contains("<DependentUpon>Orders.vb</DependentUpon>", project)
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub ContinuousFormAsDataRepeaterKeepsItsModule()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 1
+                   frm.optContinuous(1).Checked = True
+                   SelectItems(frm.lstForms, "Order Lines")
+                   frm.cmdConvertFrm.PerformClick()
+                   frm.optContinuous(0).Checked = True
+                   Assert.Single(Messages)
+                   Dim dir As String = Path.GetDirectoryName(db)
+                   Assert.Contains("Friend WithEvents DataRepeater1 As Microsoft.VisualBasic.PowerPacks.DataRepeater", File.ReadAllText(Path.Combine(dir, "Order_Lines.Designer.vb")))
+                   Assert.EndsWith("Private Sub Quantity_AfterUpdate()" & vbCrLf & "    Me.Requery" & vbCrLf & "End Sub" & vbCrLf & vbCrLf & "End Class  ' Class Order_Lines" & vbCrLf,
+                                   File.ReadAllText(Path.Combine(dir, "Order_Lines.vb")))
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub FormOutsideTheSampleDatesIsNotConverted()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   File.WriteAllText(db, File.ReadAllText(db).Replace("<Form Name=""Customers"" DateCreated=""1996-04-10""", "<Form Name=""Customers"" DateCreated=""1999-04-10"""))
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 1
+                   SelectItems(frm.lstForms, "Customers")
+                   frm.cmdConvertFrm.PerformClick()
+                   Assert.False(File.Exists(Path.Combine(Path.GetDirectoryName(db), "Customers.vb")))
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub PreviewShowsTheFormsLayout()
+        Ui.Run(Sub()
+                   Dim frm As frmObjectConverter = OpenDatabase(NewDatabase())
+                   Dim shown As New List(Of String)
+                   Dim caption As String = Nothing
+                   FormHandlers("Form1") = Sub(preview As Form)
+                                               caption = preview.Text
+                                               For Each ctl As Control In preview.Controls
+                                                   shown.Add(ctl.Text & " " & ctl.Bounds.ToString())
+                                               Next
+                                               preview.Close()
+                                           End Sub
+                   frm.tabSelect.SelectedIndex = 1
+                   SelectItems(frm.lstForms, "Customers")
+                   frm.cmdObjProps.PerformClick()
+                   FormHandlers.Remove("Form1")
+                   Assert.Equal("Customers", caption)
+                   ' Each Access control becomes a control at its twips in pixels; a label shows its caption.
+                   Assert.Equal({"Company: {X=7,Y=7,Width=93,Height=20}", " {X=107,Y=7,Width=200,Height=20}"}, shown)
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub ProjectTabConvertsFormsAndModulesWithTheStartupForm()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   Dim dir As String = Path.GetDirectoryName(db)
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 5
+                   SelectItems(frm.lstObjects, "Customers", "Startup", "Utility Functions")
+                   frm.cboFormNames.Text = "Customers"
+                   frm.cmdConvertObj.PerformClick()
+                   Assert.StartsWith("Successfully converted 2 Access Forms and 1 Module to Visual Basic .NET.", Messages.Single())
+                   Dim project As String = File.ReadAllText(Path.Combine(dir, "Orders.vbproj"))
+                   Assert.Contains("<StartupObject>Orders.Customers</StartupObject>", project)
+                   For Each item As String In {"Utility_Functions.vb", "Startup.Designer.vb", "Startup.vb", "Customers.Designer.vb", "Customers.vb"}
+                       Assert.Contains("<Compile Include=""" & item & """>", project)
+                       Assert.True(File.Exists(Path.Combine(dir, item)), item)
+                   Next
+               End Sub)
+    End Sub
+End Class
