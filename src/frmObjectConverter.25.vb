@@ -63,9 +63,9 @@ Partial Friend Class frmObjectConverter
 		
 		If Not mblnIsReport Then 
 			If mfrmCurr.HasModule Then
-				' The version is compared as a string against CStr(3.0). Reports never have their
-				' module read.
-				If pAccessApp.CurrentDb.Version > CStr(3.0) Then
+				' Databases of version 3.0 (Access 97) and later have their module read. Reports never
+				' have their module read.
+				If Val(pAccessApp.CurrentDb.Version) >= 3 Then
 					blnIsAccMod = True
 				End If
 			End If

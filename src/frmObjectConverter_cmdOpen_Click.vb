@@ -53,6 +53,7 @@ Partial Friend Class frmObjectConverter
 		
 		mblnAttachErr = False
 		mblnAccessNotOpen = False
+		mblnUseOdbc = False
 		
 		' The database we are opening
 		' Specify the database to use

@@ -58,6 +58,20 @@ Public Class FormTests
                End Sub)
     End Sub
 
+    <Fact> Public Sub AccdbFormKeepsItsModule()
+        Ui.Run(Sub()
+                   Dim db As String = Path.Combine(Path.GetDirectoryName(NewDatabase()), "Northwind 2007.accdb")
+                   Dim forms As String = String.Concat(Enumerable.Range(2, 41).Select(Function(i) "<Form Name=""F" & i & """ DateCreated=""2006-10-11""/>"))
+                   File.WriteAllText(db, "<Database Version=""12.0"" AccessVersion=""12.0"" StartUpForm=""Main Switchboard""><Form Name=""Main Switchboard"" DateCreated=""2006-10-11"" HasModule=""True""><Section Index=""0"" Height=""1000""/><Module>Option Compare Database" & vbLf & "Private Sub Form_Load()" & vbLf & "    DoCmd.Maximize" & vbLf & "End Sub</Module></Form>" & forms & "</Database>")
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 1
+                   SelectItems(frm.lstForms, "Main Switchboard")
+                   frm.cmdConvertFrm.PerformClick()
+                   Assert.EndsWith("Private Sub Form_Load()" & vbCrLf & "'OC:     DoCmd.Maximize" & vbCrLf & "End Sub" & vbCrLf & vbCrLf & "End Class  ' Class Main_Switchboard" & vbCrLf,
+                                   File.ReadAllText(Path.Combine(Path.GetDirectoryName(db), "Main_Switchboard.vb")))
+               End Sub)
+    End Sub
+
     <Fact> Public Sub FormOutsideTheSampleDatesIsNotConverted()
         Ui.Run(Sub()
                    Dim db As String = NewDatabase()
