@@ -122,7 +122,7 @@ Partial Friend Class frmObjectConverter
 		With mctlCurr
 			' A BackStyle of 0 takes the colour of the control's section instead of the control's
 			' own BackColor.
-			PrintLine(3, mstrNumSpcs & "    Me." & mstrObjName & ".BackColor     = " & IIf(.BackStyle = 0, mfrmCurr.Section(.Section).BackColor, .BackColor))
+			PrintLine(3, mstrNumSpcs & "    Me." & mstrObjName & ".BackColor     = System.Drawing.ColorTranslator.FromWin32(" & IIf(.BackStyle = 0, mfrmCurr.Section(.Section).BackColor, .BackColor) & ")")
 			
 			If .ControlType = Access.AcControlType.acBoundObjectFrame And mblnDataCtl Then
 			End If
@@ -140,7 +140,7 @@ Partial Friend Class frmObjectConverter
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			
 			intPrevLeft = ((.Width / 27) * 2)
-			intPrevTop = ((.Height / 27))
+			intPrevTop = ((.Height / 27) * 2)
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
 			

@@ -102,7 +102,7 @@ Public Class FormTests
                    FormHandlers.Remove("Form1")
                    Assert.Equal("Customers", caption)
                    ' Each Access control becomes a control at its twips in pixels; a label shows its caption.
-                   Assert.Equal({"Company: {X=7,Y=7,Width=93,Height=20}", " {X=107,Y=7,Width=200,Height=20}"}, shown)
+                   Assert.Equal({"Company: {X=7,Y=7,Width=93,Height=20}", " {X=107,Y=7,Width=200,Height=20}", " {X=7,Y=33,Width=300,Height=60}"}, shown)
                End Sub)
     End Sub
 
@@ -122,6 +122,8 @@ Public Class FormTests
                        Assert.Contains("<Compile Include=""" & item & """>", project)
                        Assert.True(File.Exists(Path.Combine(dir, item)), item)
                    Next
+                   ' A single-form subform becomes a group box of its size.
+                   Assert.Contains("    Me.ShipperDetails.Size       =  New System.Drawing.Size(333,67)", File.ReadAllText(Path.Combine(dir, "Customers.Designer.vb")))
                End Sub)
     End Sub
 End Class
