@@ -398,6 +398,8 @@ GetControlLeft_Err:
             ElseIf intGParentType = 124 Then
                 ' A label attached to a control on a page.
                 intReturn = intReturn - intGGParentTop
+            ElseIf .Parent IsNot mfrmCurr And .Parent.GetType.Name = "FormClass" Then
+                ' A control of a subform's form keeps its Top in that form.
             Else
                 ' Section numbers in the order they are stacked; Choose takes a height by number.
                 For Each intSect In IIf(mblnIsReport, New Short() {1, 3, 5, 7, 9, 11, 0, 12, 10, 8, 6, 4, 2}, New Short() {1, 3, 0, 4, 2})

@@ -47,11 +47,16 @@ Public Class FormTests
                    Dim frm As frmObjectConverter = OpenDatabase(db)
                    frm.tabSelect.SelectedIndex = 1
                    frm.optContinuous(1).Checked = True
-                   SelectItems(frm.lstForms, "Order Lines")
+                   SelectItems(frm.lstForms, "Orders", "Order Lines")
                    frm.cmdConvertFrm.PerformClick()
                    frm.optContinuous(0).Checked = True
                    Assert.Single(Messages)
                    Dim dir As String = Path.GetDirectoryName(db)
+                   ' The continuous subform's controls sit in the repeater's item as on their own form.
+                   Dim designer As String = File.ReadAllText(Path.Combine(dir, "Orders.Designer.vb"))
+                   Assert.Contains("    DataRepeater1.ItemTemplate.Controls.Add(Quantity)", designer)
+                   Assert.Contains("    Me.Quantity.Location = New System.Drawing.Point(230,0)", designer)
+                   Assert.Contains("    DataRepeater1.Size       =  New System.Drawing.Size(519,104)", designer)
                    Assert.Contains("Friend WithEvents DataRepeater1 As Microsoft.VisualBasic.PowerPacks.DataRepeater", File.ReadAllText(Path.Combine(dir, "Order_Lines.Designer.vb")))
                    Assert.EndsWith("Private Sub Quantity_AfterUpdate()" & vbCrLf & "    Me.Requery" & vbCrLf & "End Sub" & vbCrLf & vbCrLf & "End Class  ' Class Order_Lines" & vbCrLf,
                                    File.ReadAllText(Path.Combine(dir, "Order_Lines.vb")))
