@@ -64,6 +64,8 @@ Partial Friend Class frmObjectConverter
                 If mintNumObjs > 0 Then
 
                     mstrCaption = mpagCurr.Caption
+                    PrintLine(3, "    Me." & mstrTabObjName & ".Controls.Add(Me." & mstrPageName & ")")
+                    PrintLine(3, "    Me." & mstrPageName & ".Text = """ & mstrCaption & """")
 
                     For Each mctlPageObj In mpagCurr.Controls
 

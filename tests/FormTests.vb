@@ -18,7 +18,7 @@ Public Class FormTests
                    Assert.Contains("    Me.ShipVia.Location = New System.Drawing.Point(7,80)", designer)
                    Assert.Contains("    Me.ShipVia.Controls.Add(Me.Speedy)", designer)
                    Assert.Contains("    Me.Speedy.Location = New System.Drawing.Point(7,23)", designer)
-                   Assert.Contains("    Me.General.Controls.Add(Me.Freight)", designer)
+                   Assert.Contains("    Me.Details.Controls.Add(Me.General)" & vbCrLf & "    Me.General.Text = ""General""" & vbCrLf & "    Me.General.Controls.Add(Me.Freight)", designer)
                    Assert.Contains("    Me.Freight.Location = New System.Drawing.Point(15,26)", designer)
                    ' The continuous subform becomes a grid in its group box.
                    Assert.Contains("    Me.OrderLines.Controls.Add(Me.DataGridView1)", designer)
