@@ -278,14 +278,11 @@ Namespace Microsoft.Office.Interop.Access
         Implements Application
         Friend Db As Dao.DatabaseClass, Root As XElement, Selected As XElement
         Friend ReadOnly OpenForms As New List(Of FormClass), OpenReports As New List(Of ReportClass), OpenModules As New List(Of ModuleClass)
-        Friend ReadOnly Refs As New List(Of ReferenceClass)
         Private hWnd As Integer
         Private ReadOnly Cmd As DoCmdClass, Bars As New Microsoft.Office.Core.CommandBarsClass, Engine As New Dao.DBEngineClass
 
         Public Sub New()
             Cmd = New DoCmdClass(Me)
-            Refs.Add(New ReferenceClass(Me, "VBA", "C:\Program Files\Common Files\Microsoft Shared\VBA\VBA6\VBE6.DLL"))
-            Refs.Add(New ReferenceClass(Me, "Access", "C:\Program Files\Microsoft Office\Office\MSACC9.OLB"))
             hWnd = Global.Win32.WindowsApi.RegisterWindow("OMain")
         End Sub
 
@@ -335,7 +332,7 @@ Namespace Microsoft.Office.Interop.Access
 
         Public ReadOnly Property References As References Implements Application.References
             Get
-                Return New ReferencesClass(Me)
+                Return Nothing
             End Get
         End Property
 
@@ -385,34 +382,14 @@ Namespace Microsoft.Office.Interop.Access
             OpenModules.Add(New ModuleClass(name, AcModuleType.acStandardModule, code.ToString()))
         End Sub
 
+        ' CreateForm, CreateControl, References and GroupLevel are used only by routines that no job
+        ' reaches.
         Public Function CreateForm(Optional Database As Object = Nothing, Optional FormTemplate As Object = Nothing) As Form Implements Application.CreateForm
-            If Root Is Nothing Then Throw Fail(2046, "The command or action 'NewObject' isn't available now.")
-            Dim i = 1
-            Do While Child(Root, "Form", "Form" & i) IsNot Nothing
-                i += 1
-            Loop
-            Dim el As New XElement("Form", New XAttribute("Name", "Form" & i), New XAttribute("DateCreated", Now.ToString("s")), New XElement("Section", New XAttribute("Index", 0)))
-            Root.Add(el)
-            Dim f As New FormClass(Me, el, Nothing)
-            OpenForms.Add(f)
-            Return f
+            Return Nothing
         End Function
 
         Public Function CreateControl(FormName As String, ControlType As AcControlType, Optional Section As AcSection = AcSection.acDetail, Optional Parent As Object = Nothing, Optional ColumnName As Object = Nothing, Optional Left As Object = Nothing, Optional Top As Object = Nothing, Optional Width As Object = Nothing, Optional Height As Object = Nothing) As Control Implements Application.CreateControl
-            Dim f = CType(Forms(FormName), FormClass)
-            Dim el As New XElement("Control", New XAttribute("ControlType", CInt(ControlType)), New XAttribute("Name", "Control" & f.All.Count))
-            For Each p In {New KeyValuePair(Of String, Object)("ControlSource", ColumnName), New KeyValuePair(Of String, Object)("Left", Left), New KeyValuePair(Of String, Object)("Top", Top), New KeyValuePair(Of String, Object)("Width", Width), New KeyValuePair(Of String, Object)("Height", Height)}
-                If p.Value IsNot Nothing Then el.SetAttributeValue(p.Key, p.Value)
-            Next
-            Dim owner = If(Parent Is Nothing OrElse CStr(Parent) = "", Nothing, CType(f.Controls(CStr(Parent)), ControlClass))
-            Dim sec = f.E.Elements("Section").FirstOrDefault(Function(s) CInt(Attr(s, "Index")) = Section)
-            If sec Is Nothing Then
-                sec = New XElement("Section", New XAttribute("Index", CInt(Section)))
-                f.E.Add(sec)
-                f.Sections.Add(New SectionClass(f, sec))
-            End If
-            If owner IsNot Nothing Then owner.E.Add(el) Else sec.Add(el)
-            Return f.AddControl(el, If(owner, CObj(f)), CShort(Section), If(owner Is Nothing, Nothing, owner.Children))
+            Return Nothing
         End Function
     End Class
 
@@ -643,23 +620,13 @@ Namespace Microsoft.Office.Interop.Access
 
         Public ReadOnly Property GroupLevel(Index As Integer) As GroupLevel Implements Report.GroupLevel
             Get
-                Dim levels = E.Elements("GroupLevel").ToList()
-                If Index < 0 OrElse Index >= levels.Count Then Throw Fail(2463, "The number you used to refer to the group level is invalid.")
-                Dim g As New GroupLevelClass
-                Fill(g, levels(Index))
-                Return g
+                Return Nothing
             End Get
         End Property
 
         Public Sub Close() Implements Report.Close
             App.DoCmd.Close(AcObjectType.acReport, Name)
         End Sub
-    End Class
-
-    Public Class GroupLevelClass
-        Implements GroupLevel
-        Public Property ControlSource As String Implements GroupLevel.ControlSource
-        Public Property GroupHeader As Boolean Implements GroupLevel.GroupHeader
     End Class
 
     Public Class SectionClass
@@ -984,54 +951,6 @@ Namespace Microsoft.Office.Interop.Access
                 Return Find(Index)
             End Get
         End Property
-    End Class
-
-    Public Class ReferenceClass
-        Implements Reference
-        Private ReadOnly App As ApplicationClass
-
-        Friend Sub New(app As ApplicationClass, name As String, fullPath As String)
-            Me.App = app : Me.Name = name : Me.FullPath = fullPath
-        End Sub
-
-        Public ReadOnly Property Name As String
-        Public ReadOnly Property FullPath As String
-        Public ReadOnly Property IsBroken As Boolean
-
-        Public ReadOnly Property Collection As References
-            Get
-                Return App.References
-            End Get
-        End Property
-    End Class
-
-    Public Class ReferencesClass
-        Inherits StandInCollection(Of ReferenceClass)
-        Implements References
-        Private ReadOnly App As ApplicationClass
-
-        Friend Sub New(app As ApplicationClass)
-            MyBase.New(Function() app.Refs, Function(r) r.Name, 9, "Subscript out of range")
-            Me.App = app
-        End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return N()
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(var As Object) As Reference Implements References.Item
-            Get
-                Return Find(var)
-            End Get
-        End Property
-
-        Public Function AddFromFile(FileName As String) As Reference Implements References.AddFromFile
-            Dim r As New ReferenceClass(App, IO.Path.GetFileNameWithoutExtension(FileName), FileName)
-            App.Refs.Add(r)
-            Return r
-        End Function
     End Class
 
 End Namespace

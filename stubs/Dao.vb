@@ -140,9 +140,11 @@ Namespace Microsoft.Office.Interop.Access.Dao
     Public Class DBEngineClass
         Implements DBEngine
 
+        ' Errors, TableDefs, Relations, CreateQueryDef, OpenRecordset and Parameters are used only by
+        ' routines that no job reaches.
         Public ReadOnly Property Errors As Errors Implements DBEngine.Errors
             Get
-                Return New ErrorsClass
+                Return Nothing
             End Get
         End Property
     End Class
@@ -185,26 +187,22 @@ Namespace Microsoft.Office.Interop.Access.Dao
 
         Public ReadOnly Property TableDefs As TableDefs Implements Database.TableDefs
             Get
-                Return New TableDefsClass(Root)
+                Return Nothing
             End Get
         End Property
 
         Public ReadOnly Property Relations As Relations Implements Database.Relations
             Get
-                Return New RelationsClass(Root)
+                Return Nothing
             End Get
         End Property
 
         Public Function CreateQueryDef(Optional Name As Object = Nothing, Optional SQLText As Object = Nothing) As QueryDef Implements Database.CreateQueryDef
-            Dim el As New XElement("Query", New XAttribute("Name", If(Name, "")), New XAttribute("SQL", If(SQLText, "")), New XAttribute("DateCreated", Now.ToString("s")))
-            If CStr(If(Name, "")) <> "" Then Root.Add(el)
-            Return New QueryDefClass(el)
+            Return Nothing
         End Function
 
         Public Function OpenRecordset(Name As String, Optional Type As Object = Nothing, Optional Options As Object = Nothing, Optional LockEdit As Object = Nothing) As Recordset Implements Database.OpenRecordset
-            Dim el = If(Child(Root, "Table", Name), Child(Root, "Query", Name))
-            If el Is Nothing Then Throw Fail(3078, "The Microsoft Jet database engine cannot find the input table or query '" & Name & "'.")
-            Return New RecordsetClass(el)
+            Return Nothing
         End Function
     End Class
 
@@ -330,188 +328,16 @@ Namespace Microsoft.Office.Interop.Access.Dao
 
         Public ReadOnly Property Parameters As Parameters Implements QueryDef.Parameters
             Get
-                Return New ParametersClass(E)
+                Return Nothing
             End Get
         End Property
 
         Public Function OpenRecordset(Optional Type As Object = Nothing, Optional Options As Object = Nothing, Optional LockEdit As Object = Nothing) As Recordset Implements QueryDef.OpenRecordset
-            Return New RecordsetClass(E)
+            Return Nothing
         End Function
 
         Public Sub Close() Implements QueryDef.Close
         End Sub
-    End Class
-
-    Public Class ParametersClass
-        Inherits StandInCollection(Of ParameterClass)
-        Implements Parameters
-
-        Friend Sub New(el As XElement)
-            MyBase.New(Function() el.Elements("Parameter").Select(Function(e) New ParameterClass(e)).ToList(), Function(p) p.Name, 3265, "Item not found in this collection.")
-        End Sub
-
-        Public ReadOnly Property Count As Short Implements Parameters.Count
-            Get
-                Return CShort(N())
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(Item_ As Object) As Parameter Implements Parameters.Item
-            Get
-                Return Find(Item_)
-            End Get
-        End Property
-    End Class
-
-    Public Class ParameterClass
-        Implements Parameter
-
-        Friend Sub New(el As XElement)
-            Fill(Me, el)
-        End Sub
-
-        Public Property Name As String
-        Public Property Type As Short Implements Parameter.Type
-        Public Property Value As Object Implements Parameter.Value
-    End Class
-
-    ' Fields of a table, query, recordset or relation: the element's <Field> children.
-    Public Class RecordsetClass
-        Implements Recordset
-        Private ReadOnly E As XElement
-
-        Friend Sub New(el As XElement)
-            E = el
-        End Sub
-
-        Public ReadOnly Property Fields As Fields Implements Recordset.Fields
-            Get
-                Return New FieldsClass(E)
-            End Get
-        End Property
-
-        Public Sub Close() Implements Recordset.Close
-        End Sub
-    End Class
-
-    Public Class FieldsClass
-        Inherits StandInCollection(Of FieldClass)
-        Implements Fields
-
-        Friend Sub New(el As XElement)
-            MyBase.New(Function() el.Elements("Field").Select(Function(e) New FieldClass(e)).ToList(), Function(f) f.Name, 3265, "Item not found in this collection.")
-        End Sub
-
-        Public ReadOnly Property Count As Short Implements Fields.Count
-            Get
-                Return CShort(N())
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(Item_ As Object) As Field Implements Fields.Item
-            Get
-                Return Find(Item_)
-            End Get
-        End Property
-    End Class
-
-    Public Class FieldClass
-        Implements Field
-
-        Friend Sub New(el As XElement)
-            Fill(Me, el)
-        End Sub
-
-        Public Property ForeignName As String Implements Field.ForeignName
-        Public Property Name As String Implements Field.Name
-        Public Property Size As Integer Implements Field.Size
-        Public ReadOnly Property SourceTable As String Implements Field.SourceTable
-        Public Property Type As Short Implements Field.Type
-        Public Property Value As Object Implements Field.Value
-    End Class
-
-    Public Class TableDefsClass
-        Inherits StandInCollection(Of TableDefClass)
-        Implements TableDefs
-
-        Friend Sub New(root As XElement)
-            MyBase.New(Function() root.Elements("Table").Select(Function(e) New TableDefClass(e)).ToList(), Function(t) t.Name, 3265, "Item not found in this collection.")
-        End Sub
-
-        Default Public ReadOnly Property Item(Item_ As Object) As TableDef Implements TableDefs.Item
-            Get
-                Return Find(Item_)
-            End Get
-        End Property
-    End Class
-
-    Public Class TableDefClass
-        Implements TableDef
-        Private ReadOnly E As XElement
-
-        Friend Sub New(el As XElement)
-            E = el
-            Fill(Me, el)
-        End Sub
-
-        Public Property Name As String Implements TableDef.Name
-
-        Public ReadOnly Property Fields As Fields Implements TableDef.Fields
-            Get
-                Return New FieldsClass(E)
-            End Get
-        End Property
-    End Class
-
-    Public Class RelationsClass
-        Inherits StandInCollection(Of RelationClass)
-        Implements Relations
-
-        Friend Sub New(root As XElement)
-            MyBase.New(Function() root.Elements("Relation").Select(Function(e) New RelationClass(e)).ToList(), Function(r) r.Name, 3265, "Item not found in this collection.")
-        End Sub
-    End Class
-
-    Public Class RelationClass
-        Implements Relation
-        Private ReadOnly E As XElement
-
-        Friend Sub New(el As XElement)
-            E = el
-            Fill(Me, el)
-        End Sub
-
-        Public Property ForeignTable As String Implements Relation.ForeignTable
-        Public Property Name As String Implements Relation.Name
-        Public Property Table As String Implements Relation.Table
-
-        Public ReadOnly Property Fields As Fields Implements Relation.Fields
-            Get
-                Return New FieldsClass(E)
-            End Get
-        End Property
-    End Class
-
-    ' DBEngine.Errors: the stand-in records no DAO errors, so the collection is empty.
-    Public Class ErrorsClass
-        Inherits StandInCollection(Of ErrorClass)
-        Implements Errors
-
-        Friend Sub New()
-            MyBase.New(Function() New List(Of ErrorClass), Function(x) CStr(x.Number), 3265, "Item not found in this collection.")
-        End Sub
-
-        Public ReadOnly Property Count As Integer Implements Errors.Count
-            Get
-                Return N()
-            End Get
-        End Property
-    End Class
-
-    Public Class ErrorClass
-        Implements [Error]
-        Public ReadOnly Property Description As String Implements [Error].Description
-        Public ReadOnly Property Number As Integer Implements [Error].Number
     End Class
 
     ' Properties of an object read from an element: Item("X") is the owner's member X if it has
