@@ -218,13 +218,13 @@ Namespace Microsoft.Office.Interop.Access
         End Function
 
         ' Rule 1: every auto-property (backing field _Name) takes the attribute of that name,
-        ' converted to its type; a String the file leaves out becomes "", other types keep their default.
+        ' converted to its type; a String the file leaves out keeps its default or becomes "", other types keep their default.
         Friend Sub Fill(target As Object, e As XElement)
             Dim t = target.GetType()
             Do While t IsNot GetType(Object)
                 For Each f In t.GetFields(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
                     Dim v = If(f.Name.StartsWith("_"), Attr(e, f.Name.Substring(1)), Nothing)
-                    If v IsNot Nothing OrElse (f.FieldType Is GetType(String) AndAlso f.Name.StartsWith("_")) Then f.SetValue(target, Conversions.ChangeType(If(v, ""), f.FieldType))
+                    If v IsNot Nothing OrElse (f.FieldType Is GetType(String) AndAlso f.Name.StartsWith("_") AndAlso f.GetValue(target) Is Nothing) Then f.SetValue(target, Conversions.ChangeType(If(v, ""), f.FieldType))
                 Next
                 t = t.BaseType
             Loop
@@ -694,7 +694,7 @@ Namespace Microsoft.Office.Interop.Access
         Public Property Text As String
         Public Property TextAlign As Byte
         Public Property ToolTipText As String
-        Public Property Picture As String
+        Public Property Picture As String = "(none)"
         Public Property OptionValue As Integer
         Public Property ImeMode As Byte
         Public Property FontName As String

@@ -21,7 +21,10 @@ Public Class FormTests
                    Assert.Contains("    Me.Details.Controls.Add(Me.General)" & vbCrLf & "    Me.General.Text = ""General""" & vbCrLf & "    Me.General.Controls.Add(Me.Freight)", designer)
                    Assert.Contains("    Me.Freight.Location = New System.Drawing.Point(15,26)", designer)
                    ' The continuous subform becomes a grid in its group box.
+                   Assert.Contains("    Me.DataGridView1 = New System.Windows.Forms.DataGridView" & vbCrLf, designer)
                    Assert.Contains("    Me.OrderLines.Controls.Add(Me.DataGridView1)", designer)
+                   ' A button without a picture gets no image file.
+                   Assert.DoesNotContain("Image.FromFile", designer)
                    Assert.Contains("    Me.OrderLines.Location       =  New System.Drawing.Point(7,259)", designer)
                    For Each field As String In {"Title", "ShipName", "ShipVia", "Speedy", "United", "Shipped", "Details", "General", "Freight", "Notes", "ShipCountry", "OrderLines", "cmdClose"}
                        Assert.Contains("Friend WithEvents " & field & " As System.Windows.Forms.", designer)
