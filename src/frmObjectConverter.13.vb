@@ -213,9 +213,9 @@ GetAccReportProps_Err:
         With mrptCurr
             SetupVBReport()
             mstrRptRecordSrc = Trim$(.RecordSource)
-            ' The comparison is case-sensitive. Only a source starting with upper-case SELECT or
-            ' TRANSF gets its line breaks stripped and its quotes replaced.
-            If VB.Left(mstrRptRecordSrc, 6) = UCase("SELECT") Or VB.Left(mstrRptRecordSrc, 6) = UCase("TRANSF") Then
+            ' A source starting with SELECT or TRANSF, in any case, gets its line breaks stripped
+            ' and its quotes replaced.
+            If UCase(VB.Left(mstrRptRecordSrc, 6)) = "SELECT" Or UCase(VB.Left(mstrRptRecordSrc, 6)) = "TRANSF" Then
                 mstrRptRecordSrc = StripCRLF(mstrRptRecordSrc)
                 mstrRptRecordSrc = IIf(InStr(mstrRptRecordSrc, Chr(34)) > 0, ReplaceDoubleQuotes(mstrRptRecordSrc), mstrRptRecordSrc)
             End If

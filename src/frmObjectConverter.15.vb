@@ -166,10 +166,10 @@ Partial Friend Class frmObjectConverter
                         If VB.Left(oExistingCtls.ControlSource, 1) = "=" Then
                             ' Takes the text between the first "[" and the first "]". For example,
                             ' "=Sum([Amount])" gives i = 7 and j = 13, so Mid(..., 7, 6) =
-                            ' "Amount".
+                            ' "Amount". A source without brackets, such as =Date(), gives "".
                             i = InStr(oExistingCtls.ControlSource, "[") + 1
                             j = InStr(oExistingCtls.ControlSource, "]")
-                            strFieldName = Mid(oExistingCtls.ControlSource, i, j - i)
+                            strFieldName = Mid(oExistingCtls.ControlSource, i, IIf(j > i, j - i, 0))
                             PrintLine(1, "         DataField       = """ & strFieldName & """")
                         Else
                             PrintLine(1, "         DataField       = """ & oExistingCtls.ControlSource & """")
@@ -209,7 +209,7 @@ Partial Friend Class frmObjectConverter
                                 ElseIf InStr(oExistingCtls.ControlSource, "Min") Then
                                     intFunctionType = 2
                                 ElseIf InStr(oExistingCtls.ControlSource, "Max") Then
-                                    intFunctionType = ""
+                                    intFunctionType = 3
                                 ElseIf InStr(oExistingCtls.ControlSource, "Count") Then
                                     intFunctionType = 4
                                 ElseIf InStr(oExistingCtls.ControlSource, "StDev") Then
@@ -230,7 +230,7 @@ Partial Friend Class frmObjectConverter
                             If VB.Left(oExistingCtls.ControlSource, 1) = "=" Then
                                 i = InStr(oExistingCtls.ControlSource, "[") + 1
                                 j = InStr(oExistingCtls.ControlSource, "]")
-                                strFieldName = Mid(oExistingCtls.ControlSource, i, j - i)
+                                strFieldName = Mid(oExistingCtls.ControlSource, i, IIf(j > i, j - i, 0))
                             End If
 
                             ' Section 5 takes its data member from pstrGroupingName and opens no
@@ -242,10 +242,9 @@ Partial Friend Class frmObjectConverter
                                 intFirstWeekOfYear = TableOrQuery(mstrRptRecordSrc)
 
                                 If intFirstWeekOfYear = 0 Then
-                                    ' The comparison is case-sensitive against "SELECT" and
-                                    ' "TRANSF". A lowercase SQL string is looked up as a saved
-                                    ' query.
-                                    If Not (VB.Left(mstrRptRecordSrc, 6) = UCase$("SELECT")) And Not (VB.Left(mstrRptRecordSrc, 6) = UCase$("TRANSF")) Then
+                                    ' A source starting with SELECT or TRANSF, in any case, is
+                                    ' SQL; anything else is looked up as a saved query.
+                                    If Not (UCase$(VB.Left(mstrRptRecordSrc, 6)) = "SELECT") And Not (UCase$(VB.Left(mstrRptRecordSrc, 6)) = "TRANSF") Then
                                         qdf = mdbsCurr.QueryDefs(mstrRptRecordSrc)
                                         GetQueryParams(qdf)
                                         With qdf
@@ -286,8 +285,9 @@ Partial Friend Class frmObjectConverter
 
                                                 ' Cuts the source just before its WHERE clause, so
                                                 ' the dynaset opens without a filter that refers to
-                                                ' forms or "!" references.
-                                                mstrRptRecordSrc = Mid(mstrRptRecordSrc, 1, InStr(mstrRptRecordSrc, strWhere) - 1)
+                                                ' forms or "!" references. A source without a WHERE
+                                                ' clause is kept whole.
+                                                If Len(strWhere) Then mstrRptRecordSrc = Mid(mstrRptRecordSrc, 1, InStr(mstrRptRecordSrc, strWhere) - 1)
                                                 rst = mdbsCurr.OpenRecordset(mstrRptRecordSrc, DAO.RecordsetTypeEnum.dbOpenDynaset)
                                             End If
                                         End If
@@ -304,7 +304,7 @@ Partial Friend Class frmObjectConverter
                                             ' matches, no DataMember line is written.
                                             If .Name = strFieldName Then
                                                 If intFirstWeekOfYear = 0 Then
-                                                    If (VB.Left(mstrRptRecordSrc, 6) = UCase$("SELECT")) Or (VB.Left(mstrRptRecordSrc, 6) = UCase$("TRANSF")) Then
+                                                    If (UCase$(VB.Left(mstrRptRecordSrc, 6)) = "SELECT") Or (UCase$(VB.Left(mstrRptRecordSrc, 6)) = "TRANSF") Then
                                                         ' An inline SQL source has no query name to use, so
                                                         ' it is given the data member "Command1".
                                                         strRowSource = "Command1"

@@ -144,8 +144,8 @@ Partial Friend Class frmObjectConverter
             PrintLine(1, "      ConnDispID       = 1001")
             ' 1 for SQL text, 2 for an empty source, 3 for a named table or query; the SQL branch
             ' below replaces 1 with 3.
-            intPos = IIf(VB.Left(.RecordSource, 6) = UCase("SELECT") Or VB.Left(.RecordSource, 6) = UCase("TRANSF"), 1, IIf(IsDBNull(.RecordSource) Or Len(.RecordSource) = 0, 2, 3))
-            If (Not Len(VB.Trim(.RecordSource)) = 0) And (Not (VB.Left(.RecordSource, 6) = UCase("SELECT") Or VB.Left(.RecordSource, 6) = UCase("TRANSF"))) Then
+            intPos = IIf(UCase(VB.Left(.RecordSource, 6)) = "SELECT" Or UCase(VB.Left(.RecordSource, 6)) = "TRANSF", 1, IIf(IsDBNull(.RecordSource) Or Len(.RecordSource) = 0, 2, 3))
+            If (Not Len(VB.Trim(.RecordSource)) = 0) And (Not (UCase(VB.Left(.RecordSource, 6)) = "SELECT" Or UCase(VB.Left(.RecordSource, 6)) = "TRANSF")) Then
                 strSQL = .RecordSource
                 intIndex = TableOrQuery(strSQL)
                 If intIndex = 0 Then
@@ -159,26 +159,28 @@ Partial Friend Class frmObjectConverter
                         intPos = 3
                         mblnParamQry = True
                     Else
-                        ' The form test reads mstrRptRecordSrc, not RecordSource. When it matches,
-                        ' strProp keeps only the text before the first WHERE found, trying upper,
-                        ' title and lower case in that order.
-                        If InStr(mstrRptRecordSrc, "FORMS") Or InStr(mstrRptRecordSrc, "Forms") Or InStr(mstrRptRecordSrc, "forms") Or InStr(mstrRptRecordSrc, "!") Then
-                            If InStr(mstrRptRecordSrc, "WHERE ") Then
-                                strChkSection = VB.Mid(mstrRptRecordSrc, InStr(mstrRptRecordSrc, "WHERE "), 5)
-                            ElseIf InStr(mstrRptRecordSrc, "Where ") Then
-                                strChkSection = VB.Mid(mstrRptRecordSrc, InStr(mstrRptRecordSrc, "Where "), 5)
-                            ElseIf InStr(mstrRptRecordSrc, "where ") Then
-                                strChkSection = VB.Mid(mstrRptRecordSrc, InStr(mstrRptRecordSrc, "where "), 5)
+                        ' When the query's SQL refers to a form, strProp keeps only the text before
+                        ' the first WHERE found, trying upper, title and lower case in that order,
+                        ' or the whole text when there is no WHERE.
+                        If InStr(strFields, "FORMS") Or InStr(strFields, "Forms") Or InStr(strFields, "forms") Or InStr(strFields, "!") Then
+                            If InStr(strFields, "WHERE ") Then
+                                strChkSection = VB.Mid(strFields, InStr(strFields, "WHERE "), 5)
+                            ElseIf InStr(strFields, "Where ") Then
+                                strChkSection = VB.Mid(strFields, InStr(strFields, "Where "), 5)
+                            ElseIf InStr(strFields, "where ") Then
+                                strChkSection = VB.Mid(strFields, InStr(strFields, "where "), 5)
                             Else
                                 strChkSection = ""
                             End If
-                            strProp = Mid(strProp, 1, InStr(strProp, strChkSection) - 1)
+                            If Len(strChkSection) Then strProp = Mid(strFields, 1, InStr(strFields, strChkSection) - 1) Else strProp = strFields
                         Else
                             strProp = .RecordSource
                         End If
                     End If
+                Else
+                    strProp = .RecordSource
                 End If
-            ElseIf VB.Left(.RecordSource, 6) = UCase("SELECT") Or VB.Left(.RecordSource, 6) = UCase("TRANSF") Then
+            ElseIf UCase(VB.Left(.RecordSource, 6)) = "SELECT" Or UCase(VB.Left(.RecordSource, 6)) = "TRANSF" Then
                 intPos = 3
                 strProp = .RecordSource
                 blnExtractSQL = True
@@ -190,7 +192,7 @@ Partial Friend Class frmObjectConverter
             PrintLine(1, "      SeparatorChar    = 46")
 
             If blnExtractSQL Then
-                intNumRecordsets = GetRecordsetSourceTables(.RecordSource)
+                intNumRecordsets = GetRecordsetSourceTables(CStr(.RecordSource))
                 ' On the first empty entry the table list is thrown away and the SQL is parsed
                 ' again; mblnExtractSQL then switches the relation output below to a self-link on
                 ' the first field.
@@ -213,9 +215,9 @@ Partial Friend Class frmObjectConverter
             For intTmpPos2 = 0 To (intNumRecordsets - 1)
                 If blnExtractSQL Then
                     strSQL = parrRecordsets(intTmpPos2)
-                    strName = "Command1"
+                    strName = "Command" & VB.LTrim(Str(intTmpPos2 + 1))
                 Else
-                    strName = ChkObjName(.RecordSource)
+                    strName = ChkObjName(CStr(.RecordSource))
                 End If
                 marrRecordsetNames(intTmpPos2) = strName
                 ' The array grows by one after each name, so the next index is always in range;
@@ -249,7 +251,7 @@ Partial Friend Class frmObjectConverter
                 Else
                     ' The second recordset always hangs off the first. Later ones take the
                     ' ForeignTable of the first relation whose Table equals their name or whose
-                    ' name contains its table, and fall back to the first recordset when that is
+                    ' name contains it, and fall back to the first recordset when that is
                     ' empty or themselves. strParentTable is not cleared between passes.
                     If intTmpPos2 = 1 Then
                         strParentTable = marrRecordsetNames(0)
@@ -257,7 +259,7 @@ Partial Friend Class frmObjectConverter
                         strSQL = marrRecordsetNames(intTmpPos2)
                         For Each rel In mdbsCurr.Relations
                             With rel
-                                If .Table = strSQL Or InStr(.Name, .Table) Then
+                                If .Table = strSQL Or InStr(.Name, strSQL) Then
                                     strParentTable = .ForeignTable
                                     Exit For
                                 End If
@@ -274,14 +276,14 @@ Partial Friend Class frmObjectConverter
                 If Len(strSQL) Then
                     If intIndex = 0 Then  'Query
                         If blnExtractSQL Then
-                            strSQL = .RecordSource
+                            strSQL = IIf(parrRecordsets(intTmpPos2) = "QUERY", .RecordSource, parrRecordsets(intTmpPos2))
                             rst = mdbsCurr.OpenRecordset(strSQL, DAO.RecordsetTypeEnum.dbOpenDynaset)
                             ' The handler stores the error number in lngErr and resumes here, so a
-                            ' 3061 from the OpenRecordset above shows up in this test; the query
-                            ' is then reopened through its QueryDef after GetQueryParams runs.
+                            ' 3061 from the OpenRecordset above shows up in this test; the SQL is
+                            ' then reopened through a temporary QueryDef after GetQueryParams runs.
                             If lngErr = 3061 Then 'THE SELECTED QUERY HAS ONE OR MORE PARAMETERS THAT HAVE NOT BEEN ASSIGNED VALUES.
                                 lngErr = 0
-                                qdfCurr = mdbsCurr.QueryDefs(strSQL)   'Must open this recordset, not just execute iT!
+                                qdfCurr = mdbsCurr.CreateQueryDef("", strSQL)   'Must open this recordset, not just execute iT!
                                 Call GetQueryParams(qdfCurr)
                                 With qdfCurr    'Goes through the ITERATION of QDF's parameters.
                                     rst = .OpenRecordset()
@@ -353,14 +355,16 @@ Partial Friend Class frmObjectConverter
                         PrintLine(1, "      ParamCount      = 0")
                         If intTmpPos2 > 0 Then
                             PrintLine(1, "      CommandParent   = """ & strParentTable & """")
-                            ' The count is the field count of the first relation in the database,
-                            ' whatever this recordset is; with no relations it stays 0 and no
+                            ' The count is the field count of the first relation of this recordset,
+                            ' matched as in the Relation blocks below; with none it stays 0 and no
                             ' Relation block is written.
                             intRelIndex = 0
                             For Each rel In mdbsCurr.Relations
                                 With rel
-                                    intRelIndex = .Fields.Count
-                                    Exit For
+                                    If .Table = strSQL Or InStr(.Name, strSQL) Then
+                                        intRelIndex = .Fields.Count
+                                        Exit For
+                                    End If
                                 End With
                             Next rel
                         Else
@@ -386,7 +390,7 @@ Partial Friend Class frmObjectConverter
                                             ' A matching relation supplies its first field pair;
                                             ' otherwise the recordset's first field is used on
                                             ' both sides.
-                                            If .Table = strSQL Or InStr(.Name, .Table) Then
+                                            If .Table = strSQL Or InStr(.Name, strSQL) Then
                                                 PrintLine(1, "      BeginProperty Relation" & VB.LTrim(Str(intPos)))
                                                 PrintLine(1, "         ParentField  = """ & .Fields(0).Name & """")
                                                 PrintLine(1, "         ChildField   = """ & .Fields(0).ForeignName & """")
