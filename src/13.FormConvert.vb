@@ -326,7 +326,9 @@ ConvertReports_Click_Error:
             Else
                 .InitialDirectory = "C:\Program Files\Common Files\SYSTEM\ADO\"
             End If
-            .ShowDialog()
+            If .ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                Exit Sub
+            End If
             strSelectedPath = .FileName
             If Index = 0 Then
                 strFileName = GetFileNameFromPath(.FileName)

@@ -489,9 +489,10 @@ L0:
         pstrCnvQry = mstrVbBasName
 		
 		If mblnAllQrys Then
-            ' The last four characters of the database name are dropped. For example, "Sales.mdb"
-            ' gives "SalesQueries.vb".
-            mstrQryBasName = Strings.Left(mstrDbName, Len(mstrDbName) - 4) & "Queries.vb"
+            ' The extension of the database name is dropped and the rest made a valid name. For
+            ' example, "Sales.mdb" gives "SalesQueries.vb" and "Sales 2007.accdb" gives
+            ' "Sales_2007Queries.vb".
+            mstrQryBasName = ChkObjName(Strings.Left(mstrDbName, InStrRev(mstrDbName, ".") - 1)) & "Queries.vb"
             strOutFile = mstrVbDestDir & mstrQryBasName
             ' File number 1 is opened only when all queries go into one file. Output mode
             ' truncates any earlier contents.
@@ -500,12 +501,13 @@ L0:
 
         Exit Sub
 
-' Error 55 (file already open) retries the same statement. Every other error shows a message and
-' then continues after the failing line.
+' Error 55 (file already open) closes file number 1 and retries the same statement. Every other
+' error shows a message and then continues after the failing line.
 L0:
         If Err.Number <> 55 Then
             MsgBox("SetupQueryNames() - Error #" & CStr(Err.Number) & vbCrLf & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
         Else
+            FileClose(1)
             Resume
         End If
         Resume Next
@@ -543,10 +545,14 @@ L0:
 
         Exit Sub
 
-' Error 55 is passed over without a message, and execution continues after the failing line.
+' Error 55 (file already open) closes file number 1 and retries the same statement. Every other
+' error shows a message and then continues after the failing line.
 L0:
         If Err.Number <> 55 Then
             MsgBox("SetupFormNames() - Error #" & CStr(Err.Number) & vbCrLf & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
+        Else
+            FileClose(1)
+            Resume
         End If
         Resume Next
     End Sub

@@ -58,8 +58,9 @@ Partial Friend Class frmObjectConverter
         ' name, joined with no separator added.
         PrintLine(1, VB_OLE_REF & strSysDir & VB_OLE)
 
-        ' Index 0 is never read, and empty entries write no UserControl line. After the loop i
-        ' holds UBound + 1, so i = 1 only when the array has no element past index 0.
+        ' Index 0 is never read, and empty entries write no UserControl line. The entries sit at 1
+        ' to UBound - 1 and after the loop i holds UBound + 1, so i = 3 only when there is exactly
+        ' one form, whose name stays in strForm.
         For i = 1 To UBound(mstrArrContForms)
             If Len(mstrArrContForms(i)) Then
                 strForm = mstrArrContForms(i)
@@ -70,7 +71,7 @@ Partial Friend Class frmObjectConverter
         ' The project name is the text before the first "." of the form or project name. For
         ' example, "Sales.vbp" gives "Sales", which is then written as ExeName32 "Sales.ocx" and
         ' Name "prjctlSales".
-        If i = 1 Then
+        If i = 3 Then
             strVbProjName = VB.Left(strForm, InStr(strForm, ".") - 1)
         Else
             strVbProjName = VB.Left(strProjName, InStr(strProjName, ".") - 1)
@@ -126,7 +127,7 @@ Partial Friend Class frmObjectConverter
         PrintLine(1, "VBGROUP 5.0")
         PrintLine(1, "StartupProject=" & strProjName)
 
-        If i = 1 Then
+        If i = 3 Then
 
             ' "Orders.frm" is written as "Project=ctlOrders.vbproj".
             strForm = VB.Left(strForm, InStr(strForm, ".") - 1)

@@ -82,7 +82,7 @@ GetObjectNames_Err:
                 mctlFrameObj = .Controls(J)
                 With mctlFrameObj
                     mstrObjName = ChkObjName(.Name)
-                    If mstrObjName = "CompanyNameFilters" Then System.Diagnostics.Debugger.Break()
+                    If mstrObjName = "CompanyNameFilters" And System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
                     ' The option group is recognised by its interop class name, late bound, not by
                     ' ControlType.
                     If .GetType.Name = "OptionGroupClass" Then
@@ -442,6 +442,8 @@ GetOptionGroupProps_Err:
 
         strProjectPath = ""
 
+        On Error GoTo Error_Handler
+
         ' Tab order is Queries, Forms, Reports, Macros, Modules, then Objects. The dialog title
         ' follows the item count of the visible tab, singular for exactly one item.
         Select Case tabSelect.SelectedIndex
@@ -495,8 +497,9 @@ GetOptionGroupProps_Err:
             'Cancel was clicked
             Exit Sub
         End If
-        ' SHGetPathFromIDList needs a buffer of at least MAX_PATH (260) characters.
-        sPath = Space(260)
+        ' SHGetPathFromIDList needs a buffer of at least MAX_PATH (260) characters. It is filled
+        ' with null characters, so a failed lookup leaves an empty path.
+        sPath = New String(Chr(0), 260)
         SHGetPathFromIDList(iResult, sPath)
         'this parse the path off the
         'full project path or file

@@ -716,7 +716,7 @@ Error_Handler:
         lStructSize = Marshal.SizeOf(GetType(INPUT))
 
         '----- Execute the above key press -----
-        iResult = SendInput(2, oInput, lStructSize)
+        iResult = SendInput(1, oInput, lStructSize)
         If iResult = 0 Then
         End If
 

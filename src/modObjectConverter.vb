@@ -596,7 +596,7 @@ PROC_ERR:
 					strParams = Replace(strParams, "[" & strParamArr(intCounter) & "]", strTmp, 1 + 1 - 1)
 					strSQL = Replace(strSQL, "[" & strParamArr(intCounter) & "]", strTmp, 1 + 1 - 1)
 				Else
-					Exit For
+					Continue For
 				End If
 			Next intCounter
 

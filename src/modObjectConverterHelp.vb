@@ -25,7 +25,7 @@ Module modObjectConverterHelp
     Public Const HELP_CONTENTS = &H3
     Public Const HELP_FINDER = &HB
     ''' <summary>
-    ''' F1Help appends this name unquoted to a command line, so it has to stay free of spaces.
+    ''' The compiled HTML help file that F1Help shows, as the HelpProvider hlpVboc does for F1.
     ''' </summary>
     Public Const HELP_FILENAME = "ochelp.chm"
     ''' <summary>
@@ -46,8 +46,8 @@ Module modObjectConverterHelp
     Public ArrLbls(TOTAL_PAGES - 1) As String
 
     ''' <summary>
-    ''' Starts the Windows Help viewer on HELP_FILENAME as a separate process and returns
-    ''' without waiting for it.
+    ''' Shows the contents of HELP_FILENAME in the HTML Help viewer and returns without waiting
+    ''' for it.
     ''' </summary>
     Public Sub F1Help()
 
@@ -55,18 +55,14 @@ Module modObjectConverterHelp
         Dim lngHelp As Long
         Dim lngContext As Long
 
-        ' The trailing space separates the program name from the file name when the two are
-        ' joined.
-        Const WIN_HELP_STR As String = "Winhlp32.exe "
-
         lngReturn = 0
         lngHelp = HELP_FINDER
 
         lngContext = 0
 
-        ' Window style 1 opens a normal window with focus. Shell raises an error if the
-        ' program cannot be started.
-        Call Shell(WIN_HELP_STR & HELP_FILENAME, 1)
+        ' A .chm file is compiled HTML help, which only the HTML Help viewer opens; this is the
+        ' call the HelpProvider makes with its HelpNamespace.
+        System.Windows.Forms.Help.ShowHelp(Nothing, HELP_FILENAME, System.Windows.Forms.HelpNavigator.TableOfContents)
     End Sub
 
     ''' <summary>

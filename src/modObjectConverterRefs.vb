@@ -31,11 +31,6 @@ Friend Module modObjectConverterRefs
     ''' </summary>
     Public pstrDAOPath As String
     Public pstrOFFCPath As String
-    ''' <summary>
-    ''' Shared by every recursive FindFile call and reassigned by each one. Each call reads it
-    ''' only before recursing into subfolders, so it must not be read after the subfolder loop.
-    ''' </summary>
-    Private mfld As Scripting.Folder
 
 
 
@@ -122,6 +117,7 @@ Friend Module modObjectConverterRefs
         strPath = ""
 
         ofstr = New OFSTRUCT
+        ofstr.Initialize()
         rtn = CShort(OpenFile(strSearchFile, ofstr, OF_EXIST))
 
         If rtn <> -1 Then
@@ -425,6 +421,9 @@ LocalErr:
     Public Function FindFile(ByVal strFolder As String, ByRef strFile As String, ByRef intNumDirs As Short, ByRef intNumFiles As Short, ByRef strDir As String) As Integer
         Dim lngTotalSize As Integer
         Dim strDBFileName As String
+        ' Each call holds its own folder, so a folder that cannot be opened leaves it Nothing
+        ' instead of an earlier call's folder.
+        Dim mfld As Scripting.Folder
 
 
         On Error GoTo LocalErr

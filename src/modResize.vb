@@ -11,10 +11,10 @@ Module modResize
 	Private Const WU_LOGPIXELSY As Long = 90
 	
 	Public Declare Function GetDesktopWindow Lib "User32" () As Integer
-	Public Declare Function GetDC Lib "user32" (ByVal hwnd As Long) As Long
-	Public Declare Function ReleaseDC Lib "user32" (ByVal hwnd As Long, ByVal hdc As Long) As Long
+	Public Declare Function GetDC Lib "user32" (ByVal hwnd As Integer) As Integer
+	Public Declare Function ReleaseDC Lib "user32" (ByVal hwnd As Integer, ByVal hdc As Integer) As Integer
 	
-	Public Declare Function GetDeviceCaps Lib "gdi32" (ByVal hdc As Long, ByVal nIndex As Long) As Long
+	Public Declare Function GetDeviceCaps Lib "gdi32" (ByVal hdc As Integer, ByVal nIndex As Integer) As Integer
 	Public Declare Function GetWindowRect Lib "User32" (ByVal hWnd As Integer, ByRef rectangle As RECT) As Integer
 	''' <summary>
 	''' Field order follows the Win32 RECT: left, top, right, bottom.
@@ -46,13 +46,13 @@ Module modResize
 	End Structure
 	
 	''' <summary>
-	''' Form bounds in twips, held as Short.
+	''' Form bounds in twips.
 	''' </summary>
 	Public Structure ut_Form
-		Dim Top As Short
-		Dim Left_Renamed As Short
-		Dim Height As Short
-		Dim Width As Short
+		Dim Top As Integer
+		Dim Left_Renamed As Integer
+		Dim Height As Integer
+		Dim Width As Integer
 	End Structure
 	
 	Public pfrmSize As FRMSIZE
@@ -169,7 +169,6 @@ Module modResize
 	End Sub
 	
 	Public Sub ResetScreenResolution(ByRef frm As System.Windows.Forms.Form)
-		Dim tmpFormSize As FRMSIZE
 		Dim tmpScreenX As Short
 		Dim tmpScreenY As Short
 		
@@ -194,8 +193,9 @@ Module modResize
 		ScaleFactorHeight_Renamed = pintYpixels / tmpScreenY
 		ResizeForResolution(ScaleFactorWidth_Renamed, ScaleFactorHeight_Renamed, frm)
 		
-		tmpFormSize.Height = VB6.PixelsToTwipsY(frm.Height)
-		tmpFormSize.Width = VB6.PixelsToTwipsX(frm.Width)
+		' This is the twips baseline that ResizeForm divides by.
+		pfrmSize.Height = VB6.PixelsToTwipsY(frm.Height)
+		pfrmSize.Width = VB6.PixelsToTwipsX(frm.Width)
 	End Sub
 	
 	Public Sub ResizeTabControl(ByRef frm As System.Windows.Forms.Form, ByRef tabCtl As System.Windows.Forms.Control)
@@ -322,11 +322,11 @@ Module modResize
 					CObj(frm.Controls(i)).Left = VB6.TwipsToPixelsX((au_Controls(i).Left_Renamed * Width_Renamed))
 				ElseIf TypeOf frm.Controls.Item(i) Is System.Windows.Forms.ListView Then
 					'without top, otherwise you will lose the header!!!!
-					CObj(frm.Controls(i)).Top = VB6.TwipsToPixelsY(au_Controls(i).Top)
-					CObj(frm.Controls(i)).Left = VB6.TwipsToPixelsX((au_Controls(i).Left_Renamed * 0.1))
+					CObj(frm.Controls(i)).Top = VB6.TwipsToPixelsY((au_Controls(i).Top * Height_Renamed))
+					CObj(frm.Controls(i)).Left = VB6.TwipsToPixelsX((au_Controls(i).Left_Renamed * Width_Renamed))
 				ElseIf TypeOf frm.Controls.Item(i) Is System.Windows.Forms.Button Or TypeOf frm.Controls.Item(i) Is System.Windows.Forms.Label Then
-					CObj(frm.Controls(i)).Top = VB6.TwipsToPixelsY(au_Controls(i).Top)
-					CObj(frm.Controls(i)).Left = VB6.TwipsToPixelsX((au_Controls(i).Left_Renamed * 0.1))
+					CObj(frm.Controls(i)).Top = VB6.TwipsToPixelsY((au_Controls(i).Top * Height_Renamed))
+					CObj(frm.Controls(i)).Left = VB6.TwipsToPixelsX((au_Controls(i).Left_Renamed * Width_Renamed))
 				Else
 					CObj(frm.Controls(i)).Width = VB6.TwipsToPixelsX((au_Controls(i).Width * Width_Renamed))
 					CObj(frm.Controls(i)).Height = VB6.TwipsToPixelsY((au_Controls(i).Height * Height_Renamed))
@@ -410,10 +410,10 @@ L0:
 		formWidth = VB6.PixelsToTwipsX(frm.Width)
 		
 		'set original sizes
-		au_Form.Top = CShort(formTop)
-		au_Form.Left_Renamed = CShort(formLeft)
-		au_Form.Height = CShort(formHeight)
-		au_Form.Width = CShort(formWidth)
+		au_Form.Top = formTop
+		au_Form.Left_Renamed = formLeft
+		au_Form.Height = formHeight
+		au_Form.Width = formWidth
 		
 		Exit Sub
 L0:

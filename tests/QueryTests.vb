@@ -38,6 +38,18 @@ Public Class QueryTests
                End Sub)
     End Sub
 
+    <Fact> Public Sub AccdbQueriesGiveOneModuleNamedAfterTheDatabase()
+        Ui.Run(Sub()
+                   Dim db As String = Path.Combine(Path.GetDirectoryName(NewDatabase()), "Northwind 2007.accdb")
+                   Dim forms As String = String.Concat(Enumerable.Range(2, 41).Select(Function(i) "<Form Name=""F" & i & """ DateCreated=""2006-10-11""/>"))
+                   File.WriteAllText(db, "<Database Version=""12.0"" AccessVersion=""12.0"" StartUpForm=""Main Switchboard""><Query Name=""A"" SQL=""SELECT 1;""/><Query Name=""B"" SQL=""SELECT 2;""/><Form Name=""Main Switchboard"" DateCreated=""2006-10-11""/>" & forms & "</Database>")
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.chkMultiSel.Checked = True
+                   frm.cmdAllQrys.PerformClick()
+                   Assert.StartsWith("Module Northwind_2007Queries" & vbCrLf, File.ReadAllText(Path.Combine(Path.GetDirectoryName(db), "Northwind_2007Queries.vb")))
+               End Sub)
+    End Sub
+
     <Fact> Public Sub NothingSelectedIsRefused()
         Ui.Run(Sub()
                    Dim frm As frmObjectConverter = OpenDatabase(NewDatabase())
