@@ -215,11 +215,9 @@ SetupDesignerName_Err:
                             Case "CheckBoxClass"
                             Case "ComboBoxClass"
                                 If Len(.ControlSource) Then
-                                    ' The binding target is the converted control name, but the
-                                    ' data member is the Access control's own Name, not its
-                                    ' ControlSource. The column therefore has to share the
-                                    ' control's name.
-                                    PrintLine(1, "        " & mstrObjName & ".DataBindings.Add(" & Chr(34) & "SelectedValue" & Chr(34) & ", BindingSource1, " & Chr(34) & .Name & Chr(34) & ", True)")
+                                    ' The binding target is the converted control name and the
+                                    ' data member is the column in its ControlSource.
+                                    PrintLine(1, "        " & mstrObjName & ".DataBindings.Add(" & Chr(34) & "SelectedValue" & Chr(34) & ", BindingSource1, " & Chr(34) & .ControlSource & Chr(34) & ", True)")
                                 End If
 								
                             Case "TextBoxClass"
@@ -227,7 +225,7 @@ SetupDesignerName_Err:
                                 ' while any length And False is 0. Sources that start with "=" are
                                 ' expressions, so they are not bound.
                                 If Len(.ControlSource) And Mid(.ControlSource, 1, 1) <> "=" Then
-                                    PrintLine(1, "        " & mstrObjName & ".DataBindings.Add(" & Chr(34) & "Text" & Chr(34) & ", BindingSource1, " & Chr(34) & .Name & Chr(34) & ", True)")
+                                    PrintLine(1, "        " & mstrObjName & ".DataBindings.Add(" & Chr(34) & "Text" & Chr(34) & ", BindingSource1, " & Chr(34) & .ControlSource & Chr(34) & ", True)")
                                 End If
                         End Select
                     End With
@@ -402,7 +400,6 @@ GetAccFormProps_Err:
             PrintLine(3, "    Me.Name = " & Chr(34) & mstrConvName & Chr(34))
             PrintLine(3, "    Me.RightToLeft = System.Windows.Forms.RightToLeft.No")
             PrintLine(3, "    Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen")
-            PrintLine(3, "    Me.Text = " & Chr(34) & .Caption & Chr(34))
         End With
         Exit Sub
 

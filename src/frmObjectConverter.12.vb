@@ -22,7 +22,7 @@ Partial Class frmObjectConverter
             PrintLine(3, "  '")
             PrintLine(3, "  Me.TableAdapterManager.BackupDataSetBeforeUpdate = False")
             PrintLine(3, "  Me.TableAdapterManager." & mstrConvName & "TableAdapter = Me." & mstrConvName & "TableAdapter")
-            PrintLine(3, "  Me.TableAdapterManager.UpdateOrder = " & mstrConvName & ".NorthwindDataSetTableAdapters.TableAdapterManager.UpdateOrderOption.InsertUpdateDelete")
+            PrintLine(3, "  Me.TableAdapterManager.UpdateOrder = " & Strings.Left(mstrDbName, InStr(mstrDbName, ".") - 1) & "DataSetTableAdapters.TableAdapterManager.UpdateOrderOption.InsertUpdateDelete")
             PrintLine(3, "  '")
             PrintLine(3, "  '" & mstrConvName & "BindingNavigator")
             PrintLine(3, "  '")
@@ -33,16 +33,17 @@ Partial Class frmObjectConverter
         PrintLine(3, "  'BindingNavigator1")
         PrintLine(3, "  '")
         PrintLine(3, "  Me.BindingNavigator1.AddNewItem = Me.BindingNavigatorAddNewItem")
-        ' Only the next line is conditional, because this is the single-line If form with a line
-        ' continuation. The DataBindings line after it is always written.
+        ' A form that is not a DataRepeater form is bound through the BindingSource1 that its
+        ' class declares.
         If mblnDataRepeater Then _
             PrintLine(3, "  Me.BindingNavigator1.BindingSource = Me." & mstrConvName & "BindingSource")
-        PrintLine(3, "  Me.BindingNavigator1.DataBindings.Add(New System.Windows.Forms.Binding(""BindingSource"", Me.ProductsBindingSource, ""ProductName"", True))")
+        If Not mblnDataRepeater Then PrintLine(3, "  Me.BindingNavigator1.BindingSource = Me.BindingSource1")
         PrintLine(3, "  Me.BindingNavigator1.CountItem = Me.BindingNavigatorCountItem")
         PrintLine(3, "  Me.BindingNavigator1.DeleteItem = Me.BindingNavigatorDeleteItem")
         ' Every item listed here is referenced by name in the generated code, so each one needs a
-        ' matching field declaration in the generated class.
-        PrintLine(3, "  Me.BindingNavigator1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BindingNavigatorMoveFirstItem, Me.BindingNavigatorMovePreviousItem, Me.BindingNavigatorSeparator, Me.BindingNavigatorPositionItem, Me.BindingNavigatorCountItem, Me.BindingNavigatorSeparator1, Me.BindingNavigatorMoveNextItem, Me.BindingNavigatorMoveLastItem, Me.BindingNavigatorSeparator2, Me.BindingNavigatorAddNewItem, Me.BindingNavigatorDeleteItem, Me.BindingNavigatorSaveItem})")
+        ' matching field declaration in the generated class. The save item exists only for
+        ' DataRepeater forms, under its prefixed name.
+        PrintLine(3, "  Me.BindingNavigator1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.BindingNavigatorMoveFirstItem, Me.BindingNavigatorMovePreviousItem, Me.BindingNavigatorSeparator, Me.BindingNavigatorPositionItem, Me.BindingNavigatorCountItem, Me.BindingNavigatorSeparator1, Me.BindingNavigatorMoveNextItem, Me.BindingNavigatorMoveLastItem, Me.BindingNavigatorSeparator2, Me.BindingNavigatorAddNewItem, Me.BindingNavigatorDeleteItem" & IIf(mblnDataRepeater, ", Me." & mstrConvName & "BindingNavigatorSaveItem", "") & "})")
         ' The location and size are fixed and do not depend on the source form's layout.
         PrintLine(3, "  Me.BindingNavigator1.Location = New System.Drawing.Point(0, 77)")
         PrintLine(3, "  Me.BindingNavigator1.MoveFirstItem = Me.BindingNavigatorMoveFirstItem")

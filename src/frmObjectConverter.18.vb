@@ -67,6 +67,9 @@ Partial Friend Class frmObjectConverter
 			With mctlCurr
 				Select Case .ControlType
 					Case Access.AcControlType.acBoundObjectFrame, Access.AcControlType.acCheckBox, Access.AcControlType.acComboBox, Access.AcControlType.acCustomControl, Access.AcControlType.acListBox, Access.AcControlType.acOptionButton, Access.AcControlType.acOptionGroup, Access.AcControlType.acTextBox, Access.AcControlType.acToggleButton
+						' Cleared first, so a control whose ControlSource read raises 2455 is
+						' skipped as in the count above, not written with the previous field.
+						strFieldName = ""
 						strFieldName = .ControlSource
 						If Len(strFieldName) Then
 							' A calculated source such as "=[A]+[B]" gets an empty DataField.

@@ -69,8 +69,13 @@ Partial Friend Class frmObjectConverter
 			With control
 				Select Case .ControlType
 					Case Microsoft.Office.Interop.Access.AcControlType.acBoundObjectFrame, Microsoft.Office.Interop.Access.AcControlType.acCheckBox, Microsoft.Office.Interop.Access.AcControlType.acComboBox, Microsoft.Office.Interop.Access.AcControlType.acCustomControl, Microsoft.Office.Interop.Access.AcControlType.acListBox, Microsoft.Office.Interop.Access.AcControlType.acOptionButton, Microsoft.Office.Interop.Access.AcControlType.acOptionGroup, Microsoft.Office.Interop.Access.AcControlType.acTextBox, Microsoft.Office.Interop.Access.AcControlType.acToggleButton
-						If Len(.ControlSource) Then
-							strCurr = .ControlSource
+						' Read before the If and cleared first, so a control whose ControlSource
+						' read raises 2455 is skipped as in the count above. A calculated source
+						' such as "=[A]+[B]" gets an empty DataField, as in GetDataRepeaterProps.
+						strCurr = ""
+						strCurr = .ControlSource
+						If Len(strCurr) Then
+							strCurr = IIf(Microsoft.VisualBasic.Left(strCurr, 1) = "=", "", strCurr)
 							' Indexes start at 0 and run consecutively. LTrim removes the space
 							' that Str adds.
 							PrintLine(3, "      BeginProperty RepeaterBinding(" & LTrim(Str(intCounter)) & ") {7D21A594-FC9B-11D0-A320-00AA00688B10}")
@@ -78,8 +83,8 @@ Partial Friend Class frmObjectConverter
 							PrintLine(3, "         _Version        =   65536")
 							' A check box bound to "Active" becomes "chkActive", and a text box
 							' bound to "Name" becomes "txtName".
-							PrintLine(3, "         PropertyName = """ & IIf((.ControlType = Microsoft.Office.Interop.Access.AcControlType.acCheckBox) And (Microsoft.VisualBasic.Left(.ControlSource, 3) <> "chk"), "chk" & .ControlSource, "txt" & .ControlSource) & """")
-							PrintLine(3, "         DataField = """ & .ControlSource & """")
+							PrintLine(3, "         PropertyName = """ & IIf((.ControlType = Microsoft.Office.Interop.Access.AcControlType.acCheckBox) And (Microsoft.VisualBasic.Left(strCurr, 3) <> "chk"), "chk" & strCurr, "txt" & strCurr) & """")
+							PrintLine(3, "         DataField = """ & strCurr & """")
 							
 							PrintLine(3, "         BeginProperty DataFormat {6D835690-900B-11D0-9484-00A0C91110ED}")
 							PrintLine(3, "            Type            =   0")

@@ -276,7 +276,6 @@ Partial Friend Class frmObjectConverter
                             Else
                                 If Len(Trim(mfrmCurr.RecordSource)) Then
                                     mblnDataCtl = True
-                                    mlngNumDataCtls = CShort(mlngNumDataCtls + 1)
                                 End If
                             End If
 

@@ -1829,7 +1829,7 @@ PROC_ERR:
                                         If sngOrigTopVal >= sngPrevTop And sngOrigTopVal < sngTop Then
                                             If intSctn = 0 Then
                                                 sngOrigTopVal = IIf(sngOrigTopVal - sngPrevTop < 0, sngOrigTopVal, sngOrigTopVal - sngPrevTop)
-                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, CStr("Page" & LTrim(Str(intPrevTop))), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
+                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, CStr("Page" & LTrim(Str(intPrevTop + 1))), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             Else
                                                 tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, intSctn, strNewName, , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             End If

@@ -44,6 +44,24 @@ Public Class FormTests
                End Sub)
     End Sub
 
+    <Fact> Public Sub BoundControlsBindTheirSourceAndTheCaptionIsWrittenOnce()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   File.WriteAllText(db, File.ReadAllText(db).Replace("Name=""Freight""", "Name=""txtFreight""").Replace("Name=""ShipCountry""", "Name=""cboShipCountry""").Replace("Caption=""Orders"" DefaultView", "Caption=""Orders &quot;1996&quot;"" DefaultView"))
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 1
+                   SelectItems(frm.lstForms, "Orders")
+                   frm.cmdConvertFrm.PerformClick()
+                   Dim dir As String = Path.GetDirectoryName(db)
+                   ' A text box and a combo box are bound to the column in their ControlSource.
+                   Dim code As String = File.ReadAllText(Path.Combine(dir, "Orders.vb"))
+                   Assert.Contains("txtFreight.DataBindings.Add(""Text"", BindingSource1, ""Freight"", True)", code)
+                   Assert.Contains("cboShipCountry.DataBindings.Add(""SelectedValue"", BindingSource1, ""ShipCountry"", True)", code)
+                   ' The caption's quotes become single quotes in the one Text line.
+                   Assert.Equal({"    Me.Text = ""Orders '1996'"""}, File.ReadAllLines(Path.Combine(dir, "Orders.Designer.vb")).Where(Function(line) line.StartsWith("    Me.Text =")))
+               End Sub)
+    End Sub
+
     <Fact> Public Sub ContinuousFormAsDataRepeaterKeepsItsModule()
         Ui.Run(Sub()
                    Dim db As String = NewDatabase()
