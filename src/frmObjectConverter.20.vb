@@ -37,18 +37,18 @@ Partial Friend Class frmObjectConverter
         PrintLine(1, mstrNumSpcs & "      Caption           = """ & strAdoName & """")
 
         If mblnInTabCtl Then
-            intCmdType = IIf(Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6) = UCase("SELECT") _
-            Or Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6) = UCase("TRANSF"), 1, _
+            intCmdType = IIf(UCase(Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6)) = "SELECT" _
+            Or UCase(Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6)) = "TRANSF", 1, _
             IIf((IsDBNull(frmCurr.RecordSource) Or Len(frmCurr.RecordSource) = 0), adCmdUnknown, adCmdTable))
         Else
             With frmCurr
                 If mblnDataRepeater = True Then
-                    intCmdType = IIf(Microsoft.VisualBasic.Left(.RecordSource, 6) = UCase("SELECT") _
-                    Or Microsoft.VisualBasic.Left(.RecordSource, 6) = UCase("TRANSF"), 1, _
+                    intCmdType = IIf(UCase(Microsoft.VisualBasic.Left(.RecordSource, 6)) = "SELECT" _
+                    Or UCase(Microsoft.VisualBasic.Left(.RecordSource, 6)) = "TRANSF", 1, _
                     IIf((IsDBNull(.RecordSource) Or Len(.RecordSource) = 0), adCmdUnknown, adCmdText))
                 Else
-                    intCmdType = IIf(Microsoft.VisualBasic.Left(.RecordSource, 6) = UCase("SELECT") _
-                    Or Microsoft.VisualBasic.Left(.RecordSource, 6) = UCase("TRANSF"), 1, _
+                    intCmdType = IIf(UCase(Microsoft.VisualBasic.Left(.RecordSource, 6)) = "SELECT" _
+                    Or UCase(Microsoft.VisualBasic.Left(.RecordSource, 6)) = "TRANSF", 1, _
                     IIf((IsDBNull(.RecordSource) Or Len(.RecordSource) = 0), adCmdUnknown, adCmdTable))
                 End If
             End With
@@ -57,8 +57,8 @@ Partial Friend Class frmObjectConverter
         ' This overrides the type chosen above. A name that TableOrQuery returns 0 for is treated
         ' as a command and passed through ExtractSQL.
         If Len(Trim(frmCurr.RecordSource)) <> 0 And _
-        (Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6) <> UCase("SELECT") And _
-        Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6) <> UCase("TRANSF")) Then
+        (UCase(Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6)) <> "SELECT" And _
+        UCase(Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6)) <> "TRANSF") Then
             strRecSrc = frmCurr.RecordSource 'table
             intBound = TableOrQuery(strRecSrc)
             If intBound = 0 Then    'not table or query 'assume command
@@ -68,8 +68,8 @@ Partial Friend Class frmObjectConverter
             Else    'table or query
                 strRecSrc = frmCurr.RecordSource    'no select eg. table name
             End If
-        ElseIf Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6) = UCase("SELECT") Or _
-        Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6) = UCase("TRANSF") Then
+        ElseIf UCase(Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6)) = "SELECT" Or _
+        UCase(Microsoft.VisualBasic.Left(frmCurr.RecordSource, 6)) = "TRANSF" Then
             intCmdType = adCmdText    'command
             strRecSrc = frmCurr.RecordSource    'command
         End If
@@ -93,8 +93,8 @@ Partial Friend Class frmObjectConverter
         PrintLine(1, mstrNumSpcs & "      Left              = " & intLeft)
 
         'SQL statements
-        If Microsoft.VisualBasic.Left(strRecSrc, 6) = UCase("SELECT") Or _
-        Microsoft.VisualBasic.Left(strRecSrc, 6) = UCase("TRANSF") Then
+        If UCase(Microsoft.VisualBasic.Left(strRecSrc, 6)) = "SELECT" Or _
+        UCase(Microsoft.VisualBasic.Left(strRecSrc, 6)) = "TRANSF" Then
             ' The source is written on one line inside double quotes, so line breaks and embedded
             ' quotes must be handled first.
             strRecSrc = StripCRLF(strRecSrc)
@@ -105,9 +105,10 @@ Partial Friend Class frmObjectConverter
         End If
 
         ' This runs after the wrap so the sort also applies to the generated SELECT. It is skipped
-        ' when ORDER BY is already present.
+        ' when ORDER BY is already present, and for a source that is not a command, such as a
+        ' table name sent as a table.
         If Len(frmCurr.OrderBy) Then
-            If InStr(strRecSrc, "ORDER BY") = 0 Then
+            If InStr(strRecSrc, "ORDER BY") = 0 And intCmdType = adCmdText Then
                 strRecSrc = strRecSrc & " ORDER BY " & frmCurr.OrderBy
             End If
         End If

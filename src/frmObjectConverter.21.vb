@@ -261,7 +261,7 @@ Partial Friend Class frmObjectConverter
 		PrintAccFormProps()
 
 		' This condition must match the one that wrote SuspendLayout for DataRepeater1.
-		If (mblnDataRepeater Or optContinuous(1).Checked = True) Then
+		If (mblnDataCtl Or mblnDataRepeater Or mfrmCurr.DefaultView = 1) And (mblnDataRepeater Or optContinuous(1).Checked = True) Then
 			PrintLine(3, "    DataRepeater1.ItemTemplate.ResumeLayout(False)")
 			PrintLine(3, "    DataRepeater1.ItemTemplate.PerformLayout()")
 			PrintLine(3, "    DataRepeater1.ResumeLayout(False)")

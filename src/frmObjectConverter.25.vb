@@ -103,7 +103,7 @@ Partial Friend Class frmObjectConverter
 			' must be produced. Otherwise both files are closed and the scratch file is removed.
 			' File 1 is the converted class file.
 			If mblnImage Or mblnComboList Or mblnListBoxList Then
-				FileOpen(2, SubStr1, OpenMode.Output)
+				FileOpen(2, SubStr1, OpenMode.Input)
 			Else
 				FileClose(2)
 				FileClose(1)
@@ -374,7 +374,6 @@ Partial Friend Class frmObjectConverter
 						Else
 							PrintLine(1, mvntFileData)
 						End If
-						PrintLine(1, "End '" & mvntFileData)
 					Case Else
 						PrintLine(1, "'OC: " & mvntFileData)
 				End Select
@@ -552,10 +551,8 @@ Err_GetAccFormCode:
 				Resume Next
 			Case 55 ' File Already Open
 				FileClose(2)
-				FileClose(1)
-				Kill(SubStr1)
-				' Error 55 closes both files and deletes the scratch file, then Resume retries the
-				' statement that failed.
+				' Error 55 comes only from opening the scratch file, so only file 2 is closed
+				' before Resume retries the statement that failed; the class file stays open.
 				Resume 
 			Case 62 'End of File Read
 				FileClose(2)

@@ -78,13 +78,11 @@ Partial Friend Class frmObjectConverter
 			mctlTemp = mctlCurr
 			mstrTempName = mfrmSub.Form.Controls.Item((intCurrent)).Name
 			mstrTempName = ChkObjName(mstrTempName)
-			If mctlTemp.GetType().Name = "TextBoxClass" Or mctlTemp.GetType().Name = "CheckBoxClass" Then
-                ' The first TextBox or CheckBox goes into the column list without the "=" test.
-                ' Later entries must be TextBoxes whose ControlSource does not start with "=".
+			If mctlTemp.GetType().Name = "CheckBoxClass" Or ((mctlTemp.GetType().Name = "TextBoxClass" Or mctlTemp.GetType().Name = "ComboBoxClass") And Mid(CStr(mctlTemp.ControlSource), 1, 1) <> "=") Then
+                ' Every CheckBox, and every TextBox or ComboBox whose ControlSource does not start
+                ' with "=", goes into the column list, as each of them gets a binding below.
                 If Len(mstrControlList) Then
-                    If mctlTemp.GetType().Name = "TextBoxClass" And Mid(CStr(mfrmCurr.Controls.Item(mstrTempName).ControlSource), 1, 1) <> "=" Then
-                        mstrControlList = mstrControlList & ", " & mstrTempName
-                    End If
+                    mstrControlList = mstrControlList & ", " & mstrTempName
                 Else
                     mstrControlList = mstrTempName
                 End If
@@ -93,7 +91,7 @@ Partial Friend Class frmObjectConverter
 		Next intCurrent
 
         'THIS LINE WILL HAVE TO BE MODIFIED TO PROVIDE A VALID DATA SOURCE AND COMPLETE TABLE NAME
-        PrintLine(3, "    Adapter1.SelectCommand = New OleDbCommand(""SELECT " & mstrControlList & " FROM " & mstrCtrlSource & """, oleConn)")
+        PrintLine(3, "    Adapter1.SelectCommand = New OleDbCommand(""SELECT " & mstrControlList & " FROM " & IIf(InStr(mstrCtrlSource, " ") <> 0, "[" & mstrCtrlSource & "]", mstrCtrlSource) & """, oleConn)")
         PrintLine(3, "    Adapter1.Fill(datTable)")
         PrintLine(3, "    BindingSource1.DataSource = datTable")
         PrintLine(3, "")
@@ -142,13 +140,13 @@ Partial Friend Class frmObjectConverter
 			mstrTempName = mfrmSub.Form.Controls.Item((intCurrent)).Name
 			mstrTempName = ChkObjName(mstrTempName)
 			If mctlTemp.GetType().Name = "TextBoxClass" Then
-                If Mid(CStr(mfrmCurr.Controls.Item(mstrTempName).ControlSource), 1, 1) <> "=" Then
+                If Mid(CStr(mctlTemp.ControlSource), 1, 1) <> "=" Then
                     ' The bound column is the control's raw Access name; the variable name is the
                     ' ChkObjName result.
                     PrintLine(3, "    " & mstrTempName & ".DataBindings.Add(New Binding(""Text"", BindingSource1.DataSource, """ & mctlTemp.Name & """, True))")
                 End If
             ElseIf mctlTemp.GetType().Name = "ComboBoxClass" Then
-                If Mid(CStr(mfrmCurr.Controls.Item(mstrTempName).ControlSource), 1, 1) <> "=" Then
+                If Mid(CStr(mctlTemp.ControlSource), 1, 1) <> "=" Then
                     PrintLine(3, "    " & mstrTempName & ".DataBindings.Add(""SelectedValue"", BindingSource1, """ & mctlTemp.Name & """, True)")
                 End If
             ElseIf mctlTemp.GetType().Name = "CheckBoxClass" Then

@@ -54,27 +54,29 @@ Partial Friend Class frmObjectConverter
 
                 Select Case .GetType.Name
                     Case "TextBoxClass", _
+                         "ComboBoxClass", _
                          "CheckBoxClass"
 
                         ' A nonzero length counts as True; the first matching control starts the
-                        ' column list and later ones are added after a comma.
-                        If Len(strDataSource) Then
-                            ' A ControlSource starting with "=" is a calculated expression rather
-                            ' than a field, so it is kept out of the SELECT list.
-                            If .GetType.Name = "TextBoxClass" And Mid(mfrmCurr.Controls(strObjName).ControlSource, 1, 1) <> "=" Then
+                        ' column list and later ones are added after a comma. A ControlSource
+                        ' starting with "=" is a calculated expression rather than a field, so a
+                        ' TextBox or ComboBox with one is kept out of the SELECT list, as it gets no
+                        ' binding below.
+                        If .GetType.Name = "CheckBoxClass" Or Mid(.ControlSource, 1, 1) <> "=" Then
+                            If Len(strDataSource) Then
                                 strDataSource = strDataSource & ", " & strObjName
+                            Else
+                                'first time thru
+                                strDataSource = strObjName
                             End If
-                        Else
-                            'first time thru
-                            strDataSource = strObjName
                         End If
 
                 End Select
             End With
         Next i
-        ' The column list and the record source are placed in the generated SELECT text as they
-        ' stand.
-        PrintLine(3, "    Adapter1.SelectCommand = New OleDbCommand(""SELECT " & strDataSource & " FROM " & strRecordSource & """, oleConn)")
+        ' The column list is placed in the generated SELECT text as it stands; a record source
+        ' with a space, such as the table Order Details, is bracketed.
+        PrintLine(3, "    Adapter1.SelectCommand = New OleDbCommand(""SELECT " & strDataSource & " FROM " & IIf(InStr(strRecordSource, " ") <> 0, "[" & strRecordSource & "]", strRecordSource) & """, oleConn)")
         PrintLine(3, "    Adapter1.Fill(datTable)")
         PrintLine(3, "    BindingSource1.DataSource = datTable")
         PrintLine(3, "    DataRepeater1.DataSource = BindingSource1.DataSource")
@@ -156,12 +158,12 @@ Partial Friend Class frmObjectConverter
                     ' For ComboBox-Bind the Selected value
                     ' For Checkbox - Bind the check value 
                     Case "TextBoxClass"
-                        If Mid(mfrmCurr.Controls(strObjName).ControlSource, 1, 1) <> "=" Then
+                        If Mid(.ControlSource, 1, 1) <> "=" Then
                             PrintLine(3, "    " & strObjName & ".DataBindings.Add(New Binding(""Text"", BindingSource1.DataSource, """ & mctlCurr.Name & """, True))")
                         End If
                         'option/toggle group, etc.  are not translated
                     Case "ComboBoxClass"
-                        If Mid(mfrmCurr.Controls(strObjName).ControlSource, 1, 1) <> "=" Then
+                        If Mid(.ControlSource, 1, 1) <> "=" Then
                             PrintLine(3, "    " & strObjName & ".DataBindings.Add(""SelectedValue"", BindingSource1, """ & mctlCurr.Name & """, True)")
                         End If
                     Case "CheckBoxClass"

@@ -39,7 +39,7 @@ Partial Friend Class frmObjectConverter
         strRecordSource = Trim(strRecordSource)
         ' Strip out the table or query name.  In many cases, the recordsource will be "select ..." so we want to extarct ONLY
         ' the table or query name - IF the recordsource is only the TableName, we want to leave it alone.
-        If Strings.Left(strRecordSource, 6) = UCase("SELECT") Or Strings.Left(strRecordSource, 6) = UCase("TRANSF") Then
+        If UCase(Strings.Left(strRecordSource, 6)) = "SELECT" Or UCase(Strings.Left(strRecordSource, 6)) = "TRANSF" Then
             ' The SQL is written into a single-line string literal in the generated code, so line
             ' breaks must be removed first.
             strRecordSource = StripCRLF(strRecordSource)
@@ -183,7 +183,7 @@ Partial Friend Class frmObjectConverter
         ' Strip out the table or query name.  In many cases, the recordsource will be "select ..." so we want to extract ONLY
         ' the table or query name - IF the recordsource is only the TableName, we want to leave it alone.
 
-        If Strings.Left(strRecordSource, 6) = UCase("SELECT") Or Strings.Left(strRecordSource, 6) = UCase("TRANSF") Then
+        If UCase(Strings.Left(strRecordSource, 6)) = "SELECT" Or UCase(Strings.Left(strRecordSource, 6)) = "TRANSF" Then
             strRecordSource = StripCRLF(strRecordSource)
             strRecordSource = IIf(InStr(strRecordSource, Chr(34)) > 0, ReplaceDoubleQuotes(strRecordSource), strRecordSource)
             strRowSource = ExtractTableName(strRecordSource)

@@ -84,6 +84,47 @@ Public Class FormTests
                End Sub)
     End Sub
 
+    <Fact> Public Sub DataRepeaterSelectsAndBindsTheBoundColumns()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   ' Order Lines gets a calculated text box first, a combo box and a later check box.
+                   File.WriteAllText(db, File.ReadAllText(db).Replace("<Control ControlType=""109"" Name=""ProductID""", "<Control ControlType=""109"" Name=""Line Total"" Left=""4200"" Top=""0"" Width=""1000"" Height=""300"" ControlSource=""=[Quantity]*2""/><Control ControlType=""111"" Name=""ProductID""").Replace("ControlSource=""Quantity""/>", "ControlSource=""Quantity""/><Control ControlType=""106"" Name=""Discontinued"" Left=""5300"" Top=""0"" Width=""300"" Height=""240"" ControlSource=""Discontinued""/>"))
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 1
+                   frm.optContinuous(1).Checked = True
+                   SelectItems(frm.lstForms, "Orders", "Order Lines", "Suppliers")
+                   frm.cmdConvertFrm.PerformClick()
+                   frm.optContinuous(0).Checked = True
+                   Dim dir As String = Path.GetDirectoryName(db)
+                   ' As a subform and as a form of its own.
+                   For Each designer As String In {File.ReadAllText(Path.Combine(dir, "Orders.Designer.vb")), File.ReadAllText(Path.Combine(dir, "Order_Lines.Designer.vb"))}
+                       Assert.Contains("New OleDbCommand(""SELECT ProductID, Quantity, Discontinued FROM [Order Details]"", oleConn)", designer)
+                       Assert.DoesNotContain("Line_Total.DataBindings", designer)
+                   Next
+                   ' A single form without data declares no repeater, so it resumes none.
+                   Assert.DoesNotContain("DataRepeater1", File.ReadAllText(Path.Combine(dir, "Suppliers.Designer.vb")))
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub DataGridKeepsALowerCaseSelect()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   File.WriteAllText(db, File.ReadAllText(db).Replace("RecordSource=""Order Details""", "RecordSource=""select * from [Order Details]""").Replace("    DoCmd.Close", "    DoCmd.Requery ""ShipName"""))
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 1
+                   frm.optContinuous(0).Checked = True
+                   SelectItems(frm.lstForms, "Orders", "Order Lines")
+                   frm.cmdConvertFrm.PerformClick()
+                   Dim dir As String = Path.GetDirectoryName(db)
+                   ' As a subform and as a form of its own.
+                   For Each name As String In {"Orders.Designer.vb", "Order_Lines.Designer.vb"}
+                       Assert.Contains("dataAdapter1.SelectCommand = New OleDbCommand(""select * from [Order Details]"", oleConn1)", File.ReadAllText(Path.Combine(dir, name)))
+                   Next
+                   ' DoCmd.Requery in the form's module becomes a Refresh and nothing else.
+                   Assert.EndsWith("ShipName.Refresh()   '     DoCmd.Requery ""ShipName""" & vbCrLf & "End Sub" & vbCrLf & vbCrLf & "End Class  ' Class Orders" & vbCrLf, File.ReadAllText(Path.Combine(dir, "Orders.vb")))
+               End Sub)
+    End Sub
+
     <Fact> Public Sub AccdbFormKeepsItsModule()
         Ui.Run(Sub()
                    Dim db As String = Path.Combine(Path.GetDirectoryName(NewDatabase()), "Northwind 2007.accdb")
