@@ -175,8 +175,8 @@ Partial Friend Class frmObjectConverter
                     End If
 
                     mctlPageCtrlObj = Nothing
-                    If (mvarPage.ControlType = Access.AcControlType.acSubform Or
-                            mvarPage.ControlType = Access.AcControlType.acPage Or
+                    If (mctlPageObj.ControlType = Access.AcControlType.acSubform Or
+                            mctlPageObj.ControlType = Access.AcControlType.acPage Or
                             mintCtlType = Access.AcControlType.acPage Or mintCtlParentType = Access.AcControlType.acPage Or
                             mintCtlType = Access.AcControlType.acSubform) And
                             (mintCtlType <> Access.AcControlType.acOptionGroup _
@@ -191,12 +191,10 @@ Partial Friend Class frmObjectConverter
             mintPageNum = CShort(mintPageNum + 1)
         Next mvarPage
 
-        ' The second pass declares each page again without the marker comment. It stops at the
-        ' first page that has no controls.
+        ' The second pass declares nothing; it stops at the first page that has no controls.
         mintPageNum = 0
         For Each mvarPage In mctlCurr.Pages
             mstrTabPageName = CStr(mvarPage.Name)
-            PrintLine(3, vbTab & "Friend WithEvents " & mstrTabPageName & " As System.Windows.Forms.TabPage")
             mintCtlCount = mvarPage.Controls.Count
             If mintCtlCount > 0 Then
                 For Each mctlPageObj In mvarPage.Controls

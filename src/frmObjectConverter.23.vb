@@ -87,16 +87,16 @@ Partial Friend Class frmObjectConverter
 
 							' The branches are tested in order, and the first condition that holds
 							' picks the dialog type.
-							If (Len(.FileName) >= 0 And .MaxFileSize = 0) Then
+							If (Len(.FileName) > 0 And .MaxFileSize = 0) Then
 								PrintLine(3, vbTab & "Friend WithEvents " & mstrObjName & " As System.Windows.Forms.OpenFileDialog")
 
-							ElseIf .MaxFileSize >= 0 Then
+							ElseIf Len(.FileName) > 0 And .MaxFileSize > 0 Then
 								PrintLine(3, vbTab & "Friend WithEvents " & mstrObjName & " As System.Windows.Forms.SaveFileDialog")
 
-							ElseIf .Color >= 0 Then
+							ElseIf .Color > 0 Then
 								PrintLine(3, vbTab & "Friend WithEvents " & mstrObjName & " As System.Windows.Forms.ColorDialog")
 
-							ElseIf Len(.FontName) >= 0 Then
+							ElseIf Len(.FontName) > 0 Then
 								PrintLine(3, vbTab & "Friend WithEvents " & mstrObjName & " As System.Windows.Forms.FontDialog")
 
 							ElseIf .PrinterDefault >= 0 Then

@@ -99,17 +99,17 @@ Partial Friend Class frmObjectConverter
                         'Need to test for OpenDialog, SaveDialog, Color, Font, and Printer
                         'UPGRADE_WARNING: Couldn't resolve default property of object mctlCurr.FileName. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                         'UPGRADE_WARNING: Couldn't resolve default property of object mctlCurr.MaxFileSize. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                        If Len(.FileName) >= 0 And .MaxFileSize = 0 Then
+                        If Len(.FileName) > 0 And .MaxFileSize = 0 Then
                             PrintLine(mconFFCloseSub, "    Me.", mstrObjName, " = New System.Windows.Forms.OpenFileDialog")
                             'UPGRADE_WARNING: Couldn't resolve default property of object mctlCurr.MaxFileSize. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                        ElseIf .MaxFileSize >= 0 Then
+                        ElseIf Len(.FileName) > 0 And .MaxFileSize > 0 Then
                             PrintLine(mconFFCloseSub, "    Me.", mstrObjName, " = New System.Windows.Forms.SaveFileDialog")
                             'UPGRADE_WARNING: Couldn't resolve default property of object mctlCurr.Color. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                        ElseIf .Color >= 0 Then 'could be Font!
+                        ElseIf .Color > 0 Then
                             PrintLine(mconFFCloseSub, "    Me.", mstrObjName, " = New System.Windows.Forms.ColorDialog")
                             'UPGRADE_WARNING: Couldn't resolve default property of object mctlCurr.Fontname. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
-                        ElseIf Len(.Fontname) >= 0 Then
-                            PrintLine(mconFFCloseSub, "    Me.", mstrObjName, " = New System.Windows.Forms.FontFileDialog")
+                        ElseIf Len(.Fontname) > 0 Then
+                            PrintLine(mconFFCloseSub, "    Me.", mstrObjName, " = New System.Windows.Forms.FontDialog")
                             'UPGRADE_WARNING: Couldn't resolve default property of object mctlCurr.PrinterDefault. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
                         ElseIf .PrinterDefault >= 0 Then
                             PrintLine(mconFFCloseSub, "    Me.", mstrObjName, " = New System.Windows.Forms.PrintPreviewDialog")

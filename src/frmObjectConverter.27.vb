@@ -152,8 +152,8 @@ Partial Friend Class frmObjectConverter
 
                         End With
 
-                        If (.ControlType = Access.AcControlType.acSubform _
-                          Or .ControlType = Access.AcControlType.acPage _
+                        If (mctlPageObj.ControlType = Access.AcControlType.acSubform _
+                          Or mctlPageObj.ControlType = Access.AcControlType.acPage _
                           Or mintSource = Access.AcControlType.acPage _
                           Or mintSourceParent = Access.AcControlType.acPage _
                           Or mintSource = Access.AcControlType.acSubform) _

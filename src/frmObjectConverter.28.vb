@@ -56,20 +56,18 @@ Partial Friend Class frmObjectConverter
 
             For Each mpagCurr In .Pages
                 mpagObj = mpagCurr
-                mstrPageName = mpagCurr.Name
+                mstrPageName = ChkObjName(mpagCurr.Name)
                 mintNumObjs = mpagCurr.Controls.Count
                 mintObjCnt = 0
                 mintDataCtlCnt = 0
 
+                mstrCaption = mpagCurr.Caption
+                PrintLine(3, "    Me." & mstrTabObjName & ".Controls.Add(Me." & mstrPageName & ")")
+                PrintLine(3, "    Me." & mstrPageName & ".Text = """ & mstrCaption & """")
+
                 If mintNumObjs > 0 Then
 
-                    mstrCaption = mpagCurr.Caption
-                    PrintLine(3, "    Me." & mstrTabObjName & ".Controls.Add(Me." & mstrPageName & ")")
-                    PrintLine(3, "    Me." & mstrPageName & ".Text = """ & mstrCaption & """")
-
                     For Each mctlPageObj In mpagCurr.Controls
-
-                        PrintLine(3, "    Me." & mstrPageName & ".Controls.Add(Me." & mctlPageObj.Name & ")")
 
                         ' These are reset so that if reading Parent fails and the handler resumes,
                         ' the tests below see 0 and not the previous control's types.
@@ -84,6 +82,7 @@ Partial Friend Class frmObjectConverter
                              And Not mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
 
                             mstrObjName = ChkObjName(mctlPageObj.Name)
+                            PrintLine(3, "    Me." & mstrPageName & ".Controls.Add(Me." & mstrObjName & ")")
 
                         Else
 
@@ -97,7 +96,6 @@ Partial Friend Class frmObjectConverter
 
                             mstrPgObjName = mctlPageObj.Name
                             mstrCtrlName = ChkObjName(mstrPgObjName)
-                            PrintLine(3, "    Me." & mstrPageName & ".Controls.Add(Me." & mstrCtrlName & ")")
 
                             ' Inside a sub-form the tab sits on that sub-form, so the control is
                             ' reached through its parent's name, then the tab, then the page.
@@ -166,7 +164,7 @@ Partial Friend Class frmObjectConverter
                         End If
 
                         ' Counts this control toward the page total used by the Exit For checks.
-                        If (mpagObj.ControlType = Microsoft.Office.Interop.Access.AcControlType.acSubform Or mpagObj.ControlType = Microsoft.Office.Interop.Access.AcControlType.acPage _
+                        If (mctlPageObj.ControlType = Microsoft.Office.Interop.Access.AcControlType.acSubform Or mctlPageObj.ControlType = Microsoft.Office.Interop.Access.AcControlType.acPage _
                                 Or mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acPage _
                                 Or mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acPage _
                                 Or mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acSubform) _
@@ -210,9 +208,6 @@ Partial Friend Class frmObjectConverter
                         End If
                     Next
 
-                Else
-                    ' An empty page ends this pass, so pages after it are not visited here.
-                    Exit For
                 End If
 
                 mpagObj = Nothing

@@ -99,7 +99,7 @@ Partial Friend Class frmObjectConverter
 			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			lngLeft = (mintSubFormWidth / 27) * 2
-			lngTop = mintSubFormHeight / 27
+			lngTop = (mintSubFormHeight / 27) * 2
 			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			If mblnIsReport Then
 				PrintLine(3, mstrNumSpcs & "      Top            = " & GetReportSection(mctlCurr))

@@ -24,10 +24,10 @@ Partial Friend Class frmObjectConverter
 		
 		' BackStyle 0 takes the colour of the section holding the control, so mfrmCurr must
 		' already be set.
-		PrintLine(3, mstrNumSpcs & "      BackColor     = " & IIf(mctlCurr.BackStyle = 0, mfrmCurr.Section(mctlCurr.Section).BackColor, mctlCurr.BackColor))
+		PrintLine(3, "    Me." & mstrObjName & ".BackColor     = System.Drawing.ColorTranslator.FromWin32(" & IIf(mctlCurr.BackStyle = 0, mfrmCurr.Section(mctlCurr.Section).BackColor, mctlCurr.BackColor) & ")")
 		If mctlCurr.ControlType = 108 And mblnDataCtl Then
 		End If
-		PrintLine(3, mstrNumSpcs & "      Enabled       = " & IIf(mctlCurr.Enabled, "True", "False"))
+		PrintLine(3, "    Me." & mstrObjName & ".Enabled       = " & IIf(mctlCurr.Enabled, "True", "False"))
 		mlngLeft = GetControlLeft(mctlCurr)
 		' Scales Access units, e.g. 1350 → 100. A result beyond the Short range fails, skips the
 		' assignment and keeps the previous value.
@@ -41,14 +41,13 @@ Partial Friend Class frmObjectConverter
 		End If
 		PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & mlngLeft & "," & mlngTop & ")")
 		mlngLeft = mctlCurr.Width / 27 * 2
-		' Height is divided by 27 only, e.g. 1350 → 50, while width is also doubled.
-		mlngTop = mctlCurr.Height / 27
+		mlngTop = mctlCurr.Height / 27 * 2
 		PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & mlngLeft & "," & mlngTop & ")")
 		If Not IsDBNull(mctlCurr.SourceDoc) And Len(mctlCurr.SourceDoc) Then
 		End If
 		If mblnIsReport Then
 		End If
-		PrintLine(3, mstrNumSpcs & "      Visible       = " & IIf(mctlCurr.Visible, "True", "False"))
+		PrintLine(3, "    Me." & mstrObjName & ".Visible       = " & IIf(mctlCurr.Visible, "True", "False"))
 		
 	End Sub
 	

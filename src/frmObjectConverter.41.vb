@@ -35,7 +35,7 @@ Partial Friend Class frmObjectConverter
 				mlngTop = GetFormSection(mctlCurr)
 			End If
 			
-			Select Case .GetType.Name
+			Select Case .Parent.GetType.Name
 				
 				Case "FormClass"
 					mlngTop = mlngTop / 27 * 2
@@ -73,7 +73,7 @@ Partial Friend Class frmObjectConverter
 			' IIf evaluates both branches, so CheckObjProp runs even for a blank Tag. Its result
 			' is used only when the trimmed Tag is non-empty.
 			mstrObjProp = IIf(Len(Trim(.Tag)), CheckObjProp(.Tag), .Tag)
-			PrintLine(3, mstrNumSpcs & "      Tag = """ & mstrObjProp & """")
+			PrintLine(3, "    Me." & mstrObjName & ".Tag = """ & mstrObjProp & """")
 			' Controls inside a frame get no TabIndex or TabStop lines.
 			If Not mblnInFrameCtl Then
 				PrintLine(3, "    Me." & mstrObjName & ".TabIndex = " & .TabIndex)
@@ -153,7 +153,7 @@ Partial Friend Class frmObjectConverter
 		
 		With mctlCurr
 			
-			PrintLine(3, "      Enabled       = " & IIf(.Enabled, "True", "False"))
+			PrintLine(3, "    Me." & mstrObjName & ".Enabled       = " & IIf(.Enabled, "True", "False"))
 			
 			lngLeft = GetControlLeft(mctlCurr)
 			
@@ -172,13 +172,13 @@ Partial Friend Class frmObjectConverter
 			lngTop = .Height / 27 * 2
 			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			
-			PrintLine(3, "      Max           = " & .Max)
-			PrintLine(3, "      Min           = " & .Min)
-			PrintLine(3, "      MousePointer  = " & .MousePointer)
-			PrintLine(3, "      OLEDropMode   = " & .OLEDropMode)
-			PrintLine(3, "      TabIndex      = " & .TabIndex)
-			PrintLine(3, "      TabStop       = " & IIf(.TabStop, "True", "False"))
-			PrintLine(3, "      Visible       = " & IIf(.Visible, "True", "False"))
+			PrintLine(3, "    Me." & mstrObjName & ".Max           = " & .Max)
+			PrintLine(3, "    Me." & mstrObjName & ".Min           = " & .Min)
+			PrintLine(3, "    Me." & mstrObjName & ".MousePointer  = " & .MousePointer)
+			PrintLine(3, "    Me." & mstrObjName & ".OLEDropMode   = " & .OLEDropMode)
+			PrintLine(3, "    Me." & mstrObjName & ".TabIndex      = " & .TabIndex)
+			PrintLine(3, "    Me." & mstrObjName & ".TabStop       = " & IIf(.TabStop, "True", "False"))
+			PrintLine(3, "    Me." & mstrObjName & ".Visible       = " & IIf(.Visible, "True", "False"))
 		End With
 		
 	End Sub
@@ -193,7 +193,7 @@ Partial Friend Class frmObjectConverter
 				PrintLine(3, "    Me." & mstrObjName & ".BackStyle   = " & .BackStyle)
 			End If
 			
-			PrintLine(3, mstrNumSpcs & "      BorderColor = " & .BorderColor)
+			PrintLine(3, "    Me." & mstrObjName & ".BorderColor = " & .BorderColor)
 			' SpecialEffect 0 maps to None, 1 to FixedSingle, and any other value to Fixed3D.
 			If .SpecialEffect = 0 Then
 				PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = System.Windows.Forms.BorderStyle.None")

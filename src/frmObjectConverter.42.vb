@@ -33,7 +33,7 @@ Partial Friend Class frmObjectConverter
             If .SpecialEffect >= 2 Then
                 PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = System.Windows.Forms.BorderStyle.FixedSingle")
             Else
-                PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = .BorderStyle")
+                PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = " & .BorderStyle)
             End If
             PrintLine(3, "    Me." & mstrObjName & ".BulletIndent  = " & .BulletIndent)
             PrintLine(3, "    Me." & mstrObjName & ".DisableNoScroll = " & IIf(.DisableNoScroll, "True", "False"))
@@ -90,9 +90,9 @@ Partial Friend Class frmObjectConverter
 		
 		With mctlCurr
             If .SpecialEffect >= 2 Then
-                PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = System.Windows.Forms.BorderStyle.FixedSingle")
+                PrintLine(3, "      BorderStyle   = 1")
             Else
-                PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = .BorderStyle")
+                PrintLine(3, "      BorderStyle   = " & .BorderStyle)
             End If
 
             PrintLine(3, "      Enabled       = " & IIf(.Enabled, "-1", "0"))

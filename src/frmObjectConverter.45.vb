@@ -82,7 +82,7 @@ Partial Friend Class frmObjectConverter
 
             ' The branches are tested in order, and only the first one whose test holds is
             ' written.
-            If Len(.FileName) >= 0 Then
+            If Len(.FileName) > 0 Then
                 PrintLine(3, "    Me." & mstrObjName & ".DefaultExt    = " & Chr(34) & .DefaultExt & Chr(34))
                 PrintLine(3, "    Me." & mstrObjName & ".FileName      = " & Chr(34) & .FileName & Chr(34))
                 PrintLine(3, "    Me." & mstrObjName & ".Filter        = " & Chr(34) & .Filter & Chr(34))
@@ -93,9 +93,9 @@ Partial Friend Class frmObjectConverter
                     PrintLine(3, "    Me." & mstrObjName & ".MaxFileSize   = " & .MaxFileSize)
                 End If
 
-            ElseIf .Color >= 0 Then
-                PrintLine(3, "    Me." & mstrObjName & ".Color         = " & .Color)
-            ElseIf Len(.Fontname) >= 0 Then
+            ElseIf .Color > 0 Then
+                PrintLine(3, "    Me." & mstrObjName & ".Color         = System.Drawing.ColorTranslator.FromWin32(" & .Color & ")")
+            ElseIf Len(.Fontname) > 0 Then
                 PrintLine(3, "    Me." & mstrObjName & ".FontName      = " & Chr(34) & .FontName & Chr(34))
                 PrintLine(3, "    Me." & mstrObjName & ".FontBold      = " & IIf(.FontBold, "True", "False"))
                 PrintLine(3, "    Me." & mstrObjName & ".FontItalic    = " & IIf(.FontItalic, "True", "False"))
@@ -110,7 +110,7 @@ Partial Friend Class frmObjectConverter
                 PrintLine(3, "    Me." & mstrObjName & ".Min           = " & .Min)
                 PrintLine(3, "    Me." & mstrObjName & ".PrinterDefault= " & IIf(.PrinterDefault, "True", "False"))
                 PrintLine(3, "    Me." & mstrObjName & ".ToPage        = " & .ToPage)
-            ElseIf Len(.HelpFile) >= 0 Then
+            ElseIf Len(.HelpFile) > 0 Then
                 PrintLine(3, "    Me." & mstrObjName & ".HelpCommand   = " & .HelpCommand)
                 PrintLine(3, "    Me." & mstrObjName & ".HelpContextID   = " & .HelpContextID)
                 PrintLine(3, "    Me." & mstrObjName & ".HelpContext   = " & .HelpContext)

@@ -77,7 +77,7 @@ Partial Friend Class frmObjectConverter
             PrintLine(3, "    Me." & mstrObjName & ".Size =  New System.Drawing.Size(" & CStr(intLeft) & "," & CStr(intTop) & ")")
             ' handle the Tag property - convert the field names if needed
             mstrObjProp = IIf(Len(Trim(.Tag)), modObjectConverter.CheckObjProp(.Tag), .Tag)
-            PrintLine(3, mstrNumSpcs & "    Tag = """ & mstrObjProp & """")
+            PrintLine(3, "    Me." & mstrObjName & ".Tag = """ & mstrObjProp & """")
             PrintLine(3, "    Me." & mstrObjName & ".Visible = " & IIf(.Visible, "True", "False"))
         End With
     End Sub
@@ -135,7 +135,7 @@ Partial Friend Class frmObjectConverter
             PrintLine(3, "'")
             PrintLine(3, "'" & mstrObjName & "")
             PrintLine(3, "'")
-            PrintLine(3, "    Me." & mstrObjName & ".BackColor  = " & .BackColor)
+            PrintLine(3, "    Me." & mstrObjName & ".BackColor  = System.Drawing.ColorTranslator.FromWin32(" & .BackColor & ")")
             PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
             intLeft = (.ImageWidth / 27) * 2
             intTop = (.ImageHeight / 27) * 2

@@ -27,7 +27,7 @@ Partial Friend Class frmObjectConverter
             If .SpecialEffect > 0 Then
                 PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = System.Windows.Forms.BorderStyle.FixedSingle")
             Else
-                PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = .BorderStyle")
+                PrintLine(3, "    Me." & mstrObjName & ".BorderStyle   = " & .BorderStyle)
             End If
 
             'Printing Border width
@@ -42,11 +42,11 @@ Partial Friend Class frmObjectConverter
             Else
                 intSection = GetFormSection(mctlCurr)
             End If
-            ' Y1 and Y2 both print the section value, so the line comes out horizontal. X2 is the
-            ' left plus the width, in the same units as the source.
+            ' X2 and Y2 are the left plus the width and the top plus the height, in the same units
+            ' as the source.
             PrintLine(3, mstrNumSpcs & "      Y1          = " & LTrim(Str(intSection)))
             PrintLine(3, mstrNumSpcs & "      X2          = " & intLeftPos + .Width)
-            PrintLine(3, mstrNumSpcs & "      Y2          = " & LTrim(Str(intSection)))
+            PrintLine(3, mstrNumSpcs & "      Y2          = " & intSection + .Height)
 
             PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
 
@@ -98,11 +98,11 @@ Partial Friend Class frmObjectConverter
             intLeftPos = (.Width / 27) * 2
             intTopPos = (.Height / 27) * 2
             PrintLine(3, "    Me." & mstrObjName & ".Size = New System.Drawing.Size(" & intLeftPos & "," & intTopPos & ")")
-            PrintLine(3, mstrNumSpcs & "    TabStop = " & IIf(.TabStop = True, "-1", "0"))
+            PrintLine(3, "    Me." & mstrObjName & ".TabStop = " & IIf(.TabStop = True, "True", "False"))
             ' IIf evaluates both branches, so CheckObjprop runs even for a blank tag. A blank tag
             ' is written unchanged.
             mstrObjProp = IIf(Len(Trim(.Tag)) <> 0, CheckObjprop(.Tag), .Tag)
-            PrintLine(3, mstrNumSpcs & "    Tag = """ & mstrObjProp & """")
+            PrintLine(3, "    Me." & mstrObjName & ".Tag = """ & mstrObjProp & """")
             PrintLine(3, "    Me." & mstrObjName & ".Visible = " & IIf(.Visible = True, "True", "False"))
         End With
     End Sub
@@ -165,9 +165,9 @@ Partial Friend Class frmObjectConverter
                 strView = "View.LargeIcon"
             ElseIf .view = 2 Then
                 strView = "View.List"
-            ElseIf .view = 2 Then
+            ElseIf .view = 3 Then
                 strView = "View.SmallIcon"
-            ElseIf .view = 2 Then
+            ElseIf .view = 4 Then
                 strView = "View.Tile"
             Else
                 strView = "View.Details"

@@ -62,6 +62,48 @@ Public Class FormTests
                End Sub)
     End Sub
 
+    <Fact> Public Sub ControlsGiveDesignerLinesOfTheirOwn()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   Dim xml As String = File.ReadAllText(db).Replace("<Control ControlType=""124"" Name=""Notes""", "<Control ControlType=""124"" Name=""Other Info"" Left=""4900"" Top=""1000"" Width=""3800"" Height=""1500"" Caption=""Other""/><Control ControlType=""124"" Name=""Notes""")
+                   xml = xml.Replace("ControlSource=""ShipCountry""/>", "ControlSource=""ShipCountry""/><Control ControlType=""109"" Name=""Ship Region"" Left=""5000"" Top=""1600"" Width=""1500"" Height=""300""/><Control ControlType=""112"" Name=""ShipperList"" Left=""5000"" Top=""2000"" Width=""3000"" Height=""400"" SourceObject=""Shippers""/>")
+                   File.WriteAllText(db, xml.Replace("<Control ControlType=""112"" Name=""OrderLines""",
+                       "<Control ControlType=""105"" Name=""Rush"" Left=""2500"" Top=""1000"" Width=""1000"" Height=""240""/>" &
+                       "<Control ControlType=""114"" Name=""Logo"" Left=""100"" Top=""2000"" Width=""900"" Height=""600""/>" &
+                       "<Control ControlType=""110"" Name=""Products"" Left=""1000"" Top=""2000"" Width=""900"" Height=""600""/>" &
+                       "<Control ControlType=""119"" Name=""dlgColour"" Class=""MSComDlg.CommonDialog.1"" OLEClass=""CommonDialog"" MaxFileSize=""260"" Color=""255""/>" &
+                       "<Control ControlType=""119"" Name=""rtfNotes"" Class=""RICHTEXT.RichtextCtrl.1"" OLEClass=""RichTextCtrl"" BorderStyle=""1""/>" &
+                       "<Control ControlType=""119"" Name=""prgStatus"" Class=""MSComctlLib.ProgCtrl.2"" OLEClass=""ProgCtrl"" Max=""100""/>" &
+                       "<Control ControlType=""119"" Name=""imlIcons"" Class=""MSComctlLib.ImageListCtrl.2"" OLEClass=""ImageListCtrl"" BackColor=""16777215""/>" &
+                       "<Control ControlType=""119"" Name=""lvwItems"" Class=""MSComctlLib.ListViewCtrl.2"" OLEClass=""ListViewCtrl"" View=""3""/>" &
+                       "<Control ControlType=""112"" Name=""OrderLines"""))
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   frm.tabSelect.SelectedIndex = 1
+                   SelectItems(frm.lstForms, "Orders")
+                   frm.cmdConvertFrm.PerformClick()
+                   Dim designer As String = File.ReadAllText(Path.Combine(Path.GetDirectoryName(db), "Orders.Designer.vb"))
+                   ' An option button on the form is placed in pixels; every line names its control.
+                   Assert.Contains("    Me.Rush.Location = New System.Drawing.Point(185,119)", designer)
+                   Assert.Contains("    Me.Rush.Tag = """"", designer)
+                   Assert.Contains("    Me.Logo.Tag = """"", designer)
+                   Assert.Contains("    Me.Products.TabStop = True" & vbCrLf & "    Me.Products.Tag = """"", designer)
+                   Assert.Contains("    Me.prgStatus.Max           = 100", designer)
+                   Assert.Contains("    Me.rtfNotes.BorderStyle   = 1", designer)
+                   Assert.Contains("    Me.imlIcons.BackColor  = System.Drawing.ColorTranslator.FromWin32(16777215)", designer)
+                   Assert.Contains("    Me.lvwItems.View          = View.SmallIcon", designer)
+                   ' A common dialog with a colour set is a colour dialog.
+                   Assert.Matches("Me\.\s+dlgColour\s+= New System\.Windows\.Forms\.ColorDialog", designer)
+                   Assert.Contains("Friend WithEvents dlgColour As System.Windows.Forms.ColorDialog", designer)
+                   Assert.Contains("    Me.dlgColour.Color         = System.Drawing.ColorTranslator.FromWin32(255)", designer)
+                   ' An empty page is added too; the controls of the pages after it get their lines,
+                   ' each added once under its declared name.
+                   Assert.Contains("    Me.Details.Controls.Add(Me.Other_Info)", designer)
+                   Assert.Contains("    Me.ShipCountry.Name = ""ShipCountry""", designer)
+                   Assert.Contains("    Me.Notes.Controls.Add(Me.Ship_Region)", designer)
+                   Assert.Single(Text.RegularExpressions.Regex.Matches(designer, "Controls\.Add\(Me\.ShipperList\)"))
+               End Sub)
+    End Sub
+
     <Fact> Public Sub ContinuousFormAsDataRepeaterKeepsItsModule()
         Ui.Run(Sub()
                    Dim db As String = NewDatabase()
