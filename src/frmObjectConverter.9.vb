@@ -45,7 +45,6 @@ Partial Friend Class frmObjectConverter
 		
 		objNewCtl = Nothing : objCtlGrpCtl = Nothing : ctlCurCtl = Nothing
 		
-		Dim oPropInfo As PropertyInfo
 		Dim lblNewCtl As Label
 		Dim txtNewCtl As TextBox
 		Dim strCtlType As String
@@ -185,30 +184,31 @@ Partial Friend Class frmObjectConverter
 					strOwner = Replace(ctlCurCtl.Name, " ", "_")
 					
 					'add the visible class of the New control or custom control
-					
+					' A control type not listed below is previewed as a plain control.
+					ctlNewCtl = New Control
 					Select Case ctlCurCtl.ControlType
 						
 						Case Microsoft.Office.Interop.Access.AcControlType.acLabel
 							strCtlType = "Label"
-							objNewCtl = New Label
+							ctlNewCtl = New Label
 						Case Microsoft.Office.Interop.Access.AcControlType.acRectangle
 							strCtlType = "Label"
-							objNewCtl = New Label
+							ctlNewCtl = New Label
 						Case Microsoft.Office.Interop.Access.AcControlType.acLine, Microsoft.Office.Interop.Access.AcControlType.acPageBreak, Microsoft.Office.Interop.Access.AcControlType.acPage
 							strCtlType = "Label"
-							objNewCtl = New Label
+							ctlNewCtl = New Label
 						Case Microsoft.Office.Interop.Access.AcControlType.acImage
 							strCtlType = "PictureBox"
-							objNewCtl = New PictureBox
+							ctlNewCtl = New PictureBox
 						Case Microsoft.Office.Interop.Access.AcControlType.acCommandButton, Microsoft.Office.Interop.Access.AcControlType.acToggleButton
 							strCtlType = "Button"
-							objNewCtl = New Button
+							ctlNewCtl = New Button
 						Case Microsoft.Office.Interop.Access.AcControlType.acOptionButton
 							strCtlType = "RadioButton"
-							objNewCtl = New RadioButton
+							ctlNewCtl = New RadioButton
 						Case Microsoft.Office.Interop.Access.AcControlType.acCheckBox
 							strCtlType = "CheckBox"
-							objNewCtl = New CheckBox
+							ctlNewCtl = New CheckBox
 						Case Microsoft.Office.Interop.Access.AcControlType.acOptionGroup
 							strCtlType = "GroupBox"
 							objNewCtl = New GroupBox
@@ -222,67 +222,67 @@ Partial Friend Class frmObjectConverter
 							With objNewCtl
 								.BackColor = ColorTranslator.FromWin32(optAccessGrp.BackColor)
 								.Enabled = optAccessGrp.Enabled
-								.Height = optAccessGrp.Height
-								.Left = optAccessGrp.Left
+								.Height = VB6.TwipsToPixelsY(optAccessGrp.Height)
+								.Left = VB6.TwipsToPixelsX(optAccessGrp.Left)
 								.TabIndex = optAccessGrp.TabIndex
 								.Tag = optAccessGrp.Tag
 								
 								Select Case optAccessGrp.Section
 									Case Microsoft.Office.Interop.Access.AcSection.acPageHeader
 										If intHdrHt Then
-											.Top = intHdrHt + 260 + optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + optAccessGrp.Top)
 										Else
-											.Top = intHdrHt + optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(intHdrHt + optAccessGrp.Top)
 										End If
 									Case Microsoft.Office.Interop.Access.AcSection.acDetail
-										If (intHdrHt And intPageHdrHt) Then
-											.Top = intHdrHt + 260 + intPageHdrHt + 260 + optAccessGrp.Top
+										If (intHdrHt <> 0 And intPageHdrHt <> 0) Then
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + optAccessGrp.Top)
 										ElseIf intHdrHt Then 
-											.Top = intHdrHt + 260 + optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + optAccessGrp.Top)
 										ElseIf intPageHdrHt Then 
-											.Top = intPageHdrHt + 260 + optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(intPageHdrHt + 260 + optAccessGrp.Top)
 										Else 
-											.Top = optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(optAccessGrp.Top)
 										End If
 									Case Microsoft.Office.Interop.Access.AcSection.acPageFooter
-										If (intHdrHt And intPageHdrHt And intDtlHt) Then
-											.Top = intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top
-										ElseIf (intHdrHt And intPageHdrHt) Then 
-											.Top = intHdrHt + 260 + intPageHdrHt + 260 + optAccessGrp.Top
-										ElseIf (intHdrHt And intDtlHt) Then 
-											.Top = intHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top
-										ElseIf (intPageHdrHt And intDtlHt) Then 
-											.Top = intPageHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top
+										If (intHdrHt <> 0 And intPageHdrHt <> 0 And intDtlHt <> 0) Then
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top)
+										ElseIf (intHdrHt <> 0 And intPageHdrHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + optAccessGrp.Top)
+										ElseIf (intHdrHt <> 0 And intDtlHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top)
+										ElseIf (intPageHdrHt <> 0 And intDtlHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intPageHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top)
 										ElseIf intDtlHt Then 
-											.Top = intDtlHt + 260 + optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(intDtlHt + 260 + optAccessGrp.Top)
 										Else 
-											.Top = optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(optAccessGrp.Top)
 										End If
 									Case Microsoft.Office.Interop.Access.AcSection.acFooter
-										If (intHdrHt And intPageHdrHt And intDtlHt And intPageFtrHt) Then
-											.Top = intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + intPageFtrHt + 260 + optAccessGrp.Top
-										ElseIf (intHdrHt And intPageHdrHt And intDtlHt) Then 
-											.Top = intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top
-										ElseIf (intHdrHt And intPageHdrHt) Then 
-											.Top = intHdrHt + 260 + intPageHdrHt + 260 + optAccessGrp.Top
-										ElseIf (intHdrHt And intDtlHt) Then 
-											.Top = intHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top
-										ElseIf (intPageHdrHt And intDtlHt And intPageFtrHt) Then 
-											.Top = intPageHdrHt + 260 + intDtlHt + 260 + intPageFtrHt + 260 + optAccessGrp.Top
-										ElseIf (intPageHdrHt And intDtlHt) Then 
-											.Top = intPageHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top
-										ElseIf (intDtlHt And intPageFtrHt) Then 
-											.Top = intDtlHt + 260 + intPageFtrHt + 260 + optAccessGrp.Top
+										If (intHdrHt <> 0 And intPageHdrHt <> 0 And intDtlHt <> 0 And intPageFtrHt <> 0) Then
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + intPageFtrHt + 260 + optAccessGrp.Top)
+										ElseIf (intHdrHt <> 0 And intPageHdrHt <> 0 And intDtlHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top)
+										ElseIf (intHdrHt <> 0 And intPageHdrHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + optAccessGrp.Top)
+										ElseIf (intHdrHt <> 0 And intDtlHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top)
+										ElseIf (intPageHdrHt <> 0 And intDtlHt <> 0 And intPageFtrHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intPageHdrHt + 260 + intDtlHt + 260 + intPageFtrHt + 260 + optAccessGrp.Top)
+										ElseIf (intPageHdrHt <> 0 And intDtlHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intPageHdrHt + 260 + intDtlHt + 260 + optAccessGrp.Top)
+										ElseIf (intDtlHt <> 0 And intPageFtrHt <> 0) Then 
+											.Top = VB6.TwipsToPixelsY(intDtlHt + 260 + intPageFtrHt + 260 + optAccessGrp.Top)
 										ElseIf intDtlHt Then 
-											.Top = intDtlHt + 260 + optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(intDtlHt + 260 + optAccessGrp.Top)
 										Else 
-											.Top = optAccessGrp.Top
+											.Top = VB6.TwipsToPixelsY(optAccessGrp.Top)
 										End If
 									Case Else
-										.Top = optAccessGrp.Top
+										.Top = VB6.TwipsToPixelsY(optAccessGrp.Top)
 								End Select
 								.Visible = optAccessGrp.Visible
-								.Width = optAccessGrp.Width
+								.Width = VB6.TwipsToPixelsX(optAccessGrp.Width)
 							End With
 							
 							' Each child is recorded in strFormItems. When the outer loop later
@@ -292,6 +292,7 @@ Partial Friend Class frmObjectConverter
 								strFormItems(UBound(strFormItems)) = objCtlGrpCtl.Name
 								ReDim Preserve strFormItems(UBound(strFormItems) + 1)
 								strOwner = Replace(objCtlGrpCtl.Name, " ", "_")
+								ctlNewCtl = New Control
 								Select Case objCtlGrpCtl.ControlType
 									Case Microsoft.Office.Interop.Access.AcControlType.acLabel
 										strCtlType = "Label"
@@ -330,7 +331,7 @@ Partial Friend Class frmObjectConverter
 										strCtlType = "ComboBox"
 										ctlNewCtl = New ComboBox
 									Case Microsoft.Office.Interop.Access.AcControlType.acSubform
-										If ctlCurCtl.Form.DefaultView > 0 Then
+										If objCtlGrpCtl.Form.DefaultView > 0 Then
 											strCtlType = "DataGridView"
 											ctlNewCtl = New DataGridView
 										Else
@@ -349,7 +350,6 @@ Partial Friend Class frmObjectConverter
 										ctlNewCtl = New PictureBox
 								End Select
 								
-								ctlNewCtl = New Control
 								objNewCtl.Controls.Add(ctlNewCtl)
 								With ctlNewCtl
 									.Text = objCtlGrpCtl.Caption
@@ -421,14 +421,20 @@ Partial Friend Class frmObjectConverter
 							bIsContainer = True
 							strCtlInTab = ctlCurCtl.Name
 							taAccessTabs = .Controls.Item(strCtlInTab)
-							Form1.Controls.Add(taAccessTabs)
+							objNewCtl = New TabControl
+							Form1.Controls.Add(objNewCtl)
+							' Placed as the controls on its pages are, below the sections above its own
+							' (Choose by Section: 0 detail, 1 header, 2 footer, 3 page header, 4 page footer).
+							objNewCtl.SetBounds(VB6.TwipsToPixelsX(ctlCurCtl.Left), VB6.TwipsToPixelsY(Choose(ctlCurCtl.Section + 1, intHdrHt + intPageHdrHt, 0, intHdrHt + intPageHdrHt + intDtlHt + intPageFtrHt, intHdrHt, intHdrHt + intPageHdrHt + intDtlHt) + ctlCurCtl.Top), VB6.TwipsToPixelsX(ctlCurCtl.Width), VB6.TwipsToPixelsY(ctlCurCtl.Height))
 							intPageControls = 0
 							For	Each pagAccessPage In taAccessTabs.Pages
 								With pagAccessPage
-									CObj(taAccessTabs).Controls.Add(pagAccessPage)
+									objNewCtl.TabPages.Add(.Name, CObj(pagAccessPage).Caption)
+									strFormItems(UBound(strFormItems)) = .Name
+									ReDim Preserve strFormItems(UBound(strFormItems) + 1)
 									
 									For	Each objCtlAccessTabPage In taAccessTabs.Pages(intPageControls).Controls
-										strFormItems(UBound(strFormItems)) = .Name
+										strFormItems(UBound(strFormItems)) = objCtlAccessTabPage.Name
 										ReDim Preserve strFormItems(UBound(strFormItems) + 1)
 										strOwner = Replace(objCtlAccessTabPage.Name, " ", "_")
 										' Each entry is the page index followed by the control
@@ -437,6 +443,7 @@ Partial Friend Class frmObjectConverter
 										' and this array also keeps one unused slot at the end.
 										mstrArrPageCtlName(intCurCtl) = intPageControls & objCtlAccessTabPage.Name
 										ReDim Preserve mstrArrPageCtlName(UBound(mstrArrPageCtlName) + 1)
+										ctlNewCtl = New Control
 										Select Case objCtlAccessTabPage.ControlType
 											Case Microsoft.Office.Interop.Access.AcControlType.acLabel
 												strCtlType = "Label"
@@ -475,7 +482,7 @@ Partial Friend Class frmObjectConverter
 												strCtlType = "ComboBox"
 												ctlNewCtl = New ComboBox
 											Case Microsoft.Office.Interop.Access.AcControlType.acSubform
-												If ctlCurCtl.Form.DefaultView > 0 Then
+												If objCtlAccessTabPage.Form.DefaultView > 0 Then
 													strCtlType = "DataGridView"
 													ctlNewCtl = New DataGridView
 												Else
@@ -494,9 +501,9 @@ Partial Friend Class frmObjectConverter
 												ctlNewCtl = New PictureBox
 										End Select
 										
-										ctlNewCtl = New Control
-										CObj(taAccessTabs).Controls.Add(ctlNewCtl)
+										Form1.Controls.Add(ctlNewCtl)
 										With ctlNewCtl
+											.Name = strOwner
 											.Text = objCtlAccessTabPage.Caption
 											.BackColor = ColorTranslator.FromWin32(objCtlAccessTabPage.BackColor)
 											If Not Len(strDataControlCaption) = 0 Then
@@ -540,22 +547,13 @@ Partial Friend Class frmObjectConverter
 				'this is the main control code that gets executed for most controls.
 				If Not bIsContainer And Not bFoundCtl Then
 					bIsContainer = False
-					'Create the control
-					ctlNewCtl = New Control
 					'Add the control to the preview form
 					Form1.Controls.Add(ctlNewCtl)
 					'Get the original controls text property
 					If strCtlType = "Label" Then
-						' Only labels take their text from Caption, read by reflection. Other
-						' controls keep their default text.
-						For	Each oPropInfo In ctlCurCtl.GetType.GetProperties()
-							If oPropInfo.CanRead Then
-								If oPropInfo.Name = "Caption" Then
-									ctlNewCtl.Text = oPropInfo.GetValue(ctlCurCtl, Nothing)
-									Exit For
-								End If
-							End If
-						Next oPropInfo
+						' Only labels take their text from Caption. Other controls keep their
+						' default text.
+						ctlNewCtl.Text = ctlCurCtl.Caption
 					End If
 					ctlNewCtl.BackColor = ColorTranslator.FromWin32(ctlCurCtl.BackColor)
 					If strCtlType = "Label" Then
@@ -586,7 +584,7 @@ Partial Friend Class frmObjectConverter
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + ctlCurCtl.Top)
 							End If
 						Case Microsoft.Office.Interop.Access.AcSection.acDetail
-							If (intHdrHt And intPageHdrHt) Then
+							If (intHdrHt <> 0 And intPageHdrHt <> 0) Then
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + ctlCurCtl.Top)
 							ElseIf intHdrHt Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + ctlCurCtl.Top)
@@ -596,13 +594,13 @@ Partial Friend Class frmObjectConverter
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(ctlCurCtl.Top)
 							End If
 						Case Microsoft.Office.Interop.Access.AcSection.acPageFooter
-							If (intHdrHt And intPageHdrHt And intDtlHt) Then
+							If (intHdrHt <> 0 And intPageHdrHt <> 0 And intDtlHt <> 0) Then
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + ctlCurCtl.Top)
-							ElseIf (intHdrHt And intPageHdrHt) Then 
+							ElseIf (intHdrHt <> 0 And intPageHdrHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + ctlCurCtl.Top)
-							ElseIf (intHdrHt And intDtlHt) Then 
+							ElseIf (intHdrHt <> 0 And intDtlHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intDtlHt + 260 + ctlCurCtl.Top)
-							ElseIf (intPageHdrHt And intDtlHt) Then 
+							ElseIf (intPageHdrHt <> 0 And intDtlHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intPageHdrHt + 260 + intDtlHt + 260 + ctlCurCtl.Top)
 							ElseIf intDtlHt Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intDtlHt + 260 + ctlCurCtl.Top)
@@ -610,19 +608,19 @@ Partial Friend Class frmObjectConverter
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(ctlCurCtl.Top)
 							End If
 						Case Microsoft.Office.Interop.Access.AcSection.acFooter
-							If (intHdrHt And intPageHdrHt And intDtlHt And intPageFtrHt) Then
+							If (intHdrHt <> 0 And intPageHdrHt <> 0 And intDtlHt <> 0 And intPageFtrHt <> 0) Then
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + intPageFtrHt + 260 + ctlCurCtl.Top)
-							ElseIf (intHdrHt And intPageHdrHt And intDtlHt) Then 
+							ElseIf (intHdrHt <> 0 And intPageHdrHt <> 0 And intDtlHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + intDtlHt + 260 + ctlCurCtl.Top)
-							ElseIf (intHdrHt And intPageHdrHt) Then 
+							ElseIf (intHdrHt <> 0 And intPageHdrHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intPageHdrHt + 260 + ctlCurCtl.Top)
-							ElseIf (intHdrHt And intDtlHt) Then 
+							ElseIf (intHdrHt <> 0 And intDtlHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intHdrHt + 260 + intDtlHt + 260 + ctlCurCtl.Top)
-							ElseIf (intPageHdrHt And intDtlHt And intPageFtrHt) Then 
+							ElseIf (intPageHdrHt <> 0 And intDtlHt <> 0 And intPageFtrHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intPageHdrHt + 260 + intDtlHt + 260 + intPageFtrHt + 260 + ctlCurCtl.Top)
-							ElseIf (intPageHdrHt And intDtlHt) Then 
+							ElseIf (intPageHdrHt <> 0 And intDtlHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intPageHdrHt + 260 + intDtlHt + 260 + ctlCurCtl.Top)
-							ElseIf (intDtlHt And intPageFtrHt) Then 
+							ElseIf (intDtlHt <> 0 And intPageFtrHt <> 0) Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intDtlHt + 260 + intPageFtrHt + 260 + ctlCurCtl.Top)
 							ElseIf intDtlHt Then 
 								ctlNewCtl.Top = VB6.TwipsToPixelsY(intDtlHt + 260 + ctlCurCtl.Top)

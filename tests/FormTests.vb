@@ -215,6 +215,40 @@ Public Class FormTests
                End Sub)
     End Sub
 
+    <Fact> Public Sub PreviewShowsOptionGroupAndTabPages()
+        Ui.Run(Sub()
+                   Dim db As String = NewDatabase()
+                   ' A page header whose height has no bit of the form header's 600 twips; a single-form subform on the second page.
+                   File.WriteAllText(db, File.ReadAllText(db).Replace("<Section Index=""0"" Height=""4500"">", "<Section Index=""3"" Height=""384""/><Section Index=""0"" Height=""4500"">") _
+                                     .Replace("<Control ControlType=""111"" Name=""ShipCountry""", "<Control ControlType=""112"" Name=""Shipper"" Left=""5000"" Top=""1600"" Width=""2000"" Height=""600"" SourceObject=""Shippers""/><Control ControlType=""111"" Name=""ShipCountry"""))
+                   Dim frm As frmObjectConverter = OpenDatabase(db)
+                   Dim shown As New List(Of String)
+                   FormHandlers("Form1") = Sub(preview As Form)
+                                               For Each ctl As Control In preview.Controls
+                                                   shown.Add(ctl.GetType().Name & " " & ctl.Name & " " & ctl.Bounds.ToString() & " " & ctl.Visible & " " & String.Join(",", ctl.Controls.Cast(Of Control)().Select(Function(c) c.GetType().Name & " " & c.Text)))
+                                               Next
+                                               preview.Close()
+                                           End Sub
+                   frm.tabSelect.SelectedIndex = 1
+                   SelectItems(frm.lstForms, "Orders")
+                   frm.cmdObjProps.PerformClick()
+                   FormHandlers.Remove("Form1")
+                   ' Each control keeps its type, the page controls once each with their names and only the first page's shown,
+                   ' the group and the tab control in pixels, detail controls below the header and the page header.
+                   Assert.Equal({"ComboBox ShipCountry {X=333,Y=146,Width=133,Height=21} False ",
+                                 "PictureBox Shipper {X=333,Y=172,Width=133,Height=40} False ",
+                                 "TextBox Freight {X=333,Y=146,Width=100,Height=20} True ",
+                                 "Label  {X=7,Y=7,Width=200,Height=27} True ",
+                                 "Label  {X=7,Y=108,Width=87,Height=20} True ",
+                                 "TextBox  {X=100,Y=108,Width=200,Height=20} True ",
+                                 "GroupBox  {X=7,Y=140,Width=133,Height=80} True RadioButton ,RadioButton ",
+                                 "CheckBox  {X=167,Y=140,Width=20,Height=16} True ",
+                                 "TabControl  {X=320,Y=106,Width=267,Height=133} True TabPage General,TabPage Notes",
+                                 "DataGridView  {X=7,Y=294,Width=533,Height=93} True HScrollBar ,VScrollBar ",
+                                 "Button  {X=7,Y=423,Width=100,Height=23} True "}, shown)
+               End Sub)
+    End Sub
+
     <Fact> Public Sub ProjectTabConvertsFormsAndModulesWithTheStartupForm()
         Ui.Run(Sub()
                    Dim db As String = NewDatabase()
