@@ -44,28 +44,10 @@ Public Class FormTests
                End Sub)
     End Sub
 
-    <Fact> Public Sub BoundControlsBindTheirSourceAndTheCaptionIsWrittenOnce()
-        Ui.Run(Sub()
-                   Dim db As String = NewDatabase()
-                   File.WriteAllText(db, File.ReadAllText(db).Replace("Name=""Freight""", "Name=""txtFreight""").Replace("Name=""ShipCountry""", "Name=""cboShipCountry""").Replace("Caption=""Orders"" DefaultView", "Caption=""Orders &quot;1996&quot;"" DefaultView"))
-                   Dim frm As frmObjectConverter = OpenDatabase(db)
-                   frm.tabSelect.SelectedIndex = 1
-                   SelectItems(frm.lstForms, "Orders")
-                   frm.cmdConvertFrm.PerformClick()
-                   Dim dir As String = Path.GetDirectoryName(db)
-                   ' A text box and a combo box are bound to the column in their ControlSource.
-                   Dim code As String = File.ReadAllText(Path.Combine(dir, "Orders.vb"))
-                   Assert.Contains("txtFreight.DataBindings.Add(""Text"", BindingSource1, ""Freight"", True)", code)
-                   Assert.Contains("cboShipCountry.DataBindings.Add(""SelectedValue"", BindingSource1, ""ShipCountry"", True)", code)
-                   ' The caption's quotes become single quotes in the one Text line.
-                   Assert.Equal({"    Me.Text = ""Orders '1996'"""}, File.ReadAllLines(Path.Combine(dir, "Orders.Designer.vb")).Where(Function(line) line.StartsWith("    Me.Text =")))
-               End Sub)
-    End Sub
-
     <Fact> Public Sub ControlsGiveDesignerLinesOfTheirOwn()
         Ui.Run(Sub()
                    Dim db As String = NewDatabase()
-                   Dim xml As String = File.ReadAllText(db).Replace("<Control ControlType=""124"" Name=""Notes""", "<Control ControlType=""124"" Name=""Other Info"" Left=""4900"" Top=""1000"" Width=""3800"" Height=""1500"" Caption=""Other""/><Control ControlType=""124"" Name=""Notes""")
+                   Dim xml As String = File.ReadAllText(db).Replace("Name=""Freight""", "Name=""txtFreight""").Replace("Name=""ShipCountry""", "Name=""cboShipCountry""").Replace("Caption=""Orders"" DefaultView", "Caption=""Orders &quot;1996&quot;"" DefaultView").Replace("<Control ControlType=""124"" Name=""Notes""", "<Control ControlType=""124"" Name=""Other Info"" Left=""4900"" Top=""1000"" Width=""3800"" Height=""1500"" Caption=""Other""/><Control ControlType=""124"" Name=""Notes""")
                    xml = xml.Replace("ControlSource=""ShipCountry""/>", "ControlSource=""ShipCountry""/><Control ControlType=""109"" Name=""Ship Region"" Left=""5000"" Top=""1600"" Width=""1500"" Height=""300""/><Control ControlType=""112"" Name=""ShipperList"" Left=""5000"" Top=""2000"" Width=""3000"" Height=""400"" SourceObject=""Shippers""/>")
                    File.WriteAllText(db, xml.Replace("<Control ControlType=""112"" Name=""OrderLines""",
                        "<Control ControlType=""105"" Name=""Rush"" Left=""2500"" Top=""1000"" Width=""1000"" Height=""240""/>" &
@@ -81,7 +63,14 @@ Public Class FormTests
                    frm.tabSelect.SelectedIndex = 1
                    SelectItems(frm.lstForms, "Orders")
                    frm.cmdConvertFrm.PerformClick()
-                   Dim designer As String = File.ReadAllText(Path.Combine(Path.GetDirectoryName(db), "Orders.Designer.vb"))
+                   Dim dir As String = Path.GetDirectoryName(db)
+                   ' A text box and a combo box are bound to the column in their ControlSource.
+                   Dim code As String = File.ReadAllText(Path.Combine(dir, "Orders.vb"))
+                   Assert.Contains("txtFreight.DataBindings.Add(""Text"", BindingSource1, ""Freight"", True)", code)
+                   Assert.Contains("cboShipCountry.DataBindings.Add(""SelectedValue"", BindingSource1, ""ShipCountry"", True)", code)
+                   ' The caption's quotes become single quotes in the one Text line.
+                   Assert.Equal({"    Me.Text = ""Orders '1996'"""}, File.ReadAllLines(Path.Combine(dir, "Orders.Designer.vb")).Where(Function(line) line.StartsWith("    Me.Text =")))
+                   Dim designer As String = File.ReadAllText(Path.Combine(dir, "Orders.Designer.vb"))
                    ' An option button on the form is placed in pixels; every line names its control.
                    Assert.Contains("    Me.Rush.Location = New System.Drawing.Point(185,119)", designer)
                    Assert.Contains("    Me.Rush.Tag = """"", designer)
@@ -98,7 +87,7 @@ Public Class FormTests
                    ' An empty page is added too; the controls of the pages after it get their lines,
                    ' each added once under its declared name.
                    Assert.Contains("    Me.Details.Controls.Add(Me.Other_Info)", designer)
-                   Assert.Contains("    Me.ShipCountry.Name = ""ShipCountry""", designer)
+                   Assert.Contains("    Me.cboShipCountry.Name = ""cboShipCountry""", designer)
                    Assert.Contains("    Me.Notes.Controls.Add(Me.Ship_Region)", designer)
                    Assert.Single(Text.RegularExpressions.Regex.Matches(designer, "Controls\.Add\(Me\.ShipperList\)"))
                End Sub)
