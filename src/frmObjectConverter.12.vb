@@ -22,7 +22,7 @@ Partial Class frmObjectConverter
             PrintLine(3, "  '")
             PrintLine(3, "  Me.TableAdapterManager.BackupDataSetBeforeUpdate = False")
             PrintLine(3, "  Me.TableAdapterManager." & mstrConvName & "TableAdapter = Me." & mstrConvName & "TableAdapter")
-            PrintLine(3, "  Me.TableAdapterManager.UpdateOrder = " & Strings.Left(mstrDbName, InStr(mstrDbName, ".") - 1) & "DataSetTableAdapters.TableAdapterManager.UpdateOrderOption.InsertUpdateDelete")
+            PrintLine(3, "  Me.TableAdapterManager.UpdateOrder = " & ChkObjName(Strings.Left(mstrDbName, InStrRev(mstrDbName, ".") - 1)) & "DataSetTableAdapters.TableAdapterManager.UpdateOrderOption.InsertUpdateDelete")
             PrintLine(3, "  '")
             PrintLine(3, "  '" & mstrConvName & "BindingNavigator")
             PrintLine(3, "  '")
