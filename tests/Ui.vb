@@ -38,6 +38,12 @@ Friend Module Ui
                 t.IsBackground = True
                 t.Start()
                 ready.Wait()
+                ' The message loop ends before the test domain unloads, so the thread is not
+                ' aborted inside the X11 poll.
+                AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
+                                                                    mContext.BeginInvoke(New MethodInvoker(AddressOf Application.ExitThread))
+                                                                    t.Join(5000)
+                                                                End Sub
             End If
         End SyncLock
         Dim failure As Exception = Nothing
