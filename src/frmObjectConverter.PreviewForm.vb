@@ -29,7 +29,7 @@ Partial Friend Class frmObjectConverter
 		Dim intDtlHt As Short
 		Dim intPageHdrHt As Short
 		Dim intPageFtrHt As Short
-		Dim intCharHt As Short
+		Dim intSectionCount As Short
 		Dim intNumOfCtls As Short
 		Dim intCurCtl As Short
 		Dim intTmp As Short
@@ -67,7 +67,7 @@ Partial Friend Class frmObjectConverter
 		intDtlHt = 0
 		intPageFtrHt = 0
 		intFtrHt = 0
-		intCharHt = 0
+		intSectionCount = 0
 		intNumOfCtls = 0
 		intPageControls = 0
 		intCurCtl = 0
@@ -102,33 +102,33 @@ Partial Friend Class frmObjectConverter
 		
 		With frmAccessForm
 			' A section the form lacks raises an error, so its height stays 0 and lngError becomes
-			' non-zero. intCharHt therefore counts only the sections that exist. lngError must be
+			' non-zero. intSectionCount therefore counts only the sections that exist. lngError must be
 			' reset after each read, or one missing section would also stop the later ones from
 			' being counted.
 			intHdrHt = .Section(Microsoft.Office.Interop.Access.AcSection.acHeader).Height
 			If lngError = 0 Then
-				intCharHt = intCharHt + 1
+				intSectionCount = intSectionCount + 1
 			End If
 			lngError = 0
 			
 			intPageHdrHt = .Section(Microsoft.Office.Interop.Access.AcSection.acPageHeader).Height
 			If lngError = 0 Then
-				intCharHt = intCharHt + 1
+				intSectionCount = intSectionCount + 1
 			End If
 			lngError = 0
 			intDtlHt = .Section(Microsoft.Office.Interop.Access.AcSection.acDetail).Height
 			If lngError = 0 Then
-				intCharHt = intCharHt + 1
+				intSectionCount = intSectionCount + 1
 			End If
 			lngError = 0
 			intFtrHt = .Section(Microsoft.Office.Interop.Access.AcSection.acFooter).Height
 			If lngError = 0 Then
-				intCharHt = intCharHt + 1
+				intSectionCount = intSectionCount + 1
 			End If
 			lngError = 0
 			intPageFtrHt = .Section(Microsoft.Office.Interop.Access.AcSection.acPageFooter).Height
 			If lngError = 0 Then
-				intCharHt = intCharHt + 1
+				intSectionCount = intSectionCount + 1
 			End If
 			lngError = 0
 			
@@ -662,13 +662,13 @@ Partial Friend Class frmObjectConverter
 			.Text = frmAccessForm.Caption
 			
 			' One band more than the sections found. Example: header, detail and footer present
-			' gives intCharHt 3, then 4, so 4 × 260 = 1040 twips are added to the summed section
+			' gives intSectionCount 3, then 4, so 4 × 260 = 1040 twips are added to the summed section
 			' heights.
-			intCharHt = intCharHt + 1
+			intSectionCount = intSectionCount + 1
 			
-			' Summed section heights plus 260 twips per band counted in intCharHt, converted to
+			' Summed section heights plus 260 twips per band counted in intSectionCount, converted to
 			' pixels.
-			.Height = VB6.TwipsToPixelsY(intFormHt + (intCharHt * 260))
+			.Height = VB6.TwipsToPixelsY(intFormHt + (intSectionCount * 260))
 			.Tag = frmAccessForm.Tag
 			' 120 twips wider than the Access form.
 			.Width = VB6.TwipsToPixelsX(frmAccessForm.Width + 120)
