@@ -22,7 +22,7 @@ Partial Friend Class frmObjectConverter
 		
 		Dim lngError As Integer
 		Dim lngFrmCtlCount As Integer
-		Dim intPageControls As Short
+		Dim intPageIndex As Short
 		Dim intFormHt As Short
 		Dim intHdrHt As Short
 		Dim intFtrHt As Short
@@ -69,7 +69,7 @@ Partial Friend Class frmObjectConverter
 		intFtrHt = 0
 		intSectionCount = 0
 		intNumOfCtls = 0
-		intPageControls = 0
+		intPageIndex = 0
 		intCurCtl = 0
 		intTmp = 0
 		lngCtlsActual = 0
@@ -426,14 +426,14 @@ Partial Friend Class frmObjectConverter
 							' Placed as the controls on its pages are, below the sections above its own
 							' (Choose by Section: 0 detail, 1 header, 2 footer, 3 page header, 4 page footer).
 							objNewCtl.SetBounds(VB6.TwipsToPixelsX(ctlCurCtl.Left), VB6.TwipsToPixelsY(Choose(ctlCurCtl.Section + 1, intHdrHt + intPageHdrHt, 0, intHdrHt + intPageHdrHt + intDtlHt + intPageFtrHt, intHdrHt, intHdrHt + intPageHdrHt + intDtlHt) + ctlCurCtl.Top), VB6.TwipsToPixelsX(ctlCurCtl.Width), VB6.TwipsToPixelsY(ctlCurCtl.Height))
-							intPageControls = 0
+							intPageIndex = 0
 							For	Each pagAccessPage In taAccessTabs.Pages
 								With pagAccessPage
 									objNewCtl.TabPages.Add(.Name, CObj(pagAccessPage).Caption)
 									strFormItems(UBound(strFormItems)) = .Name
 									ReDim Preserve strFormItems(UBound(strFormItems) + 1)
 									
-									For	Each objCtlAccessTabPage In taAccessTabs.Pages(intPageControls).Controls
+									For	Each objCtlAccessTabPage In taAccessTabs.Pages(intPageIndex).Controls
 										strFormItems(UBound(strFormItems)) = objCtlAccessTabPage.Name
 										ReDim Preserve strFormItems(UBound(strFormItems) + 1)
 										strOwner = Replace(objCtlAccessTabPage.Name, " ", "_")
@@ -441,7 +441,7 @@ Partial Friend Class frmObjectConverter
 										' name, for example "0txtName" for a control on the first
 										' page. intCurCtl keeps counting across all tab controls,
 										' and this array also keeps one unused slot at the end.
-										mstrArrPageCtlName(intCurCtl) = intPageControls & objCtlAccessTabPage.Name
+										mstrArrPageCtlName(intCurCtl) = intPageIndex & objCtlAccessTabPage.Name
 										ReDim Preserve mstrArrPageCtlName(UBound(mstrArrPageCtlName) + 1)
 										ctlNewCtl = New Control
 										Select Case objCtlAccessTabPage.ControlType
@@ -532,7 +532,7 @@ Partial Friend Class frmObjectConverter
 										End With
 										intCurCtl = intCurCtl + 1
 									Next 
-									intPageControls = intPageControls + 1
+									intPageIndex = intPageIndex + 1
 								End With
 							Next 
 						Case Microsoft.Office.Interop.Access.AcControlType.acCustomControl
