@@ -35,7 +35,7 @@ Partial Friend Class frmObjectConverter
 		Dim intTmp As Short
 		Dim lngCtlsActual As Short
 		
-		Dim strOwner As String = ""
+		Dim strNewCtlName As String = ""
 		Dim strCtlName As String = ""
 		Dim bIsContainer, bFoundCtl, bCtlFromArray As Boolean
 		Dim ctlNewCtl As Control
@@ -158,7 +158,7 @@ Partial Friend Class frmObjectConverter
 			lngCtlsActual = 1
 			
 			For	Each ctlCurCtl In .Controls
-				strOwner = ""
+				strNewCtlName = ""
 				ProgressBar1(1).Value = lngCtlsActual
 				' Example: control 5 of 20 shows "25%".
 				lblPercent.Text = VB6.Format((lngCtlsActual / intNumOfCtls) * 100, "##") & "%"
@@ -178,10 +178,10 @@ Partial Friend Class frmObjectConverter
 				' array grows by one, so the array always ends with an unused slot.
 				strFormItems(UBound(strFormItems)) = ctlCurCtl.Name
 				ReDim Preserve strFormItems(UBound(strFormItems) + 1)
-				' strOwner is the control name with spaces turned into underscores. It is also the
+				' strNewCtlName is the control name with spaces turned into underscores. It is also the
 				' key used to look up a custom control's class.
 				If Not bFoundCtl Then
-					strOwner = Replace(ctlCurCtl.Name, " ", "_")
+					strNewCtlName = Replace(ctlCurCtl.Name, " ", "_")
 					
 					'add the visible class of the New control or custom control
 					' A control type not listed below is previewed as a plain control.
@@ -291,7 +291,7 @@ Partial Friend Class frmObjectConverter
 							For	Each objCtlGrpCtl In optAccessGrp.Controls
 								strFormItems(UBound(strFormItems)) = objCtlGrpCtl.Name
 								ReDim Preserve strFormItems(UBound(strFormItems) + 1)
-								strOwner = Replace(objCtlGrpCtl.Name, " ", "_")
+								strNewCtlName = Replace(objCtlGrpCtl.Name, " ", "_")
 								ctlNewCtl = New Control
 								Select Case objCtlGrpCtl.ControlType
 									Case Microsoft.Office.Interop.Access.AcControlType.acLabel
@@ -345,7 +345,7 @@ Partial Friend Class frmObjectConverter
 										strCtlType = "TabControl"
 										ctlNewCtl = New TabControl
 									Case Microsoft.Office.Interop.Access.AcControlType.acCustomControl
-										strClass = frmAccessForm.Controls(strOwner).Class
+										strClass = frmAccessForm.Controls(strNewCtlName).Class
 										strCtlType = strClass
 										ctlNewCtl = New PictureBox
 								End Select
@@ -436,7 +436,7 @@ Partial Friend Class frmObjectConverter
 									For	Each objCtlAccessTabPage In taAccessTabs.Pages(intPageIndex).Controls
 										strFormItems(UBound(strFormItems)) = objCtlAccessTabPage.Name
 										ReDim Preserve strFormItems(UBound(strFormItems) + 1)
-										strOwner = Replace(objCtlAccessTabPage.Name, " ", "_")
+										strNewCtlName = Replace(objCtlAccessTabPage.Name, " ", "_")
 										' Each entry is the page index followed by the control
 										' name, for example "0txtName" for a control on the first
 										' page. intCurCtl keeps counting across all tab controls,
@@ -496,14 +496,14 @@ Partial Friend Class frmObjectConverter
 												strCtlType = "TabControl"
 												ctlNewCtl = New TabControl
 											Case Microsoft.Office.Interop.Access.AcControlType.acCustomControl
-												strClass = frmAccessForm.Controls(strOwner).Class
+												strClass = frmAccessForm.Controls(strNewCtlName).Class
 												strCtlType = strClass
 												ctlNewCtl = New PictureBox
 										End Select
 										
 										Form1.Controls.Add(ctlNewCtl)
 										With ctlNewCtl
-											.Name = strOwner
+											.Name = strNewCtlName
 											.Text = objCtlAccessTabPage.Caption
 											.BackColor = ColorTranslator.FromWin32(objCtlAccessTabPage.BackColor)
 											If Not Len(strDataControlCaption) = 0 Then
@@ -538,7 +538,7 @@ Partial Friend Class frmObjectConverter
 						Case Microsoft.Office.Interop.Access.AcControlType.acCustomControl
 							' The Access class name is kept in strCtlType, and the control is
 							' previewed as a picture box.
-							strClass = .Controls(strOwner).Class
+							strClass = .Controls(strNewCtlName).Class
 							strCtlType = strClass
 							ctlNewCtl = New PictureBox
 					End Select
