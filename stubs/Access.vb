@@ -1,5 +1,5 @@
 ' Stand-in for Microsoft Access automation (Microsoft.Office.Interop.Access). This is not the real
-' library: it is a plain stand-in that reads the stand-in database XML file (shared/STANDINS.md) and
+' library: it is a plain stand-in that reads the stand-in database XML file (README.md) and
 ' offers only the types and members the program uses. As in the interop assembly the program
 ' declares interfaces; the classes behind them carry the real class names (ApplicationClass,
 ' FormClass, TextBoxClass, ...) because the program compares GetType().Name with them.
@@ -217,7 +217,7 @@ Namespace Microsoft.Office.Interop.Access
             Return parent.Elements(kind).FirstOrDefault(Function(x) Same(Attr(x, "Name"), CStr(name)))
         End Function
 
-        ' Rule 1: every auto-property (backing field _Name) takes the attribute of that name,
+        ' Every auto-property (backing field _Name) takes the attribute of that name,
         ' converted to its type; a String the file leaves out keeps its default or becomes "", other types keep their default.
         Friend Sub Fill(target As Object, e As XElement)
             Dim t = target.GetType()

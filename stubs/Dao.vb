@@ -1,6 +1,6 @@
 ' Stand-in for DAO as reached through Access (Microsoft.Office.Interop.Access.Dao, the program's
 ' alias dao). This is not the real library: it is a plain stand-in that reads the stand-in database
-' XML file (shared/STANDINS.md) through the Access stand-in, with only the types and members the
+' XML file (README.md) through the Access stand-in, with only the types and members the
 ' program uses. The collections are live views of the file's elements.
 Option Infer On
 

@@ -1,6 +1,6 @@
 ' Stand-in for the Office command bars (Microsoft.Office.Core) as reached through Access. This is
 ' not the real library: it is a plain stand-in used with the Access stand-in, which reads the
-' stand-in database XML file (shared/STANDINS.md). Command bars are made on first use by name and
+' stand-in database XML file (README.md). Command bars are made on first use by name and
 ' keep their Enabled setting; Balloon is only a type name.
 Option Infer On
 
