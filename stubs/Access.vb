@@ -235,13 +235,13 @@ Namespace Microsoft.Office.Interop.Access
     ' over a snapshot, an unknown key raising the collection's error number.
     Public Class StandInCollection(Of T)
         Implements IEnumerable
-        Friend ReadOnly Source As Func(Of IList(Of T)), KeyOf As Func(Of T, String), Missing As Integer, What As String
+        Friend ReadOnly Source As Func(Of IList(Of T)), KeyOf As Func(Of T, String), MissingError As Integer, MissingText As String
 
-        Friend Sub New(source As Func(Of IList(Of T)), keyOf As Func(Of T, String), missing As Integer, what As String)
-            Me.Source = source : Me.KeyOf = keyOf : Me.Missing = missing : Me.What = what
+        Friend Sub New(source As Func(Of IList(Of T)), keyOf As Func(Of T, String), missingError As Integer, missingText As String)
+            Me.Source = source : Me.KeyOf = keyOf : Me.MissingError = missingError : Me.MissingText = missingText
         End Sub
 
-        Friend Function N() As Integer
+        Friend Function ItemCount() As Integer
             Return Source().Count
         End Function
 
@@ -254,7 +254,7 @@ Namespace Microsoft.Office.Interop.Access
             ElseIf key IsNot Nothing AndAlso IsNumeric(key) AndAlso CInt(key) >= 0 AndAlso CInt(key) < items.Count Then
                 Return items(CInt(key))
             End If
-            Throw Fail(Missing, Replace(What, "|", CStr(key)))
+            Throw Fail(MissingError, Replace(MissingText, "|", CStr(key)))
         End Function
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
@@ -870,7 +870,7 @@ Namespace Microsoft.Office.Interop.Access
 
         Public ReadOnly Property Count As Integer Implements Controls.Count
             Get
-                Return N()
+                Return ItemCount()
             End Get
         End Property
 
@@ -891,7 +891,7 @@ Namespace Microsoft.Office.Interop.Access
 
         Public ReadOnly Property Count As Integer
             Get
-                Return N()
+                Return ItemCount()
             End Get
         End Property
 
@@ -927,7 +927,7 @@ Namespace Microsoft.Office.Interop.Access
 
         Public ReadOnly Property Count As Integer Implements Reports.Count
             Get
-                Return N()
+                Return ItemCount()
             End Get
         End Property
 

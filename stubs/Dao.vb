@@ -249,7 +249,7 @@ Namespace Microsoft.Office.Interop.Access.Dao
 
         Public ReadOnly Property Count As Short Implements Documents.Count
             Get
-                Return CShort(N())
+                Return CShort(ItemCount())
             End Get
         End Property
 
@@ -294,7 +294,7 @@ Namespace Microsoft.Office.Interop.Access.Dao
 
         Public ReadOnly Property Count As Short Implements QueryDefs.Count
             Get
-                Return CShort(N())
+                Return CShort(ItemCount())
             End Get
         End Property
 
@@ -347,14 +347,14 @@ Namespace Microsoft.Office.Interop.Access.Dao
         Implements Properties
         Private ReadOnly Owner As Object
 
-        Friend Sub New(owner As Object, el As XElement, missing As Integer)
-            MyBase.New(Function() el.Attributes().Select(Function(a) New PropertyClass(a.Name.LocalName, a.Value)).ToList(), Function(p) p.Name, missing, If(missing = 3270, "Property not found.", "You entered an expression that has an invalid reference to the property |."))
+        Friend Sub New(owner As Object, el As XElement, missingError As Integer)
+            MyBase.New(Function() el.Attributes().Select(Function(a) New PropertyClass(a.Name.LocalName, a.Value)).ToList(), Function(p) p.Name, missingError, If(missingError = 3270, "Property not found.", "You entered an expression that has an invalid reference to the property |."))
             Me.Owner = owner
         End Sub
 
         Public ReadOnly Property Count As Short Implements Properties.Count
             Get
-                Return CShort(N())
+                Return CShort(ItemCount())
             End Get
         End Property
 
