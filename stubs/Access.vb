@@ -468,11 +468,11 @@ Namespace Microsoft.Office.Interop.Access
         Friend ReadOnly App As ApplicationClass, ParentForm As DesignObject
         Friend ReadOnly All As New List(Of ControlClass), Sections As New List(Of SectionClass)
         Private Shared ReadOnly ClassOf As New Dictionary(Of Integer, Type) From {
-            {100, GetType(LabelClass)}, {101, GetType(RectangleClass)}, {102, GetType(LineClass)}, {103, GetType(ImageClass)},
-            {104, GetType(CommandButtonClass)}, {105, GetType(OptionButtonClass)}, {106, GetType(CheckBoxClass)}, {107, GetType(OptionGroupClass)},
-            {108, GetType(BoundObjectFrameClass)}, {109, GetType(TextBoxClass)}, {110, GetType(ListBoxClass)}, {111, GetType(ComboBoxClass)},
-            {112, GetType(SubFormClass)}, {114, GetType(ObjectFrameClass)}, {118, GetType(PageBreakClass)}, {119, GetType(CustomControlClass)},
-            {122, GetType(ToggleButtonClass)}, {123, GetType(TabControlClass)}, {124, GetType(PageClass)}}
+            {AcControlType.acLabel, GetType(LabelClass)}, {AcControlType.acRectangle, GetType(RectangleClass)}, {AcControlType.acLine, GetType(LineClass)}, {AcControlType.acImage, GetType(ImageClass)},
+            {AcControlType.acCommandButton, GetType(CommandButtonClass)}, {AcControlType.acOptionButton, GetType(OptionButtonClass)}, {AcControlType.acCheckBox, GetType(CheckBoxClass)}, {AcControlType.acOptionGroup, GetType(OptionGroupClass)},
+            {AcControlType.acBoundObjectFrame, GetType(BoundObjectFrameClass)}, {AcControlType.acTextBox, GetType(TextBoxClass)}, {AcControlType.acListBox, GetType(ListBoxClass)}, {AcControlType.acComboBox, GetType(ComboBoxClass)},
+            {AcControlType.acSubform, GetType(SubFormClass)}, {AcControlType.acObjectFrame, GetType(ObjectFrameClass)}, {AcControlType.acPageBreak, GetType(PageBreakClass)}, {AcControlType.acCustomControl, GetType(CustomControlClass)},
+            {AcControlType.acToggleButton, GetType(ToggleButtonClass)}, {AcControlType.acTabCtl, GetType(TabControlClass)}, {AcControlType.acPage, GetType(PageClass)}}
 
         Friend Sub New(app As ApplicationClass, el As XElement, parentForm As DesignObject)
             Me.App = app : E = el : Me.ParentForm = parentForm
