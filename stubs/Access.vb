@@ -1,5 +1,5 @@
 ' Stand-in for Microsoft Access automation (Microsoft.Office.Interop.Access). This is not the real
-' library: it is a plain stand-in that reads the stand-in database XML file (shared/STANDINS.md) and
+' library: it is a plain stand-in that reads the stand-in database XML file (README.md) and
 ' offers only the types and members the program uses. As in the interop assembly the program
 ' declares interfaces; the classes behind them carry the real class names (ApplicationClass,
 ' FormClass, TextBoxClass, ...) because the program compares GetType().Name with them.
@@ -217,7 +217,7 @@ Namespace Microsoft.Office.Interop.Access
             Return parent.Elements(kind).FirstOrDefault(Function(x) Same(Attr(x, "Name"), CStr(name)))
         End Function
 
-        ' Rule 1: every auto-property (backing field _Name) takes the attribute of that name,
+        ' Every auto-property (backing field _Name) takes the attribute of that name,
         ' converted to its type; a String the file leaves out keeps its default or becomes "", other types keep their default.
         Friend Sub Fill(target As Object, e As XElement)
             Dim t = target.GetType()
@@ -235,13 +235,13 @@ Namespace Microsoft.Office.Interop.Access
     ' over a snapshot, an unknown key raising the collection's error number.
     Public Class StandInCollection(Of T)
         Implements IEnumerable
-        Friend ReadOnly Source As Func(Of IList(Of T)), KeyOf As Func(Of T, String), Missing As Integer, What As String
+        Friend ReadOnly Source As Func(Of IList(Of T)), KeyOf As Func(Of T, String), MissingError As Integer, MissingText As String
 
-        Friend Sub New(source As Func(Of IList(Of T)), keyOf As Func(Of T, String), missing As Integer, what As String)
-            Me.Source = source : Me.KeyOf = keyOf : Me.Missing = missing : Me.What = what
+        Friend Sub New(source As Func(Of IList(Of T)), keyOf As Func(Of T, String), missingError As Integer, missingText As String)
+            Me.Source = source : Me.KeyOf = keyOf : Me.MissingError = missingError : Me.MissingText = missingText
         End Sub
 
-        Friend Function N() As Integer
+        Friend Function ItemCount() As Integer
             Return Source().Count
         End Function
 
@@ -254,7 +254,7 @@ Namespace Microsoft.Office.Interop.Access
             ElseIf key IsNot Nothing AndAlso IsNumeric(key) AndAlso CInt(key) >= 0 AndAlso CInt(key) < items.Count Then
                 Return items(CInt(key))
             End If
-            Throw Fail(Missing, Replace(What, "|", CStr(key)))
+            Throw Fail(MissingError, Replace(MissingText, "|", CStr(key)))
         End Function
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
@@ -468,11 +468,11 @@ Namespace Microsoft.Office.Interop.Access
         Friend ReadOnly App As ApplicationClass, ParentForm As DesignObject
         Friend ReadOnly All As New List(Of ControlClass), Sections As New List(Of SectionClass)
         Private Shared ReadOnly ClassOf As New Dictionary(Of Integer, Type) From {
-            {100, GetType(LabelClass)}, {101, GetType(RectangleClass)}, {102, GetType(LineClass)}, {103, GetType(ImageClass)},
-            {104, GetType(CommandButtonClass)}, {105, GetType(OptionButtonClass)}, {106, GetType(CheckBoxClass)}, {107, GetType(OptionGroupClass)},
-            {108, GetType(BoundObjectFrameClass)}, {109, GetType(TextBoxClass)}, {110, GetType(ListBoxClass)}, {111, GetType(ComboBoxClass)},
-            {112, GetType(SubFormClass)}, {114, GetType(ObjectFrameClass)}, {118, GetType(PageBreakClass)}, {119, GetType(CustomControlClass)},
-            {122, GetType(ToggleButtonClass)}, {123, GetType(TabControlClass)}, {124, GetType(PageClass)}}
+            {AcControlType.acLabel, GetType(LabelClass)}, {AcControlType.acRectangle, GetType(RectangleClass)}, {AcControlType.acLine, GetType(LineClass)}, {AcControlType.acImage, GetType(ImageClass)},
+            {AcControlType.acCommandButton, GetType(CommandButtonClass)}, {AcControlType.acOptionButton, GetType(OptionButtonClass)}, {AcControlType.acCheckBox, GetType(CheckBoxClass)}, {AcControlType.acOptionGroup, GetType(OptionGroupClass)},
+            {AcControlType.acBoundObjectFrame, GetType(BoundObjectFrameClass)}, {AcControlType.acTextBox, GetType(TextBoxClass)}, {AcControlType.acListBox, GetType(ListBoxClass)}, {AcControlType.acComboBox, GetType(ComboBoxClass)},
+            {AcControlType.acSubform, GetType(SubFormClass)}, {AcControlType.acObjectFrame, GetType(ObjectFrameClass)}, {AcControlType.acPageBreak, GetType(PageBreakClass)}, {AcControlType.acCustomControl, GetType(CustomControlClass)},
+            {AcControlType.acToggleButton, GetType(ToggleButtonClass)}, {AcControlType.acTabCtl, GetType(TabControlClass)}, {AcControlType.acPage, GetType(PageClass)}}
 
         Friend Sub New(app As ApplicationClass, el As XElement, parentForm As DesignObject)
             Me.App = app : E = el : Me.ParentForm = parentForm
@@ -870,7 +870,7 @@ Namespace Microsoft.Office.Interop.Access
 
         Public ReadOnly Property Count As Integer Implements Controls.Count
             Get
-                Return N()
+                Return ItemCount()
             End Get
         End Property
 
@@ -891,7 +891,7 @@ Namespace Microsoft.Office.Interop.Access
 
         Public ReadOnly Property Count As Integer
             Get
-                Return N()
+                Return ItemCount()
             End Get
         End Property
 
@@ -927,7 +927,7 @@ Namespace Microsoft.Office.Interop.Access
 
         Public ReadOnly Property Count As Integer Implements Reports.Count
             Get
-                Return N()
+                Return ItemCount()
             End Get
         End Property
 
