@@ -1,6 +1,4 @@
-Imports CustAccess = Microsoft.Office.Interop.Access
-Imports GigaAccess = Microsoft.Office.Interop.Access 'Microsoft Access Primary Interop Assembly from Microsoft.
-Imports MSForms = System.Windows.Forms
+Imports Access = Microsoft.Office.Interop.Access
 Imports VB = Microsoft.VisualBasic
 
 Partial Friend Class frmObjectConverter
@@ -78,21 +76,21 @@ Partial Friend Class frmObjectConverter
 
 
                 Select Case oExistingCtls.ControlType
-                    Case GigaAccess.AcControlType.acLabel
+                    Case Access.AcControlType.acLabel
                         intCtrlType = 3
 
-                    Case GigaAccess.AcControlType.acTextBox
+                    Case Access.AcControlType.acTextBox
                         ' A text box whose source starts with "=" is written as a calculated item
                         ' (13). Any other text box is a bound field (4).
                         intCtrlType = IIf(VB.Left(oExistingCtls.ControlSource, 1) = "=" And Not VB.Left(oExistingCtls.ControlSource, 2) = Chr(34), 13, 4)
 
-                    Case GigaAccess.AcControlType.acLine
+                    Case Access.AcControlType.acLine
                         intCtrlType = 5
 
-                    Case GigaAccess.AcControlType.acRectangle
+                    Case Access.AcControlType.acRectangle
                         intCtrlType = 6
 
-                    Case GigaAccess.AcControlType.acImage
+                    Case Access.AcControlType.acImage
                         intCtrlType = 7
 
                     Case Else
