@@ -39,22 +39,22 @@ Partial Friend Class frmObjectConverter
 			mintGroupLevel3Ftr = 0
 			mintGroupLevel4Ftr = 0
 			
-			mintFrmHdr = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acHeader).Height)
-			mintFrmPgHdr = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acPageHeader).Height)
-			mintGroupLevel1Hdr = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acGroupLevel1Header).Height)
-			mintGroupLevel2Hdr = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acGroupLevel2Header).Height)
-			mintGroupLevel3Hdr = CShort(.Section(9).Height)
-			mintGroupLevel4Hdr = CShort(.Section(11).Height)
-			mintFrmDetail = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acDetail).Height)
-			mintGroupLevel1Ftr = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acGroupLevel1Footer).Height)
-			mintGroupLevel2Ftr = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acGroupLevel2Footer).Height)
-			mintGroupLevel3Ftr = CShort(.Section(10).Height)
-			mintGroupLevel4Ftr = CShort(.Section(12).Height)
-			mintFrmPgFtr = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acPageFooter).Height)
-			mintFrmFooter = CShort(.Section(Microsoft.Office.Interop.Access.AcSection.acFooter).Height)
+			mintFrmHdr = .Section(Microsoft.Office.Interop.Access.AcSection.acHeader).Height
+			mintFrmPgHdr = .Section(Microsoft.Office.Interop.Access.AcSection.acPageHeader).Height
+			mintGroupLevel1Hdr = .Section(Microsoft.Office.Interop.Access.AcSection.acGroupLevel1Header).Height
+			mintGroupLevel2Hdr = .Section(Microsoft.Office.Interop.Access.AcSection.acGroupLevel2Header).Height
+			mintGroupLevel3Hdr = .Section(9).Height
+			mintGroupLevel4Hdr = .Section(11).Height
+			mintFrmDetail = .Section(Microsoft.Office.Interop.Access.AcSection.acDetail).Height
+			mintGroupLevel1Ftr = .Section(Microsoft.Office.Interop.Access.AcSection.acGroupLevel1Footer).Height
+			mintGroupLevel2Ftr = .Section(Microsoft.Office.Interop.Access.AcSection.acGroupLevel2Footer).Height
+			mintGroupLevel3Ftr = .Section(10).Height
+			mintGroupLevel4Ftr = .Section(12).Height
+			mintFrmPgFtr = .Section(Microsoft.Office.Interop.Access.AcSection.acPageFooter).Height
+			mintFrmFooter = .Section(Microsoft.Office.Interop.Access.AcSection.acFooter).Height
 			' Sum of all section heights plus 120 extra. With a 1440 header, a 5760 detail and
-			' nothing else, this gives 7320. A total over 32767 raises error 6 in Short
-			' arithmetic.
+			' nothing else, this gives 7320. A total over 32767 raises error 6 in the
+			' conversion to Short.
 			mlngObjHeight = CShort(mintFrmHdr + mintFrmPgHdr + mintGroupLevel1Hdr + mintGroupLevel2Hdr + mintGroupLevel3Hdr + mintGroupLevel4Hdr + mintFrmDetail + mintGroupLevel1Ftr + mintGroupLevel2Ftr + mintGroupLevel3Ftr + mintGroupLevel4Ftr + mintFrmPgFtr + mintFrmFooter + 120)
 			' The window height never exceeds 11520. This also applies after the overflow handler
 			' sets 32767, because Resume Next returns here.
@@ -66,7 +66,7 @@ Partial Friend Class frmObjectConverter
 			PrintLine(1, "VERSION 5.00")
 			PrintLine(1, "Begin {78E93846-85FD-11D0-8487-00A0C90DC8A9} " & mstrConvName)
 			' Effects 0 and 1 pass through unchanged. Any value of 2 or more becomes 1.
-			lngSpecialEffect = CShort(IIf(.Section(Microsoft.Office.Interop.Access.AcSection.acDetail).SpecialEffect >= 2, 1, .Section(Microsoft.Office.Interop.Access.AcSection.acDetail).SpecialEffect))
+			lngSpecialEffect = IIf(.Section(Microsoft.Office.Interop.Access.AcSection.acDetail).SpecialEffect >= 2, 1, .Section(Microsoft.Office.Interop.Access.AcSection.acDetail).SpecialEffect)
 			PrintLine(1, "   BorderStyle   = " & .BorderStyle)
 			' A blank or all-space caption is written as it stands. Otherwise the trimmed caption
 			' goes through CheckObjProp. The same value is written again as Title.
@@ -77,9 +77,9 @@ Partial Friend Class frmObjectConverter
 			PrintLine(1, "   ClientTop       = " & 345)
 			' The client width is capped at 15360, while the report width below is capped at
 			' 11520.
-			PrintLine(1, "   ClientWidth     = " & IIf(.Width > 15360, CShort(15360), .Width))
+			PrintLine(1, "   ClientWidth     = " & IIf(.Width > 15360, 15360S, .Width))
 			PrintLine(1, "   _Version        = " & RPT_VERSION)
-			PrintLine(1, "   ReportWidth     = " & IIf(.Width > 11520, CShort(11520), .Width))
+			PrintLine(1, "   ReportWidth     = " & IIf(.Width > 11520, 11520S, .Width))
 			
 			PrintLine(1, "   BeginProperty Font")
 			PrintLine(1, "      Name          = """ & .FontName & """")
