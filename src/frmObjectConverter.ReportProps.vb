@@ -138,8 +138,8 @@ PrintDataRepeaterTemplateProps_Err:
             mintGroupLevel4Ftr = .Section(12).Height
             mintFrmPgFtr = .Section(Access.AcSection.acPageFooter).Height
             mintFrmFooter = .Section(Access.AcSection.acFooter).Height
-            ' All values are Shorts, so a sum above 32767 raises error 6. The handler then sets
-            ' 32767, and the cap below reduces it to 11520.
+            ' The heights are Integers, so the sum cannot overflow; a sum above 11520 is cut to
+            ' 11520 by the cap below.
             mlngObjHeight = mintFrmHdr + mintFrmPgHdr + mintGroupLevel1Hdr + mintGroupLevel2Hdr + mintGroupLevel3Hdr + mintGroupLevel4Hdr + mintFrmDetail + mintGroupLevel1Ftr + mintGroupLevel2Ftr + mintGroupLevel3Ftr + mintGroupLevel4Ftr + mintFrmPgFtr + mintFrmFooter + 120
             ' 720 * 16 = 11520 is the largest client height written.
             If mlngObjHeight > 720 * 16 Then
@@ -190,7 +190,6 @@ GetAccReportProps_Err:
 
     Sub GetAccDataReportProps()
 
-        Dim noob As Object = Nothing
         Dim intG As Short
         Dim parrSectionStats() As Short
         Dim intB As Short, intC As Short, intH As Short, intJ As Short, intK As Short, intL As Short, intM As Short
