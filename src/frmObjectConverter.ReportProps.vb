@@ -193,16 +193,16 @@ GetAccReportProps_Err:
         Dim intG As Short
         Dim parrSectionStats() As Short
         Dim intB As Short, intC As Short, intH As Short, intJ As Short, intK As Short, intL As Short, intM As Short
-        Dim acFmtIdx As Short
-        Dim lngResp As Integer
+        Dim intSectionIdx As Short
+        Dim lngErr As Integer
         Dim strMyStr As String
         Dim strMyMsg As String, strMyHld As String
         Dim strCtrlType As String
 
 
         strMyStr = "" : strMyMsg = "" : strMyHld = "" : strCtrlType = ""
-        lngResp = 0 : intK = 0 : intC = 0 : intH = 0
-        intG = 0 : acFmtIdx = 0 : intL = 0 : intJ = 0
+        lngErr = 0 : intK = 0 : intC = 0 : intH = 0
+        intG = 0 : intSectionIdx = 0 : intL = 0 : intJ = 0
         ' The array starts with one slot. Each visible section fills the last slot and adds
         ' another, so one unused slot is always left at the end.
         intB = 0 : intM = 0 : ReDim parrSectionStats(0)
@@ -231,62 +231,62 @@ GetAccReportProps_Err:
             PrintLine(3, "   NumSections   = " & intC)
 
             For intB = 0 To 12
-                ' The handler stores each error number in lngResp. It is reset so that an error in
+                ' The handler stores each error number in lngErr. It is reset so that an error in
                 ' an earlier section cannot suppress this one.
-                lngResp = 0
+                lngErr = 0
                 '
                 '   There are 13 sections available in Access, numbered 0 to 12.
                 '
-                If .Section(acFmtIdx).Visible Then
+                If .Section(intSectionIdx).Visible Then
                     '
                     '   Only process sections marked for printing.
                     '
-                    If lngResp <> 2462 Then
+                    If lngErr <> 2462 Then
                         '
                         '   No error occurred so far.
                         '
-                        parrSectionStats(intM) = acFmtIdx
+                        parrSectionStats(intM) = intSectionIdx
                         ' Visible indexes are stored in ascending order, from 0 to 12.
                         ReDim Preserve parrSectionStats(UBound(parrSectionStats) + 1)
                         intM = intM + 1
                     End If
                 End If
-                acFmtIdx = acFmtIdx + 1
+                intSectionIdx = intSectionIdx + 1
             Next intB
 
             ' The walk starts from the second stored index, because entry 0 holds the lowest
             ' visible index.
-            acFmtIdx = parrSectionStats(1)
+            intSectionIdx = parrSectionStats(1)
             intL = GetMaxNum(parrSectionStats)
             ' The For bounds are fixed when the loop starts. intB only counts iterations while
-            ' acFmtIdx is changed inside the body.
-            intJ = acFmtIdx + intC
+            ' intSectionIdx is changed inside the body.
+            intJ = intSectionIdx + intC
             intM = 0
-            For intB = acFmtIdx To intJ - 1
-                lngResp = 0
+            For intB = intSectionIdx To intJ - 1
+                lngErr = 0
                 ' If reading the section fails, Resume Next continues inside this block. The
-                ' lngResp test below catches that case.
-                If .Section(acFmtIdx).Visible Then
+                ' lngErr test below catches that case.
+                If .Section(intSectionIdx).Visible Then
                     '
                     '   Only process sections marked for printing.
                     '
-                    If lngResp <> 2462 Then
+                    If lngErr <> 2462 Then
                         '
                         '   No error occurred so far.
                         '
-                        mstrSectionName = .Section(acFmtIdx).Name
+                        mstrSectionName = .Section(intSectionIdx).Name
 
-                        PrintReportSection(acFmtIdx, intM)
-                        intH = .Section(acFmtIdx).Controls.Count
+                        PrintReportSection(intSectionIdx, intM)
+                        intH = .Section(intSectionIdx).Controls.Count
                         PrintLine(3, "      NumControls     = " & intH)
                         If intH > 0 Then
-                            PrintReportSectionControls(acFmtIdx, intH)
+                            PrintReportSectionControls(intSectionIdx, intH)
                         End If
                         PrintLine(3, "   EndProperty   ' Section" & LTrim(Str$(intM)))
                     Else
                         ' The section could not be read, so it is named from its index and written
                         ' with no controls.
-                        Select Case acFmtIdx
+                        Select Case intSectionIdx
                             Case Access.AcSection.acDetail
                                 mstrSectionName = "Detail"
                             Case Access.AcSection.acHeader
@@ -315,7 +315,7 @@ GetAccReportProps_Err:
                                 mstrSectionName = "Group4Footer"
                         End Select
 
-                        PrintReportSection(acFmtIdx, intM)
+                        PrintReportSection(intSectionIdx, intM)
                         PrintLine(3, "      NumControls     = 0")
                         PrintLine(3, "   EndProperty   ' Section" & LTrim(Str$(intM)))
                     End If
@@ -323,47 +323,47 @@ GetAccReportProps_Err:
                 '
                 '   Move on to the next Access section in print order.
                 '
-                Select Case acFmtIdx
+                Select Case intSectionIdx
                     Case 1, 3           'Header, Page Header
-                        acFmtIdx = acFmtIdx + 2
+                        intSectionIdx = intSectionIdx + 2
                     Case 5, 7, 9        'Group Headers
                         ' When no higher group header remains, the walk moves to Detail (0).
-                        If acFmtIdx + 2 >= intL Then
-                            acFmtIdx = 0
+                        If intSectionIdx + 2 >= intL Then
+                            intSectionIdx = 0
                         Else
-                            acFmtIdx = acFmtIdx + 2
+                            intSectionIdx = intSectionIdx + 2
                         End If
                     Case 11             'Group4Hdr is highest section possible.
-                        acFmtIdx = 0
+                        intSectionIdx = 0
                     Case Access.AcSection.acDetail
                         ' Detail is followed by the innermost group footer, or by the page footer
                         ' when there are no groups. Any other count goes to the report footer (2).
                         If intC = 5 Then
                             Select Case intG
                                 Case 1
-                                    acFmtIdx = 6
+                                    intSectionIdx = 6
                                 Case 2
-                                    acFmtIdx = 8
+                                    intSectionIdx = 8
                                 Case 3
-                                    acFmtIdx = 10
+                                    intSectionIdx = 10
                                 Case 4
-                                    acFmtIdx = 12
+                                    intSectionIdx = 12
                             End Select
                         ElseIf intC = 7 Then
-                            acFmtIdx = 6
+                            intSectionIdx = 6
                         ElseIf intC = 9 Then
-                            acFmtIdx = 8
+                            intSectionIdx = 8
                         ElseIf intC = 11 Then
-                            acFmtIdx = 10
+                            intSectionIdx = 10
                         ElseIf intC = 3 Then
-                            acFmtIdx = Access.AcSection.acPageFooter
+                            intSectionIdx = Access.AcSection.acPageFooter
                         Else
-                            acFmtIdx = 2
+                            intSectionIdx = 2
                         End If
                     Case Access.AcSection.acPageFooter, 6, 8, 10, 12   'PageFooter, Group Footers
                         ' Each footer steps down by 2, ending at the page footer (4) and then the
                         ' report footer (2).
-                        acFmtIdx = acFmtIdx - 2
+                        intSectionIdx = intSectionIdx - 2
                 End Select
                 intM = intM + 1
             Next
@@ -383,7 +383,7 @@ GetAccReportProps_Err:
 GetAccDataReportProps_Err:
         ' The error number is kept so that the section loops can tell a failed read from a normal
         ' one.
-        lngResp = Err.Number
+        lngErr = Err.Number
         Select Case Err.Number
             Case 6
                 mlngObjHeight = 32767
