@@ -24,8 +24,8 @@ Partial Friend Class frmObjectConverter
         Dim intSubReportNameEnd As Short
         Dim intCtrlType As Short
         Dim intFunctionType As Short
-        Dim intFirstWeekOfYear As Short
-        Dim intResult As Boolean
+        Dim intTableOrQuery As Short
+        Dim blnAllowed As Boolean
         Dim qdf As DAO.QueryDef
         Dim rst As DAO.Recordset
         Dim k2 As Short
@@ -49,7 +49,7 @@ Partial Friend Class frmObjectConverter
         intSubReportNameStart = 0
         intSubReportNameEnd = 0
         intFunctionType = 0
-        intFirstWeekOfYear = 0
+        intTableOrQuery = 0
         intCount = 0
         i = 0
         j = 0
@@ -99,28 +99,28 @@ Partial Friend Class frmObjectConverter
 
                 End Select
 
-                intResult = False
+                blnAllowed = False
 
                 ' Labels, lines, rectangles and images are written in every section. Bound fields
                 ' are written only in sections 0, 5 and 6 or above, and calculated items only in
                 ' section 2 and 6 or above. Anything else falls to the substitute branch below.
                 Select Case intCtrlType
                     Case 3, 5, 6, 7
-                        intResult = True
+                        blnAllowed = True
 
                     Case 4
                         If intSectionNum = 0 Or intSectionNum = 5 Or intSectionNum >= 6 Then
-                            intResult = True
+                            blnAllowed = True
                         End If
 
                     Case 13
                         If intSectionNum = 2 Or intSectionNum >= 6 Then
-                            intResult = True
+                            blnAllowed = True
                         End If
 
                 End Select
 
-                If intResult Then
+                If blnAllowed Then
                     ' Item keys use the control's index in the section, so a substituted control
                     ' keeps the same number.
                     PrintLine(1, "      ItemType" & LTrim$(Str(intCount)) & " = " & intCtrlType)
@@ -237,9 +237,9 @@ Partial Friend Class frmObjectConverter
                                 ' A zero result sends the source through the query and SQL paths.
                                 ' Any other result opens it directly, and the data member then
                                 ' comes from the field's SourceTable.
-                                intFirstWeekOfYear = TableOrQuery(mstrRptRecordSrc)
+                                intTableOrQuery = TableOrQuery(mstrRptRecordSrc)
 
-                                If intFirstWeekOfYear = 0 Then
+                                If intTableOrQuery = 0 Then
                                     ' A source starting with SELECT or TRANSF, in any case, is
                                     ' SQL; anything else is looked up as a saved query.
                                     If Not (UCase$(VB.Left(mstrRptRecordSrc, 6)) = "SELECT") And Not (UCase$(VB.Left(mstrRptRecordSrc, 6)) = "TRANSF") Then
@@ -301,7 +301,7 @@ Partial Friend Class frmObjectConverter
                                             ' member, and the scan stops there. If no field
                                             ' matches, no DataMember line is written.
                                             If .Name = strFieldName Then
-                                                If intFirstWeekOfYear = 0 Then
+                                                If intTableOrQuery = 0 Then
                                                     If (UCase$(VB.Left(mstrRptRecordSrc, 6)) = "SELECT") Or (UCase$(VB.Left(mstrRptRecordSrc, 6)) = "TRANSF") Then
                                                         ' An inline SQL source has no query name to use, so
                                                         ' it is given the data member "Command1".
