@@ -37,19 +37,19 @@ Partial Friend Class frmObjectConverter
 		Dim DAOfld As DAO.Field
 		Dim rel As DAO.Relation
 		Dim rst As DAO.Recordset
-		Dim strChkSection As String
+		Dim strWhere As String
 		Dim intCounter As Short
 		Dim intRptSections As Short
 		Dim intTmpPos1 As Short
-		Dim intTmpPos2 As Short
+		Dim intRecordset As Short
 		Dim intTmpPos3 As Short
 		Dim intPos As Short
 		Dim intParentTableType As Short
-		Dim intIndex As Short
-		Dim intFldIndex As Short
+		Dim intTableOrQuery As Short
+		Dim intNumFields As Short
 		Dim intLevel As Short
 		Dim intNumRecordsets As Short
-		Dim intRelIndex As Short
+		Dim intRelationCount As Short
 		Dim intTmpRelCnt As Short
 		Dim blnFormFound As Boolean
 		Dim blnExtractSQL As Boolean
@@ -58,19 +58,19 @@ Partial Friend Class frmObjectConverter
         strFrmHdrTag = ""
 		strSQL = ""
 		strSectionName = ""
-		strChkSection = ""
+		strWhere = ""
 		strTag = ""
         lngErr = 0
         intCounter = 0
 		intRptSections = 0
 		intTmpPos1 = 0
-		intTmpPos2 = 0
+		intRecordset = 0
 		intTmpPos3 = 0
 		intPos = 0
-		intIndex = 0
-		intFldIndex = 0
+		intTableOrQuery = 0
+		intNumFields = 0
 		intLevel = 0
-		intRelIndex = 0
+		intRelationCount = 0
         intTmpRelCnt = 0
 		blnFormFound = False
 		blnExtractSQL = False
@@ -147,8 +147,8 @@ Partial Friend Class frmObjectConverter
             intPos = IIf(UCase(VB.Left(.RecordSource, 6)) = "SELECT" Or UCase(VB.Left(.RecordSource, 6)) = "TRANSF", 1, IIf(IsDBNull(.RecordSource) Or Len(.RecordSource) = 0, 2, 3))
             If (Not Len(VB.Trim(.RecordSource)) = 0) And (Not (UCase(VB.Left(.RecordSource, 6)) = "SELECT" Or UCase(VB.Left(.RecordSource, 6)) = "TRANSF")) Then
                 strSQL = .RecordSource
-                intIndex = TableOrQuery(strSQL)
-                If intIndex = 0 Then
+                intTableOrQuery = TableOrQuery(strSQL)
+                If intTableOrQuery = 0 Then
                     'ActiveConnection is a query.
                     strFields = ExtractSQL(strSQL)
                     ' A PARAMETERS header marks a parameter query: CommandType becomes 1 and
@@ -164,15 +164,15 @@ Partial Friend Class frmObjectConverter
                         ' or the whole text when there is no WHERE.
                         If InStr(strFields, "FORMS") Or InStr(strFields, "Forms") Or InStr(strFields, "forms") Or InStr(strFields, "!") Then
                             If InStr(strFields, "WHERE ") Then
-                                strChkSection = VB.Mid(strFields, InStr(strFields, "WHERE "), 5)
+                                strWhere = VB.Mid(strFields, InStr(strFields, "WHERE "), 5)
                             ElseIf InStr(strFields, "Where ") Then
-                                strChkSection = VB.Mid(strFields, InStr(strFields, "Where "), 5)
+                                strWhere = VB.Mid(strFields, InStr(strFields, "Where "), 5)
                             ElseIf InStr(strFields, "where ") Then
-                                strChkSection = VB.Mid(strFields, InStr(strFields, "where "), 5)
+                                strWhere = VB.Mid(strFields, InStr(strFields, "where "), 5)
                             Else
-                                strChkSection = ""
+                                strWhere = ""
                             End If
-                            If Len(strChkSection) Then strProp = Mid(strFields, 1, InStr(strFields, strChkSection) - 1) Else strProp = strFields
+                            If Len(strWhere) Then strProp = Mid(strFields, 1, InStr(strFields, strWhere) - 1) Else strProp = strFields
                         Else
                             strProp = .RecordSource
                         End If
@@ -212,18 +212,18 @@ Partial Friend Class frmObjectConverter
 
             PrintLine(1, "   NumRecordsets   = " & intNumRecordsets)
 
-            For intTmpPos2 = 0 To (intNumRecordsets - 1)
+            For intRecordset = 0 To (intNumRecordsets - 1)
                 If blnExtractSQL Then
-                    strSQL = parrRecordsets(intTmpPos2)
-                    strName = "Command" & VB.LTrim(Str(intTmpPos2 + 1))
+                    strSQL = parrRecordsets(intRecordset)
+                    strName = "Command" & VB.LTrim(Str(intRecordset + 1))
                 Else
                     strName = ChkObjName(CStr(.RecordSource))
                 End If
-                marrRecordsetNames(intTmpPos2) = strName
+                marrRecordsetNames(intRecordset) = strName
                 ' The array grows by one after each name, so the next index is always in range;
                 ' one spare slot stays at the end.
                 ReDim Preserve marrRecordsetNames(UBound(marrRecordsetNames) + 1)
-                PrintLine(1, "   BeginProperty Recordset" & VB.LTrim(Str(intTmpPos2 + 1)))
+                PrintLine(1, "   BeginProperty Recordset" & VB.LTrim(Str(intRecordset + 1)))
                 PrintLine(1, "      CommandName     = """ & strName & """")
                 PrintLine(1, "      CommDispId      = 1002")
                 PrintLine(1, "      RsDispId        = 1003")
@@ -232,18 +232,18 @@ Partial Friend Class frmObjectConverter
                 PrintLine(1, "      ActiveConnectionName= ""Connection1""")
                 ' CommandType is 1 for SQL text or a parameter query, else 2. dbObjectType is 2
                 ' only when TableOrQuery returned 0, which also holds for SQL sources because
-                ' intIndex keeps its initial 0.
+                ' intTableOrQuery keeps its initial 0.
                 PrintLine(1, "      CommandType     = " & IIf(blnExtractSQL Or mblnParamQry, 1, 2))
-                PrintLine(1, "      dbObjectType    = " & IIf(intIndex = 0, 2, 1))
+                PrintLine(1, "      dbObjectType    = " & IIf(intTableOrQuery = 0, 2, 1))
                 ' Only the first recordset carries the report groups; every later one is written
                 ' as a child with a parent command.
-                If intTmpPos2 = 0 Then
+                If intRecordset = 0 Then
                     intLevel = CountReportGroups(mrptCurr)
                     If intLevel > 0 Then
                         Call GetReportGroupNames(mrptCurr)
                         ' Or 0 leaves the length unchanged, so any non-empty first group name is
                         ' used; an empty one yields just "_Grouping".
-                        pstrGroupingName = IIf(Len(parrGroupNames(intTmpPos2)) Or 0, parrGroupNames(intTmpPos2), "")
+                        pstrGroupingName = IIf(Len(parrGroupNames(intRecordset)) Or 0, parrGroupNames(intRecordset), "")
                         pstrGroupingName = ChkObjName(pstrGroupingName)
                         pstrGroupingName = pstrGroupingName & "_Grouping"
                         PrintLine(1, "      GroupingName    = """ & pstrGroupingName & """")
@@ -253,10 +253,10 @@ Partial Friend Class frmObjectConverter
                     ' ForeignTable of the first relation whose Table equals their name or whose
                     ' name contains it, and fall back to the first recordset when that is
                     ' empty or themselves. strParentTable is not cleared between passes.
-                    If intTmpPos2 = 1 Then
+                    If intRecordset = 1 Then
                         strParentTable = marrRecordsetNames(0)
                     Else
-                        strSQL = marrRecordsetNames(intTmpPos2)
+                        strSQL = marrRecordsetNames(intRecordset)
                         For Each rel In mdbsCurr.Relations
                             With rel
                                 If .Table = strSQL Or InStr(.Name, strSQL) Then
@@ -274,9 +274,9 @@ Partial Friend Class frmObjectConverter
                 ' A recordset with an empty source gets only its Begin and End lines, with no
                 ' fields, groups or relations.
                 If Len(strSQL) Then
-                    If intIndex = 0 Then  'Query
+                    If intTableOrQuery = 0 Then  'Query
                         If blnExtractSQL Then
-                            strSQL = IIf(parrRecordsets(intTmpPos2) = "QUERY", .RecordSource, parrRecordsets(intTmpPos2))
+                            strSQL = IIf(parrRecordsets(intRecordset) = "QUERY", .RecordSource, parrRecordsets(intRecordset))
                             rst = mdbsCurr.OpenRecordset(strSQL, DAO.RecordsetTypeEnum.dbOpenDynaset)
                             ' The handler stores the error number in lngErr and resumes here, so a
                             ' 3061 from the OpenRecordset above shows up in this test; the SQL is
@@ -304,9 +304,9 @@ Partial Friend Class frmObjectConverter
                     With rst
                         ' Size and the DAO Type code are written as read; Precision and Scale are
                         ' always 0 and Caption repeats the name.
-                        intFldIndex = .Fields.Count
-                        PrintLine(1, "      NumFields       = " & intFldIndex)
-                        If intFldIndex > 0 Then
+                        intNumFields = .Fields.Count
+                        PrintLine(1, "      NumFields       = " & intNumFields)
+                        If intNumFields > 0 Then
                             intPos = 1
                             For Each DAOfld In .Fields
                                 With DAOfld
@@ -322,13 +322,13 @@ Partial Friend Class frmObjectConverter
                                 intPos = intPos + 1
                             Next DAOfld
                         End If
-                        If intTmpPos2 = 0 Then
+                        If intRecordset = 0 Then
                             PrintLine(1, "      NumGroups       = " & intLevel)
                         Else
                             PrintLine(1, "      NumGroups       = 0")
                         End If
 
-                        If intTmpPos2 = 0 Then
+                        If intRecordset = 0 Then
                             If intLevel > 0 Then
                                 For intPos = 1 To intLevel
                                     strFields = parrGroupNames(intPos - 1)
@@ -353,16 +353,16 @@ Partial Friend Class frmObjectConverter
                         End If
 
                         PrintLine(1, "      ParamCount      = 0")
-                        If intTmpPos2 > 0 Then
+                        If intRecordset > 0 Then
                             PrintLine(1, "      CommandParent   = """ & strParentTable & """")
                             ' The count is the field count of the first relation of this recordset,
                             ' matched as in the Relation blocks below; with none it stays 0 and no
                             ' Relation block is written.
-                            intRelIndex = 0
+                            intRelationCount = 0
                             For Each rel In mdbsCurr.Relations
                                 With rel
                                     If .Table = strSQL Or InStr(.Name, strSQL) Then
-                                        intRelIndex = .Fields.Count
+                                        intRelationCount = .Fields.Count
                                         Exit For
                                     End If
                                 End With
@@ -370,10 +370,10 @@ Partial Friend Class frmObjectConverter
                         Else
                             PrintLine(1, "      CommandParent   = """"")
                         End If
-                        PrintLine(1, "      RelationCount   = " & intRelIndex)
+                        PrintLine(1, "      RelationCount   = " & intRelationCount)
 
-                        If intTmpPos2 > 0 Then
-                            If intRelIndex > 0 Then
+                        If intRecordset > 0 Then
+                            If intRelationCount > 0 Then
                                 intPos = 1
                                 ' SQL-parsed recordsets get one relation linking the first field
                                 ' of this recordset to itself by name.
@@ -405,8 +405,8 @@ Partial Friend Class frmObjectConverter
                                             End If
                                             PrintLine(1, "      EndProperty   ' Relation" & VB.LTrim(Str(intPos)))
                                             intPos = intPos + 1
-                                            ' Stops once intRelIndex Relation blocks are written.
-                                            If intRelIndex < intPos Then Exit For
+                                            ' Stops once intRelationCount Relation blocks are written.
+                                            If intRelationCount < intPos Then Exit For
                                         End With
                                     Next rel
                                 End If
@@ -417,8 +417,8 @@ Partial Friend Class frmObjectConverter
                         .Close()
                     End With
                 End If
-                PrintLine(1, "   EndProperty  'Recordset" & VB.LTrim(Str(intTmpPos2 + 1)))
-            Next intTmpPos2
+                PrintLine(1, "   EndProperty  'Recordset" & VB.LTrim(Str(intRecordset + 1)))
+            Next intRecordset
 
             PrintLine(1, "End  ' Report Designer de" & mstrConvName)
 
