@@ -1,6 +1,4 @@
 Imports VB = Microsoft.VisualBasic
-Imports Microsoft.Office.Core
-Imports System.Text.RegularExpressions
 Imports Microsoft.Office.Interop
 
 
