@@ -107,8 +107,8 @@ SetupDesignerName_Err:
             ' Added to remove blank space at bottom of form.
             ' If the calculation mlngObjHeight is > Max Height of a VB form, set
             ' form height to be VB's max (22" = 11,520).
-            If mlngObjHeight > 11520 Then
-                mlngObjHeight = 11520
+            If mlngObjHeight > MAX_VB_FORM_HEIGHT Then
+                mlngObjHeight = MAX_VB_FORM_HEIGHT
             End If
             ' All header output goes to file number 1, opened by SetupDesignerName.
             PrintLine(1, "Option Strict Off")

@@ -79,7 +79,7 @@ Partial Friend Class frmObjectConverter
         strConnect = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & mstrDbPath
 
         PrintLine(1, mstrNumSpcs & "      Connect           = """ & strConnect & """")
-        PrintLine(1, mstrNumSpcs & "      Height            = " & (330 Or 0))
+        PrintLine(1, mstrNumSpcs & "      Height            = " & DATA_CTL_HEIGHT)
 
         ' Each control gets a 1440-twip slot, counted together with data-bound controls. For
         ' example, 2 bound controls and 1 Adodc give (2+1)*1440-1440 = 2880. A slot that would
@@ -117,7 +117,7 @@ Partial Friend Class frmObjectConverter
         'Height of active form - 330 to fix snag of taller ctls
         intTop = IIf(mblnInTabCtl, mlngObjHeight - 300, mlngObjHeight - 330)
         PrintLine(1, mstrNumSpcs & "      Top               = " & intTop)
-        PrintLine(1, mstrNumSpcs & "      Width             = " & (1440 Or 0))
+        PrintLine(1, mstrNumSpcs & "      Width             = " & DATA_CTL_WIDTH)
         PrintLine(1, mstrNumSpcs & "   End   '" & strAdoName)
         Exit Sub
 

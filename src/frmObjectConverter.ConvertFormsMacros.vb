@@ -44,8 +44,8 @@ Partial Friend Class frmObjectConverter
             ' assignment is skipped, so mlngObjHeight keeps its earlier value.
             mlngObjHeight = mintFrmHdr + mintFrmPgHdr + mintFrmDetail + mintFrmPgFtr + mintFrmFooter + 120
 
-            If mlngObjHeight > 11520 Then
-                mlngObjHeight = 11520
+            If mlngObjHeight > MAX_VB_FORM_HEIGHT Then
+                mlngObjHeight = MAX_VB_FORM_HEIGHT
             End If
         End With
 
@@ -292,8 +292,7 @@ Partial Friend Class frmObjectConverter
                             pAccessApp.DoCmd.Close(AcObjectType.acForm, strFormName, AcCloseSave.acSaveNo) 'Close the current FORM
                             intIndex = intIndex + 1S
 
-                            ' The 254 here must match the limit quoted in the messages below.
-                            If mlngNumControls > 254 Then
+                            If mlngNumControls > MAX_CONTROLS Then
                                 mstrArrFormNames(UBound(mstrArrFormNames)) = strFormName & " has" & Str(mlngNumControls) & " controls."
                                 ReDim Preserve mstrArrFormNames(UBound(mstrArrFormNames) + 1)
 
@@ -326,8 +325,8 @@ Partial Friend Class frmObjectConverter
                 strMsg = strMsg & "A VB.NET Project file: " & strNewForm & " is saved in directory: " & mstrVbDestDir & vbCrLf & vbCrLf
                 strMsg = strMsg & "Converted Form is saved in directory: " & mstrVbDestDir & vbCrLf & vbCrLf
 
-                If mlngNumControls > 254 Then
-                    strMsg = strMsg & "NOTE: There are" & Str(mlngNumControls) & " controls in the current Form. This exceeds the Visual Basic limit of " & 254 & " control names for a Form. Too many controls on a Form may cause Visual Basic to crash. Refer to the online Help for more information." & vbCrLf & vbCrLf
+                If mlngNumControls > MAX_CONTROLS Then
+                    strMsg = strMsg & "NOTE: There are" & Str(mlngNumControls) & " controls in the current Form. This exceeds the Visual Basic limit of " & MAX_CONTROLS & " control names for a Form. Too many controls on a Form may cause Visual Basic to crash. Refer to the online Help for more information." & vbCrLf & vbCrLf
                 End If
 
             ElseIf intIndex > 1S Then
@@ -365,7 +364,7 @@ Partial Friend Class frmObjectConverter
                         End If
                     Next intCtr
 
-                    strMsg = strMsg & vbCrLf & "This exceeds the VB.NET limit of " & 254 & " control names for a Form. Too many controls on a Form may cause Visual Basic to crash. Refer to the online Help for more information." & vbCrLf & vbCrLf
+                    strMsg = strMsg & vbCrLf & "This exceeds the VB.NET limit of " & MAX_CONTROLS & " control names for a Form. Too many controls on a Form may cause Visual Basic to crash. Refer to the online Help for more information." & vbCrLf & vbCrLf
                 End If
 
             End If
@@ -612,14 +611,14 @@ Error_Handler:
                     .DoCmd.SelectObject(AcObjectType.acMacro, strOldObject, True)
                     Dim strFindAccess As String = "OFormPopup"
                     lngRetVal = FindWindow(strFindAccess, 0)
-                    ' ShowWindow with 1 (SW_SHOWNORMAL) brings the OFormPopup window forward, so
+                    ' ShowWindow with SW_SHOWNORMAL brings the OFormPopup window forward, so
                     ' the convert dialog can be seen.
-                    lngRetVal = ShowWindow(lngRetVal, 1)
+                    lngRetVal = ShowWindow(lngRetVal, SW_SHOWNORMAL)
                     .DoCmd.RunCommand(AcCommand.acCmdConvertMacrosToVisualBasic)
 
                     strFindAccess = "OFormPopup"
                     lngRetVal = FindWindow(strFindAccess, 0)
-                    lngRetVal = ShowWindow(lngRetVal, 1)
+                    lngRetVal = ShowWindow(lngRetVal, SW_SHOWNORMAL)
                     .DoCmd.RunCommand(AcCommand.acCmdWindowHide)
 
                     .DoCmd.SetWarnings(True)
@@ -696,7 +695,7 @@ Error_Handler:
         oKB = New KEYBDINPUT
         oInput = New INPUT
 
-        oInput.dwType = 1 'INPUT_KEYBOARD
+        oInput.dwType = INPUT_KEYBOARD
 
         oInput.mkhi.ki = oKB
 

@@ -232,12 +232,12 @@ Partial Friend Class frmObjectConverter
 						'Holds the control's grandparent's ctrltype
 						strPrevCtlGrandParentType = CShort(.Parent.Parent.ControlType)
 
-						' Skip controls whose parent or grandparent has type 107 or 123. Type 112
-						' is allowed as the direct parent, but a control whose grandparent alone
-						' is 112 is skipped.
-						If (strPrevCtlParentType <> 107) And (strPrevCtlGrandParentType <> 107) And _
-						   ((strPrevCtlParentType <> 112) And (strPrevCtlGrandParentType <> 112) Or (strPrevCtlParentType = 112)) And _
-						   ((strPrevCtlParentType <> 123) And (strPrevCtlGrandParentType <> 123)) Then
+						' Skip controls whose parent or grandparent is an option group or a tab control. A
+						' subform is allowed as the direct parent, but a control whose grandparent alone
+						' is a subform is skipped.
+						If (strPrevCtlParentType <> Access.AcControlType.acOptionGroup) And (strPrevCtlGrandParentType <> Access.AcControlType.acOptionGroup) And _
+						   ((strPrevCtlParentType <> Access.AcControlType.acSubform) And (strPrevCtlGrandParentType <> Access.AcControlType.acSubform) Or (strPrevCtlParentType = Access.AcControlType.acSubform)) And _
+						   ((strPrevCtlParentType <> Access.AcControlType.acTabCtl) And (strPrevCtlGrandParentType <> Access.AcControlType.acTabCtl)) Then
 
 							'Check to see the names to see if they are the same as FORM's NAME
 							If (strPrevCtlName = mfrmCurr.Name) Or (strPrevCtlParentName = mfrmCurr.Name) Then

@@ -273,11 +273,11 @@ On Error GoTo GetControlLeft_Err
                     ' Only a label attached to an option button or check box is shifted, measured
                     ' against the grandparent because its parent is the button itself.
                     If .ControlType = acLabel Then
-                        If intGParentType = 107 Then
+                        If intGParentType = acOptionGroup Then
                             ' Clamped at 0, e.g. Left 1500 in a grandparent at 1440 gives 60, and
                             ' Left 1000 gives 0.
                             intReturn = IIf((intReturn - intGParentLeft) < 0, 0, (intReturn - intGParentLeft))
-                        ElseIf intGParentType = 124 Then
+                        ElseIf intGParentType = acPage Then
                             If mintPageNum = 0 Then
                                 intReturn = intReturn - intGGParentLeft
                             Else
@@ -288,15 +288,15 @@ On Error GoTo GetControlLeft_Err
                         End If
                     End If
 
-                Case 107
-                    If .ControlType = 106 Or .ControlType = 105 Or .ControlType = 122 Or .ControlType = 100 Then
+                Case acOptionGroup
+                    If .ControlType = acCheckBox Or .ControlType = acOptionButton Or .ControlType = acToggleButton Or .ControlType = acLabel Then
                         ' Same clamp against the parent, for the listed child types only. The
                         ' other cases are not clamped and can return a negative Left.
                         intReturn = IIf((intReturn - intParentLeft) < 0, 0, (intReturn - intParentLeft))
                     End If
 
-                Case 112
-                    If .ControlType = 100 And intGParentType = 124 Then
+                Case acSubform
+                    If .ControlType = acLabel And intGParentType = acPage Then
                         If mintPageNum = 0 Then
                             intReturn = intReturn - intGGParentLeft
                         Else
@@ -304,8 +304,8 @@ On Error GoTo GetControlLeft_Err
                         End If
                     End If
 
-                Case 124
-                    If intGParentType = 123 Or intGParentType = 124 Then
+                Case acPage
+                    If intGParentType = acTabCtl Or intGParentType = acPage Then
                         If mintPageNum = 0 Then
                             intReturn = intReturn - intGParentLeft
                         Else
@@ -314,7 +314,7 @@ On Error GoTo GetControlLeft_Err
                     End If
 
                 Case Else
-                    If intGParentType = 124 Then
+                    If intGParentType = acPage Then
                         If mintPageNum = 0 Then
                             intReturn = intReturn - intGGParentLeft
                             intReturn = intReturn
@@ -389,13 +389,13 @@ GetControlLeft_Err:
             intGParentType = .Parent.Parent.ControlType
             intGGParentTop = .Parent.Parent.Parent.Top
 
-            If intParentType = 107 And (.ControlType = 106 Or .ControlType = 105 Or .ControlType = 122 Or .ControlType = 100) Then
+            If intParentType = acOptionGroup And (.ControlType = acCheckBox Or .ControlType = acOptionButton Or .ControlType = acToggleButton Or .ControlType = acLabel) Then
                 intReturn = IIf((intReturn - intParentTop) < 0, 0, (intReturn - intParentTop))
-            ElseIf (intParentType = acOptionButton Or intParentType = acCheckBox) And .ControlType = acLabel And intGParentType = 107 Then
+            ElseIf (intParentType = acOptionButton Or intParentType = acCheckBox) And .ControlType = acLabel And intGParentType = acOptionGroup Then
                 intReturn = IIf((intReturn - intGParentTop) < 0, 0, (intReturn - intGParentTop))
-            ElseIf intParentType = 124 Then
+            ElseIf intParentType = acPage Then
                 intReturn = intReturn - intGParentTop
-            ElseIf intGParentType = 124 Then
+            ElseIf intGParentType = acPage Then
                 ' A label attached to a control on a page.
                 intReturn = intReturn - intGGParentTop
             ElseIf .Parent IsNot mfrmCurr And .Parent.GetType.Name = "FormClass" Then
