@@ -13,12 +13,12 @@ Partial Friend Class frmObjectConverter
 	''' </summary>
 	Public Sub CreateVBForm()
 		Dim strControlName As String
-		Dim strPrevCtlName As String
-		Dim strPrevCtlParentName As String
-		Dim strPrevCtlGrandParentName As String
+		Dim strParentName As String
+		Dim strGrandParentName As String
+		Dim strFormName As String
 		Dim strNextCtlName As String
-		Dim strPrevCtlParentType As Short
-		Dim strPrevCtlGrandParentType As Short
+		Dim intParentType As Short
+		Dim intGrandParentType As Short
 
 		''Counter
 		Dim intArrayCntr As Integer
@@ -40,7 +40,7 @@ Partial Friend Class frmObjectConverter
 		' On any error the handler resumes at the next statement. A failing control therefore
 		' skips only that statement and the conversion goes on. Listed error numbers are skipped
 		' silently and all others show a message first.
-		On Error GoTo L0
+		On Error GoTo CreateVBForm_Err
 
 		mblnObjFirstOpen = True
 
@@ -120,7 +120,7 @@ Partial Friend Class frmObjectConverter
 		If mblnOneObj Then
 			' The form name is kept here only for the progress label, which shows only in
 			' single-object mode.
-			strPrevCtlGrandParentName = mfrmCurr.Name
+			strFormName = mfrmCurr.Name
 
 			lblCurDb.Visible = False
 			lblPct.Visible = True
@@ -142,7 +142,7 @@ Partial Friend Class frmObjectConverter
 		' writes the WithEvents fields after InitializeComponent.
 		For intCntr2 = 0 To intControlCnt
 			If mblnOneObj Then
-				lblPct.Text = "Form: " + strPrevCtlGrandParentName
+				lblPct.Text = "Form: " + strFormName
 				lblPercent.Text = VB6.Format(intCntr / mlngNumControls * 100, "##") + "%"
 				Me.Refresh()
 			End If
@@ -193,17 +193,17 @@ Partial Friend Class frmObjectConverter
 			For intCntr2 = 0 To intControlCnt
 				'Progress Bar
 				If mblnOneObj Then
-					lblPct.Text = "Form: " + strPrevCtlGrandParentName
+					lblPct.Text = "Form: " + strFormName
 					lblPercent.Text = VB6.Format(intCntr / mlngNumControls * 100, "##") + "%"
 					Me.Refresh()
 				End If
 
-				strPrevCtlName = ""
-				strPrevCtlParentName = ""
-				'holds the previous control's type
-				strPrevCtlParentType = 0
-				'holds the control directly above it's type
-				strPrevCtlGrandParentType = 0
+				strParentName = ""
+				strGrandParentName = ""
+				'holds the parent's control type
+				intParentType = 0
+				'holds the grandparent's control type
+				intGrandParentType = 0
 
 				strControlName = mfrmCurr.Controls(intCntr2).Name
 				mstrObjName = ChkObjName(strControlName)
@@ -214,33 +214,33 @@ Partial Friend Class frmObjectConverter
 					' no type filter applies. That control is written with no indent and clears
 					' the flag.
 					If mblnObjFirstOpen Then
-						strPrevCtlName = CStr(.Parent.Name)
+						strParentName = CStr(.Parent.Name)
 						'holds the control directly above it
-						strPrevCtlParentName = CStr(.Parent.Parent.Name)
+						strGrandParentName = CStr(.Parent.Parent.Name)
 
-						If (strPrevCtlName = mfrmCurr.Name) Or (strPrevCtlParentName = mfrmCurr.Name) Then
+						If (strParentName = mfrmCurr.Name) Or (strGrandParentName = mfrmCurr.Name) Then
 							mstrNumSpcs = Space(0)
 							GetControlProps(mctlCurr)
 							mblnObjFirstOpen = False
 						End If
 					Else
-						strPrevCtlName = CStr(.Parent.Name)
+						strParentName = CStr(.Parent.Name)
 						'holds the control directly above it
-						strPrevCtlParentName = CStr(.Parent.Parent.Name)
+						strGrandParentName = CStr(.Parent.Parent.Name)
 						'holds the parent's control type
-						strPrevCtlParentType = CShort(.Parent.ControlType)
+						intParentType = CShort(.Parent.ControlType)
 						'Holds the control's grandparent's ctrltype
-						strPrevCtlGrandParentType = CShort(.Parent.Parent.ControlType)
+						intGrandParentType = CShort(.Parent.Parent.ControlType)
 
 						' Skip controls whose parent or grandparent is an option group or a tab control. A
 						' subform is allowed as the direct parent, but a control whose grandparent alone
 						' is a subform is skipped.
-						If (strPrevCtlParentType <> Access.AcControlType.acOptionGroup) And (strPrevCtlGrandParentType <> Access.AcControlType.acOptionGroup) And _
-						   ((strPrevCtlParentType <> Access.AcControlType.acSubform) And (strPrevCtlGrandParentType <> Access.AcControlType.acSubform) Or (strPrevCtlParentType = Access.AcControlType.acSubform)) And _
-						   ((strPrevCtlParentType <> Access.AcControlType.acTabCtl) And (strPrevCtlGrandParentType <> Access.AcControlType.acTabCtl)) Then
+						If (intParentType <> Access.AcControlType.acOptionGroup) And (intGrandParentType <> Access.AcControlType.acOptionGroup) And _
+						   ((intParentType <> Access.AcControlType.acSubform) And (intGrandParentType <> Access.AcControlType.acSubform) Or (intParentType = Access.AcControlType.acSubform)) And _
+						   ((intParentType <> Access.AcControlType.acTabCtl) And (intGrandParentType <> Access.AcControlType.acTabCtl)) Then
 
 							'Check to see the names to see if they are the same as FORM's NAME
-							If (strPrevCtlName = mfrmCurr.Name) Or (strPrevCtlParentName = mfrmCurr.Name) Then
+							If (strParentName = mfrmCurr.Name) Or (strGrandParentName = mfrmCurr.Name) Then
 								'Sets the number of spaces it needs based on if inside a
 								'frame or not. True = 3 / False = 0 (3spaces or no spaces)
 								mstrNumSpcs = IIf(mblnInFrameCtl = True Or mblnInTabCtl = True, Space(3), Space(0))
@@ -274,7 +274,7 @@ Partial Friend Class frmObjectConverter
 '''' LOOP for Form to Stop Creating
 		For intCntr2 = 0 To intControlCnt
 			If mblnOneObj Then
-				lblPct.Text = "Form: " + strPrevCtlGrandParentName
+				lblPct.Text = "Form: " + strFormName
 				lblPercent.Text = VB6.Format(intCntr / mlngNumControls * 100, "##") + "%"
 				Me.Refresh()
 			End If
@@ -306,7 +306,7 @@ Partial Friend Class frmObjectConverter
 		FileClose(3)
 		Exit Sub
 
-L0:
+CreateVBForm_Err:
 		Select Case Err.Number
 			Case 438, 2186, 2452, 2455, 2459, 2462, 2465
 				Resume Next
