@@ -63,12 +63,12 @@ Partial Friend Class frmObjectConverter
         Dim blnTooManyControls As Boolean
         Dim lngRetVal As Integer
         Dim strMsg As String
-        Dim strMsgCharView As String
+        Dim strSeconds As String
         Dim strOldForm As String
         Dim strCharView As String
         Dim strPgCount As String
         Dim strNewForm As String
-        Dim strMsgTime As String
+        Dim strMinutes As String
         Dim strTotalTime As String
         Dim prjFrmProject As Object
 
@@ -80,7 +80,7 @@ Partial Friend Class frmObjectConverter
         '----- General Variables -----
         Dim intRetVal As Integer
         Dim lngCharView As Integer
-        Dim findA As Integer
+        Dim lngAccessWnd As Integer
 
         Dim dtmConvertStart As DateTime
         Dim dtmConvertStop As DateTime
@@ -88,7 +88,7 @@ Partial Friend Class frmObjectConverter
         Dim intCtr As Short
         Dim intIndex As Short
         Dim intCount As Short
-        Dim intMinuteIndex As Short
+        Dim intNumMultiPageForms As Short
         Dim intNumContForms As Short
 
         strPgCount = ""
@@ -99,8 +99,8 @@ Partial Friend Class frmObjectConverter
         strOldForm = ""
         strProjectName = ""
         strCharView = ""
-        strMsgTime = ""
-        strMsgCharView = ""
+        strMinutes = ""
+        strSeconds = ""
         strTotalTime = ""
         lngRetVal = 0
         intRetVal = 0
@@ -108,7 +108,7 @@ Partial Friend Class frmObjectConverter
         intIndex = 0S
         intNumContForms = 0S
         intCount = 0S
-        intMinuteIndex = 0S
+        intNumMultiPageForms = 0S
         intCtr = 0S
         prjFrmProject = Nothing
 
@@ -310,7 +310,7 @@ Partial Friend Class frmObjectConverter
             End If
         Next intCtr
 
-        If intIndex > 0S Or intMinuteIndex > 0S Then
+        If intIndex > 0S Or intNumMultiPageForms > 0S Then
             If intIndex = 1S Then
 
                 strMsg = "Successfully converted Access Form: " & strOldForm & " to VB.NET Form: " & pstrCnvFrm & "." & vbCrLf & vbCrLf
@@ -372,7 +372,7 @@ Partial Friend Class frmObjectConverter
             If blnMultiPageForm Then
                 strCharView = CStr(IIf(optMultiPage(0).Checked = True, "Tab Form", "single Forms"))
 
-                If intMinuteIndex = 1S Then
+                If intNumMultiPageForms = 1S Then
                     If strCharView = "Tab Form" Then
                         strMsg = strMsg & "One Multi-page Form was converted to a " & strCharView & "." & vbCrLf
 
@@ -383,7 +383,7 @@ Partial Friend Class frmObjectConverter
                         strMsg = strMsg & "To convert these Forms to VB.NET, close and then re-open the database again." & vbCrLf & vbCrLf
                     End If
                 Else
-                    strMsg = Str(intMinuteIndex) & " Multi-page Forms were converted to " & strCharView & "." & vbCrLf
+                    strMsg = Str(intNumMultiPageForms) & " Multi-page Forms were converted to " & strCharView & "." & vbCrLf
                     strMsg = strMsg & "To convert these Forms to VB.NET, close and then re-open the database again." & vbCrLf & vbCrLf
                 End If
             End If
@@ -397,17 +397,17 @@ Partial Friend Class frmObjectConverter
             ' Minutes and Seconds are components from 0 to 59, so hours are not shown. Example: 75
             ' seconds gives "01:15".
             If datDiffTime.Minutes < 10 Then
-                strMsgTime = "0" & CStr(datDiffTime.Minutes)
+                strMinutes = "0" & CStr(datDiffTime.Minutes)
             Else
-                strMsgTime = CStr(datDiffTime.Minutes)
+                strMinutes = CStr(datDiffTime.Minutes)
             End If
             If datDiffTime.Seconds < 10 Then
-                strMsgCharView = "0" & CStr(datDiffTime.Seconds)
+                strSeconds = "0" & CStr(datDiffTime.Seconds)
             Else
-                strMsgCharView = CStr(datDiffTime.Seconds)
+                strSeconds = CStr(datDiffTime.Seconds)
             End If
 
-            strTotalTime = strMsgTime & ":" & strMsgCharView
+            strTotalTime = strMinutes & ":" & strSeconds
 
             ' Only the last two characters are tested, so any time ending in ":01" uses the
             ' singular.
@@ -462,8 +462,8 @@ Error_Handler:
                     Dim ax As Microsoft.Office.Interop.Access.Application = pAccessApp
                     If AccessActive() Then
                         Dim strFindAccess As String = "OMain"
-                        findA = FindWindow(strFindAccess, 0)
-                        If findA <> 0 Then findA = DestroyWindow(findA)
+                        lngAccessWnd = FindWindow(strFindAccess, 0)
+                        If lngAccessWnd <> 0 Then lngAccessWnd = DestroyWindow(lngAccessWnd)
                     End If
                     My.Forms.frmObjectConverterStartup.Close()
                     ax.DoCmd.Hourglass(False)
@@ -629,7 +629,7 @@ Error_Handler:
                 Focus()
 
                 If lngRetVal <> 2601 Then
-                    intValidMod = (CShort(intValidMod + 1S))
+                    intValidMod = intValidMod + 1S
                 End If
 
             End If
