@@ -18,12 +18,12 @@ Partial Friend Class frmObjectConverter
 	Private Sub GetAccFormCode() 
 		Dim blnHaveFormLoad As Boolean
 		Dim blnHaveFormOpen As Boolean
-		Dim lngTmp As Integer
-		Dim SubStr1 As String 
+		Dim lngLastErr As Integer
+		Dim strScratchFile As String 
 		Dim tmpVbFormName As String 
-		Dim tblName As String
+		Dim strDbVarName As String
 		Dim tmpTxt As String
-		Dim strColl As String
+		Dim strTargetName As String
         
 		Dim intErrNo As Short, i As Short, j As Short, intK As Short, intPos As Short, intNextPos As Short
 		Dim mdlMyMod As Microsoft.Office.Interop.Access.Module
@@ -31,9 +31,9 @@ Partial Friend Class frmObjectConverter
 		
 		tmpVbFormName = ""
 		tmpTxt = ""
-		SubStr1 = ""
-		tblName = ""
-		strColl = ""
+		strScratchFile = ""
+		strDbVarName = ""
+		strTargetName = ""
 		intErrNo = 0
 		i = 0
 		j = 0
@@ -42,7 +42,7 @@ Partial Friend Class frmObjectConverter
 		intNextPos = 0
 		blnIsAccMod = False
 		strTmpCode = ""
-		lngTmp = 0
+		lngLastErr = 0
 		
 		Err.Clear()
 		
@@ -56,9 +56,9 @@ Partial Friend Class frmObjectConverter
 			tmpVbFormName = mstrAcObjName
 			'UPGRADE_WARNING: Dir has a new behavior. Click for more: 'ms-help://MS.VSCC/commoner/redir/redirect.htm?keyword="9B7D5ADD-D8FE-4819-A36C-6DEED4079133"'
 		End If
-		SubStr1 = mstrVbDestDir & tmpTxt
-		If Len(Dir(SubStr1)) > 0 Then
-			Kill(SubStr1)
+		strScratchFile = mstrVbDestDir & tmpTxt
+		If Len(Dir(strScratchFile)) > 0 Then
+			Kill(strScratchFile)
 		End If 
 		
 		If Not mblnIsReport Then 
@@ -84,7 +84,7 @@ Partial Friend Class frmObjectConverter
 		
 		' The scratch file is written even when strTmpCode is empty, so it exists for the reopen
 		' and Kill below.
-		FileOpen(2, SubStr1, OpenMode.Output)
+		FileOpen(2, strScratchFile, OpenMode.Output)
 		Print(2, strTmpCode)
 		FileClose(2)
 		
@@ -97,17 +97,17 @@ Partial Friend Class frmObjectConverter
 		End If
 
 		If blnIsAccMod Then
-			FileOpen(2, SubStr1, OpenMode.Input)
+			FileOpen(2, strScratchFile, OpenMode.Input)
 		Else
 			' With no module, the scratch file is reopened only when picture or list setup code
 			' must be produced. Otherwise both files are closed and the scratch file is removed.
 			' File 1 is the converted class file.
 			If mblnImage Or mblnComboList Or mblnListBoxList Then
-				FileOpen(2, SubStr1, OpenMode.Input)
+				FileOpen(2, strScratchFile, OpenMode.Input)
 			Else
 				FileClose(2)
 				FileClose(1)
-				Kill(SubStr1)
+				Kill(strScratchFile)
 				Exit Sub
 			End If
 		End If 
@@ -140,8 +140,8 @@ Partial Friend Class frmObjectConverter
 			' commented out.
 			If InStr(mvntFileData, CURR_DB) > 0 Then
 				If InStr(mvntFileData, "= CurrentDb.") = 0 Then
-					tblName = ExtractCurrDbVar(mvntFileData)
-					PrintLine(1, "Set " & tblName & " = OpenDatabase(""" & mstrDbPath & """) '" & mvntFileData)
+					strDbVarName = ExtractCurrDbVar(mvntFileData)
+					PrintLine(1, "Set " & strDbVarName & " = OpenDatabase(""" & mstrDbPath & """) '" & mvntFileData)
 					GoTo SkpBlnkLine
 				Else
 					PrintLine(1, "'OC: " & mvntFileData)
@@ -312,14 +312,14 @@ Partial Friend Class frmObjectConverter
 						PrintLine(1, "Beep ' " & mvntFileData)
 					Case "Close"
 						If Strings.Left(Trim(mvntFileData), 1) <> "'" Then
-							strColl = ExtractObjName(Trim(mvntFileData))
-							If Len(strColl) Then
+							strTargetName = ExtractObjName(Trim(mvntFileData))
+							If Len(strTargetName) Then
 								' A name containing a comma is not converted, and the line is
 								' commented out.
-								If InStr(strColl, ",") = 0 Then
-									strColl = ChkObjName(strColl)
+								If InStr(strTargetName, ",") = 0 Then
+									strTargetName = ChkObjName(strTargetName)
 									PrintLine(1, " 'OC: Changed .Close to...")
-									PrintLine(1, strColl & ".Close() '" & mvntFileData)
+									PrintLine(1, strTargetName & ".Close() '" & mvntFileData)
 								Else
 									PrintLine(1, "'OC: " & mvntFileData)
 								End If
@@ -331,11 +331,11 @@ Partial Friend Class frmObjectConverter
 						End If
 					Case "GotoControl"
 						If Strings.Left(Trim(mvntFileData), 1) <> "'" Then
-							strColl = ExtractObjName(Trim(mvntFileData))
-							If Len(strColl) Then
-								strColl = ChkObjName(strColl)
+							strTargetName = ExtractObjName(Trim(mvntFileData))
+							If Len(strTargetName) Then
+								strTargetName = ChkObjName(strTargetName)
 								PrintLine(1, " 'OC: Changed GotoControl to...")
-								PrintLine(1, strColl & ".Focus()   ' " & mvntFileData)
+								PrintLine(1, strTargetName & ".Focus()   ' " & mvntFileData)
 							Else
 								PrintLine(1, "'OC: " & mvntFileData)
 							End If
@@ -352,22 +352,22 @@ Partial Friend Class frmObjectConverter
 						End If
 					Case "OpenForm"
 						If Strings.Left(Trim(mvntFileData), 1) <> "'" Then
-							strColl = ExtractObjName(Trim(mvntFileData))
-							If Len(strColl) = 0 Then
+							strTargetName = ExtractObjName(Trim(mvntFileData))
+							If Len(strTargetName) = 0 Then
 								PrintLine(1, "'OC: " & mvntFileData)
 							Else
-								strColl = ChkObjName(strColl)
+								strTargetName = ChkObjName(strTargetName)
 								PrintLine(1, "'OC: Changed OpenForm to .Show()")
-								PrintLine(1, strColl & ".Show ' " & mvntFileData)
+								PrintLine(1, strTargetName & ".Show ' " & mvntFileData)
 							End If
 						End If
 					Case "Requery"
 						If Strings.Left(Trim(mvntFileData), 1) <> "'" Then
-							strColl = ExtractObjName(Trim(mvntFileData))
-							If Len(strColl) Then
-								strColl = ChkObjName(strColl)
+							strTargetName = ExtractObjName(Trim(mvntFileData))
+							If Len(strTargetName) Then
+								strTargetName = ChkObjName(strTargetName)
 								PrintLine(1, " 'OC: Changed Requery to...")
-								PrintLine(1, strColl & ".Refresh()   ' " & mvntFileData)
+								PrintLine(1, strTargetName & ".Refresh()   ' " & mvntFileData)
 							Else
 								PrintLine(1, "'OC: " & mvntFileData)
 							End If
@@ -464,7 +464,7 @@ SkpBlnkLine:
 		'*** New Code Mar 30 02
 		If Not blnHaveFormLoad And Not blnHaveFormOpen Then
 			FileClose(2)
-			FileOpen(2, SubStr1, OpenMode.Input)
+			FileOpen(2, strScratchFile, OpenMode.Input)
 			Do While Not EOF(2)
 				mvntFileData = LineInput(2)
 			Loop 
@@ -480,10 +480,10 @@ SkpBlnkLine:
 				ElseIf mblnComboList Then 
 					If Not mblnContForm Then
 						For i = 1 To UBound(mstrArrComboItems) - 1
-							' lngTmp holds the last error number caught by the handler. 9 is
+							' lngLastErr holds the last error number caught by the handler. 9 is
 							' subscript out of range, so after such an error has been resumed
 							' past, no list entries are written.
-							If lngTmp = 9 Then Exit For
+							If lngLastErr = 9 Then Exit For
 							tmpTxt = mstrArrComboItems(i)
 							tmpTxt = IIf(Strings.Right(tmpTxt, 1) <> ";", tmpTxt & ";", tmpTxt)
 							For intK = 1 To Len(tmpTxt)
@@ -506,7 +506,7 @@ SkpBlnkLine:
 				Else 
 					If Not mblnContForm Then
 						For i = 1 To UBound(mstrArrListBoxItems) - 1
-							If lngTmp = 9 Then Exit For
+							If lngLastErr = 9 Then Exit For
 							tmpTxt = mstrArrListBoxItems(i)
 							tmpTxt = IIf(Strings.Right(tmpTxt, 1) <> ";", tmpTxt & ";", tmpTxt)
 							For intK = 1 To Len(tmpTxt)
@@ -537,13 +537,13 @@ SkpBlnkLine:
 		
 		FileClose(2) ' Close input file.
 		' The scratch file is deleted only after file 2 is closed.
-		Kill(SubStr1)
+		Kill(strScratchFile)
 		FileClose(1)
 		Exit Sub
 		
 Err_GetAccFormCode: 
 		' Kept for the list loops after the main read loop, which stop when it is 9.
-		lngTmp = Err.Number
+		lngLastErr = Err.Number
 		Select Case Err.Number
 			' Errors 52 and 54 close the scratch file and continue with the next statement.
 			Case 52, 54 'Bad Filename or Number - File Already Open
