@@ -13,22 +13,22 @@ Partial Friend Class frmObjectConverter
 	
 	Public Sub PrintDataRepeaterProps(ByRef mctlCurr As Object)
 		
-		Dim mstrTempName As String
-		Dim mstrCtrlSource As String
-		Dim mstrControlList As String
-		Dim mintNumCtrls As Short
+		Dim strCtlName As String
+		Dim strRecordSource As String
+		Dim strControlList As String
+		Dim intNumCtrls As Short
 		Dim intCurrent As Short
-		Dim mctlTemp As Object
+		Dim ctlTemp As Object
 		Dim intXLocation As Short
 		Dim intYLocation As Short
 		
         ' GET RECORDSOURCE OF THE DATA REPEATER
 
-        mstrTempName = ""
-        mstrCtrlSource = ""
-        mstrControlList = ""
+        strCtlName = ""
+        strRecordSource = ""
+        strControlList = ""
         
-		mintNumCtrls = 0
+		intNumCtrls = 0
 		intCurrent = 0
 		intXLocation = 0
 		intYLocation = 0
@@ -39,7 +39,7 @@ Partial Friend Class frmObjectConverter
 		On Error Resume Next
 		mfrmSub = mfrmCurr.Controls.Item(mstrObjName).Form
 
-		mstrCtrlSource = mfrmSub.RecordSource
+		strRecordSource = mfrmSub.RecordSource
 
         '---BEGIN CODE BLOCK TO WRITE OUT DATA REPEATER CREATE CTRL VB CODE
 		PrintLine(3, "'")
@@ -68,30 +68,30 @@ Partial Friend Class frmObjectConverter
 
 		'Loop through the data repeater's ctrls collection
 
-		mintNumCtrls = mfrmSub.Form.Controls.Count
+		intNumCtrls = mfrmSub.Form.Controls.Count
 
         'LOOP TO LIST COMMA DELIMITED STRING OF CONTROL NAMES - REMOVE "=" SIGN
         '  AND USE ONLY CONTROLS WITH VALID CONTROLSOURCE
 
-        For intCurrent = 0 To mintNumCtrls - 1
+        For intCurrent = 0 To intNumCtrls - 1
 			mctlCurr = mfrmSub.Form.Controls.Item((intCurrent))
-			mctlTemp = mctlCurr
-			mstrTempName = mfrmSub.Form.Controls.Item((intCurrent)).Name
-			mstrTempName = ChkObjName(mstrTempName)
-			If mctlTemp.GetType().Name = "CheckBoxClass" Or ((mctlTemp.GetType().Name = "TextBoxClass" Or mctlTemp.GetType().Name = "ComboBoxClass") And Mid(CStr(mctlTemp.ControlSource), 1, 1) <> "=") Then
+			ctlTemp = mctlCurr
+			strCtlName = mfrmSub.Form.Controls.Item((intCurrent)).Name
+			strCtlName = ChkObjName(strCtlName)
+			If ctlTemp.GetType().Name = "CheckBoxClass" Or ((ctlTemp.GetType().Name = "TextBoxClass" Or ctlTemp.GetType().Name = "ComboBoxClass") And Mid(CStr(ctlTemp.ControlSource), 1, 1) <> "=") Then
                 ' Every CheckBox, and every TextBox or ComboBox whose ControlSource does not start
                 ' with "=", goes into the column list, as each of them gets a binding below.
-                If Len(mstrControlList) Then
-                    mstrControlList = mstrControlList & ", " & mstrTempName
+                If Len(strControlList) Then
+                    strControlList = strControlList & ", " & strCtlName
                 Else
-                    mstrControlList = mstrTempName
+                    strControlList = strCtlName
                 End If
             End If
-			mctlTemp = Nothing
+			ctlTemp = Nothing
 		Next intCurrent
 
         'THIS LINE WILL HAVE TO BE MODIFIED TO PROVIDE A VALID DATA SOURCE AND COMPLETE TABLE NAME
-        PrintLine(3, "    Adapter1.SelectCommand = New OleDbCommand(""SELECT " & mstrControlList & " FROM " & IIf(InStr(mstrCtrlSource, " ") <> 0, "[" & mstrCtrlSource & "]", mstrCtrlSource) & """, oleConn)")
+        PrintLine(3, "    Adapter1.SelectCommand = New OleDbCommand(""SELECT " & strControlList & " FROM " & IIf(InStr(strRecordSource, " ") <> 0, "[" & strRecordSource & "]", strRecordSource) & """, oleConn)")
         PrintLine(3, "    Adapter1.Fill(datTable)")
         PrintLine(3, "    BindingSource1.DataSource = datTable")
         PrintLine(3, "")
@@ -101,19 +101,19 @@ Partial Friend Class frmObjectConverter
         PrintLine(3, "    DataRepeater1.DataSource = BindingSource1.DataSource")
 
         ' ADD EACH CONTROL TO REPEATER
-        For intCurrent = 0 To mintNumCtrls - 1
+        For intCurrent = 0 To intNumCtrls - 1
 			mctlCurr = mfrmSub.Form.Controls.Item((intCurrent))
-			mctlTemp = mctlCurr
-			mstrTempName = mfrmSub.Form.Controls.Item((intCurrent)).Name
-			mstrTempName = ChkObjName(mstrTempName)
+			ctlTemp = mctlCurr
+			strCtlName = mfrmSub.Form.Controls.Item((intCurrent)).Name
+			strCtlName = ChkObjName(strCtlName)
 			' Option groups, tabs, tab pages, buttons and lines are left out of the item template.
 			' So are controls whose parent is an option group, tab control or tab page.
-			If mctlTemp.GetType().Name = "OptionGroupClass" Or mctlTemp.GetType().Name = "TabControlClass" Or mctlTemp.GetType().Name = "TabPageClass" Or mctlTemp.GetType().Name = "CommandButtonClass" Or mctlTemp.GetType().Name = "LineClass" Then
-            ElseIf mctlTemp.Parent.GetType().Name = "OptionGroupClass" Or mctlTemp.Parent.GetType().Name = "TabControlClass" Or mctlTemp.Parent.GetType().Name = "TabPageClass" Then
+			If ctlTemp.GetType().Name = "OptionGroupClass" Or ctlTemp.GetType().Name = "TabControlClass" Or ctlTemp.GetType().Name = "TabPageClass" Or ctlTemp.GetType().Name = "CommandButtonClass" Or ctlTemp.GetType().Name = "LineClass" Then
+            ElseIf ctlTemp.Parent.GetType().Name = "OptionGroupClass" Or ctlTemp.Parent.GetType().Name = "TabControlClass" Or ctlTemp.Parent.GetType().Name = "TabPageClass" Then
             Else
-                PrintLine(3, "    DataRepeater1.ItemTemplate.Controls.Add(" & mstrTempName & ")")
+                PrintLine(3, "    DataRepeater1.ItemTemplate.Controls.Add(" & strCtlName & ")")
             End If
-            mctlTemp = Nothing
+            ctlTemp = Nothing
 		Next intCurrent
         intXLocation = 0
         intYLocation = 0
@@ -134,31 +134,31 @@ Partial Friend Class frmObjectConverter
         PrintLine(3, "")
 
         ' ADD DATABINDING TO EACH CONTROL
-        For intCurrent = 0 To mintNumCtrls - 1
+        For intCurrent = 0 To intNumCtrls - 1
 			mctlCurr = mfrmSub.Form.Controls.Item((intCurrent))
-			mctlTemp = mctlCurr
-			mstrTempName = mfrmSub.Form.Controls.Item((intCurrent)).Name
-			mstrTempName = ChkObjName(mstrTempName)
-			If mctlTemp.GetType().Name = "TextBoxClass" Then
-                If Mid(CStr(mctlTemp.ControlSource), 1, 1) <> "=" Then
+			ctlTemp = mctlCurr
+			strCtlName = mfrmSub.Form.Controls.Item((intCurrent)).Name
+			strCtlName = ChkObjName(strCtlName)
+			If ctlTemp.GetType().Name = "TextBoxClass" Then
+                If Mid(CStr(ctlTemp.ControlSource), 1, 1) <> "=" Then
                     ' The bound column is the control's raw Access name; the variable name is the
                     ' ChkObjName result.
-                    PrintLine(3, "    " & mstrTempName & ".DataBindings.Add(New Binding(""Text"", BindingSource1.DataSource, """ & mctlTemp.Name & """, True))")
+                    PrintLine(3, "    " & strCtlName & ".DataBindings.Add(New Binding(""Text"", BindingSource1.DataSource, """ & ctlTemp.Name & """, True))")
                 End If
-            ElseIf mctlTemp.GetType().Name = "ComboBoxClass" Then
-                If Mid(CStr(mctlTemp.ControlSource), 1, 1) <> "=" Then
-                    PrintLine(3, "    " & mstrTempName & ".DataBindings.Add(""SelectedValue"", BindingSource1, """ & mctlTemp.Name & """, True)")
+            ElseIf ctlTemp.GetType().Name = "ComboBoxClass" Then
+                If Mid(CStr(ctlTemp.ControlSource), 1, 1) <> "=" Then
+                    PrintLine(3, "    " & strCtlName & ".DataBindings.Add(""SelectedValue"", BindingSource1, """ & ctlTemp.Name & """, True)")
                 End If
-            ElseIf mctlTemp.GetType().Name = "CheckBoxClass" Then
-                PrintLine(3, "    " & mstrTempName & ".DataBindings.Add(New Binding(""Checked"", BindingSource1.DataSource, """ & mctlTemp.Name & """, True))")
+            ElseIf ctlTemp.GetType().Name = "CheckBoxClass" Then
+                PrintLine(3, "    " & strCtlName & ".DataBindings.Add(New Binding(""Checked"", BindingSource1.DataSource, """ & ctlTemp.Name & """, True))")
             End If
 
-            mctlTemp = Nothing
+            ctlTemp = Nothing
 		Next intCurrent
 
         ' This reassigns mstrObjName, so after the call it holds the last child's name, not the
         ' subform control's name.
-        For intCurrent = 0 To mintNumCtrls - 1
+        For intCurrent = 0 To intNumCtrls - 1
 			mstrObjName = mfrmSub.Form.Controls.Item((intCurrent)).Name
 			mstrObjName = ChkObjName(mstrObjName)
 			mctlCurr = mfrmSub.Form.Controls.Item((intCurrent))

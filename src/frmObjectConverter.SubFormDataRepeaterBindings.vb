@@ -12,12 +12,12 @@ Partial Friend Class frmObjectConverter
 		Dim control As Object = Nothing
 		Dim intCounter As Short
 		Dim intSourceCount As Short
-		Dim curr As Integer
+		Dim lngErr As Integer
 		Dim s As String
 		
 		Dim strCurr As String = ""
 		s = ""
-		curr = 0
+		lngErr = 0
 		intSourceCount = 0
 		intCounter = 0
 		
@@ -26,15 +26,15 @@ Partial Friend Class frmObjectConverter
 		For	Each control In mfrmSub.Controls
 			' Reset for each control, so an error on one control does not keep later controls out
 			' of the count.
-			curr = 0
+			lngErr = 0
 			With control
 				Select Case .ControlType
 					Case Microsoft.Office.Interop.Access.AcControlType.acBoundObjectFrame, Microsoft.Office.Interop.Access.AcControlType.acCheckBox, Microsoft.Office.Interop.Access.AcControlType.acComboBox, Microsoft.Office.Interop.Access.AcControlType.acCustomControl, Microsoft.Office.Interop.Access.AcControlType.acListBox, Microsoft.Office.Interop.Access.AcControlType.acOptionButton, Microsoft.Office.Interop.Access.AcControlType.acOptionGroup, Microsoft.Office.Interop.Access.AcControlType.acTextBox, Microsoft.Office.Interop.Access.AcControlType.acToggleButton
 						If Len(.ControlSource) Then
-							' The handler stores the error number in curr and resumes at the next
+							' The handler stores the error number in lngErr and resumes at the next
 							' statement, which can be inside this If. A control whose
 							' ControlSource read raised 2455 is then not counted.
-							If curr <> 2455 Then intSourceCount = intSourceCount + 1
+							If lngErr <> 2455 Then intSourceCount = intSourceCount + 1
 						End If
 					Case Else
 						'do nothing
@@ -107,7 +107,7 @@ Partial Friend Class frmObjectConverter
 		Exit Sub
 		
 GetSubformDataRepeaterProps_Error: 
-		curr = Err.Number
+		lngErr = Err.Number
 		' Errors 438 and 2455 are skipped silently. Any other error is shown, then writing
 		' continues.
 		Select Case Err.Number
