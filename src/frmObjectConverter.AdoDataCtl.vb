@@ -12,7 +12,6 @@ Partial Friend Class frmObjectConverter
 
         Dim strAdoName As String = ""       'Adodc ctl name
         Dim strRecSrc As String = ""        'Record source of adodc ctl
-        Dim strName2 As String = ""         'Check name for spaces
         Dim strConnect As String = ""       'Connect string
 
         Dim intCmdType As Short = 0         'Command type
@@ -63,8 +62,7 @@ Partial Friend Class frmObjectConverter
             intBound = TableOrQuery(strRecSrc)
             If intBound = 0 Then    'not table or query 'assume command
                 intCmdType = adCmdText
-                strName2 = ExtractSQL(strRecSrc)
-                strRecSrc = strName2
+                strRecSrc = ExtractSQL(strRecSrc)
             Else    'table or query
                 strRecSrc = frmCurr.RecordSource    'no select eg. table name
             End If

@@ -73,13 +73,13 @@ Partial Friend Class frmObjectConverter
 						strFieldName = .ControlSource
 						If Len(strFieldName) Then
 							' A calculated source such as "=[A]+[B]" gets an empty DataField.
-							strFieldName = VB.IIf(VB.Left(.ControlSource, 1) = CStr("="), "", .ControlSource)
+							strFieldName = VB.IIf(VB.Left(.ControlSource, 1) = "=", "", .ControlSource)
 							' Indexes are zero-based. LTrim removes the leading space that Str
 							' adds, giving "RepeaterBinding(0)".
 							PrintLine(3, "      BeginProperty RepeaterBinding(" & LTrim(Str(i)) & ") " & "{7D21A594-FC9B-11D0-A320-00AA00688B10}")
 							PrintLine(3, "         _StreamID       =   -1412567295")
 							PrintLine(3, "         _Version        =   65536")
-							PrintLine(3, "         PropertyName = """ & VB.IIf(.ControlType = Access.AcControlType.acCheckBox And Len(strFieldName) And Not VB.Left(strFieldName, 3) = "chk", "chk" & strFieldName, VB.IIf(VB.Left(strFieldName, 1) = CStr("="), "", "txt" & strFieldName)) & """")
+							PrintLine(3, "         PropertyName = """ & VB.IIf(.ControlType = Access.AcControlType.acCheckBox And Len(strFieldName) And Not VB.Left(strFieldName, 3) = "chk", "chk" & strFieldName, VB.IIf(VB.Left(strFieldName, 1) = "=", "", "txt" & strFieldName)) & """")
 							
 							PrintLine(3, "         DataField = """ & strFieldName & """")
 							PrintLine(3, "         BeginProperty DataFormat {6D835690-900B-11D0-9484-00A0C91110ED}")

@@ -129,7 +129,7 @@ Partial Friend Class frmObjectConverter
         CalcFormHeight()
 
         'bottom right
-        intColumn = IIf(mfrmCurr.Width > 15360, CShort(15360), mfrmCurr.Width)
+        intColumn = IIf(mfrmCurr.Width > 15360, 15360, mfrmCurr.Width)
 
         'Adjust the width, and convert from Twip units.
         intColumn = ((intColumn / 27) * 2) - 2
