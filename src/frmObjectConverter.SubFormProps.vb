@@ -11,8 +11,8 @@ Partial Friend Class frmObjectConverter
 	''' This parameter hides the field of the same name, so the With block uses the argument.
 	''' </summary>
 	Public Sub PrintFormAsDataRepeater(ByRef mctlCurr As Object)
-		Dim intPrevLeft As Short
-		Dim intPrevTop As Short
+		Dim intLeft As Short
+		Dim intTop As Short
 		
 		Err.Clear()
 		
@@ -32,24 +32,24 @@ Partial Friend Class frmObjectConverter
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Enabled        = " & IIf(.Enabled, "True", "False"))
 			
-			intPrevLeft = GetControlLeft(mctlCurr)
+			intLeft = GetControlLeft(mctlCurr)
 			' Converts to pixels with floating division, then rounds on assignment to Short. For
 			' example, 2700 becomes 2700 / 27 * 2 = 200, and 1000 becomes 74.07, which rounds to
 			' 74.
-			intPrevLeft = ((intPrevLeft / 27) * 2)
+			intLeft = ((intLeft / 27) * 2)
 			
-			intPrevTop = GetFormSection(mctlCurr)
-			intPrevTop = ((intPrevTop / 27) * 2)
+			intTop = GetFormSection(mctlCurr)
+			intTop = ((intTop / 27) * 2)
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intPrevLeft & "," & intPrevTop & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intLeft & "," & intTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			
 			' Sizes the repeater from the stored sub-form dimensions, not from the control. Those
 			' fields must be set before this is called.
-			intPrevLeft = ((mintSubFormWidth / 27) * 2)
-			intPrevTop = ((mintSubFormHeight / 27) * 2)
-			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
+			intLeft = ((mintSubFormWidth / 27) * 2)
+			intTop = ((mintSubFormHeight / 27) * 2)
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
 			
 			If mblnIsReport Then
 				PrintLine(3, mstrNumSpcs & "      Top            = " & GetReportSection(mctlCurr))
@@ -63,8 +63,8 @@ Partial Friend Class frmObjectConverter
 	End Sub
 	
 	Public Sub PrintSubFormAsDataRepeater(ByRef mctlCurr As Object)
-		Dim intPrevLeft As Short
-		Dim intPrevTop As Short
+		Dim intLeft As Short
+		Dim intTop As Short
 		
 		Err.Clear()
 		
@@ -79,19 +79,19 @@ Partial Friend Class frmObjectConverter
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Enabled        = " & IIf(.Enabled, "True", "False"))
 			
-			intPrevLeft = GetControlLeft(mctlCurr)
-			intPrevLeft = ((intPrevLeft / 27) * 2)
+			intLeft = GetControlLeft(mctlCurr)
+			intLeft = ((intLeft / 27) * 2)
 			
-			intPrevTop = GetFormSection(mctlCurr)
-			intPrevTop = ((intPrevTop / 27) * 2)
+			intTop = GetFormSection(mctlCurr)
+			intTop = ((intTop / 27) * 2)
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intPrevLeft & "," & intPrevTop & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intLeft & "," & intTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			
-			intPrevLeft = ((mintSubFormWidth / 27) * 2)
-			intPrevTop = ((mintSubFormHeight / 27) * 2)
-			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
+			intLeft = ((mintSubFormWidth / 27) * 2)
+			intTop = ((mintSubFormHeight / 27) * 2)
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
 			
 			If mblnIsReport Then
 				PrintLine(3, mstrNumSpcs & "      Top            = " & GetReportSection(mctlCurr))
@@ -106,8 +106,8 @@ Partial Friend Class frmObjectConverter
 	
 	Public Sub PrintSubFormFrameProps(ByRef mctlCurr As Object)
 		Dim strBackColor As String
-		Dim intPrevTop As Short
-		Dim intPrevLeft As Short
+		Dim intTop As Short
+		Dim intLeft As Short
 		
 		strBackColor = ""
 		
@@ -129,20 +129,20 @@ Partial Friend Class frmObjectConverter
 			
 			PrintLine(3, mstrNumSpcs & "    Me." & mstrObjName & ".Enabled       = " & IIf(.Enabled, "True", "False"))
 			
-			intPrevLeft = GetControlLeft(mctlCurr)
-			intPrevLeft = ((intPrevLeft / 27) * 2)
+			intLeft = GetControlLeft(mctlCurr)
+			intLeft = ((intLeft / 27) * 2)
 			
-			intPrevTop = GetFormSection(mctlCurr)
-			intPrevTop = ((intPrevTop / 27) * 2)
+			intTop = GetFormSection(mctlCurr)
+			intTop = ((intTop / 27) * 2)
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intPrevLeft & "," & intPrevTop & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intLeft & "," & intTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			
-			intPrevLeft = ((.Width / 27) * 2)
-			intPrevTop = ((.Height / 27) * 2)
+			intLeft = ((.Width / 27) * 2)
+			intTop = ((.Height / 27) * 2)
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
 			
 			If (Not IsDBNull(.SourceDoc)) And Len(.SourceDoc) Then
 			End If
@@ -191,8 +191,8 @@ Partial Friend Class frmObjectConverter
 	
 	Public Sub PrintTabControlProps(ByRef mctlCurr As Object)
 		Dim intPrevTab As Short
-		Dim intPrevTop As Short
-		Dim intPrevLeft As Short
+		Dim intTop As Short
+		Dim intLeft As Short
 		
 		Err.Clear()
 		
@@ -211,7 +211,7 @@ Partial Friend Class frmObjectConverter
 			
 			If mblnIsReport Then
 			Else
-				intPrevTop = GetFormSection(mctlCurr)
+				intTop = GetFormSection(mctlCurr)
 			End If
 			PrintLine(3, "    Me." & mstrObjName & ".Visible       = " & IIf(.Visible, "True", "False"))
 			
@@ -219,24 +219,24 @@ Partial Friend Class frmObjectConverter
 			' returns.
 			mintTabWidth = .Width
 			
-			intPrevLeft = GetControlLeft(mctlCurr)
-			intPrevLeft = ((intPrevLeft / 27) * 2)
+			intLeft = GetControlLeft(mctlCurr)
+			intLeft = ((intLeft / 27) * 2)
 			
 			' Adds 240 to the top when inside a sub-form, before scaling. For example, 1200 + 240
 			' = 1440 becomes 1440 / 27 * 2 = 106.67, which rounds to 107.
-			intPrevTop = IIf(mblnInSubForm, intPrevTop + 240, intPrevTop)
+			intTop = IIf(mblnInSubForm, intTop + 240, intTop)
 			
-			intPrevTop = ((intPrevTop / 27) * 2)
+			intTop = ((intTop / 27) * 2)
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intPrevLeft & "," & intPrevTop & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & intLeft & "," & intTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name =  """ & mstrObjName & """")
 			
 			
-			intPrevLeft = ((mintTabWidth / 27) * 2)
-			intPrevTop = ((.Height / 27) * 2)
+			intLeft = ((mintTabWidth / 27) * 2)
+			intTop = ((.Height / 27) * 2)
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intPrevLeft & "," & intPrevTop & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
 			
 			
 		End With
