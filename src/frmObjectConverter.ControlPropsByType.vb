@@ -111,7 +111,7 @@ Partial Friend Class frmObjectConverter
                         mblnVbCtl = True
                         mblnDataGrd = True
                         strClass = "MSComCtl2.DTPicker"
-                        Call PrintDateTimePickerProps(CType(mctlCurr, Object))
+                        Call PrintDateTimePickerProps(mctlCurr)
                     Case "ImageList"
                         Call PrintImageListProps(mctlCurr)
                     Case "ImageComboCtl"
@@ -124,10 +124,10 @@ Partial Friend Class frmObjectConverter
                         Call PrintListViewProps(mctlCurr)
                     Case "MaskEdBox"
                         mblnVbCtl = True
-                        Call PrintMaskEditProps(CType(mctlCurr, Object))
+                        Call PrintMaskEditProps(mctlCurr)
                     Case "Microsoft Forms 2.0"
                         mblnVbCtl = True
-                        Call PrintPanelProps(CType(mctlCurr, Object))
+                        Call PrintPanelProps(mctlCurr)
                     Case "MSChart"
                     Case "Prog", "ProgCtl"
                         'Print out the attributes of the progress bar control
@@ -165,10 +165,10 @@ Partial Friend Class frmObjectConverter
                     Case "UpDown"
                         'Print out the attributes of the Microsoft updown control
                         mblnVbCtl = True
-                        Call PrintUpDownProps(CType(mctlCurr, Object))
+                        Call PrintUpDownProps(mctlCurr)
                     Case "Microsoft Web Browser"
                         mblnVbCtl = True
-                        Call PrintWebBrowserProps(CType(mctlCurr, Object))
+                        Call PrintWebBrowserProps(mctlCurr)
                     ' Any custom control not named above is recorded as a label and is not counted
                     ' as a VB control.
                     Case Else
