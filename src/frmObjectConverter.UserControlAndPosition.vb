@@ -17,13 +17,13 @@ Partial Friend Class frmObjectConverter
         Dim strLibType As String
         Dim strClass As String
         Dim strCtrlName As String
-        Dim intLeftMargin As Short
+        Dim intPeriod As Short
 
         strOLEClass = ""
         strLibType = ""
         strClass = ""
         strCtrlName = ""
-        intLeftMargin = 0
+        intPeriod = 0
 
         ' Any property that a given control type lacks is skipped silently, so a case can finish
         ' with some of its values still empty.
@@ -98,17 +98,17 @@ Partial Friend Class frmObjectConverter
                     ' Position of the first dot, e.g. 12 for "MSComctlLib.ListViewCtrl.2". With no
                     ' dot this is 0, the Left calls below yield nothing or fail under Resume Next,
                     ' and strLibType stays empty.
-                    intLeftMargin = InStr(strClass, ".")
+                    intPeriod = InStr(strClass, ".")
 
                     'Assign either strOLEClass = MSComctlLib.** or CtlLib.**
                     If VB.Left(strClass, 2) = "MS" Then
                         mblnComCtl = True
                         ' Keeps the dot, so "MSComctlLib.ListViewCtrl.2" gives "MSComctlLib.".
-                        strLibType = VB.Left(strClass, intLeftMargin)
+                        strLibType = VB.Left(strClass, intPeriod)
                     Else
                         mblnComnCtl = True
                         ' Drops the dot and appends "Lib.", so a prefix "Abc." becomes "AbcLib.".
-                        strLibType = VB.Left(strClass, intLeftMargin - 1) & "Lib."
+                        strLibType = VB.Left(strClass, intPeriod - 1) & "Lib."
                     End If
 
                     strClass = strLibType & strOLEClass
