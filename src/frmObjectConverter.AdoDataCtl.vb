@@ -12,7 +12,6 @@ Partial Friend Class frmObjectConverter
 
         Dim strAdoName As String = ""       'Adodc ctl name
         Dim strRecSrc As String = ""        'Record source of adodc ctl
-        Dim strName2 As String = ""         'Check name for spaces
         Dim strConnect As String = ""       'Connect string
 
         Dim intCmdType As Short = 0         'Command type
@@ -63,8 +62,7 @@ Partial Friend Class frmObjectConverter
             intBound = TableOrQuery(strRecSrc)
             If intBound = 0 Then    'not table or query 'assume command
                 intCmdType = adCmdText
-                strName2 = ExtractSQL(strRecSrc)
-                strRecSrc = strName2
+                strRecSrc = ExtractSQL(strRecSrc)
             Else    'table or query
                 strRecSrc = frmCurr.RecordSource    'no select eg. table name
             End If
@@ -79,7 +77,7 @@ Partial Friend Class frmObjectConverter
         strConnect = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & mstrDbPath
 
         PrintLine(1, mstrNumSpcs & "      Connect           = """ & strConnect & """")
-        PrintLine(1, mstrNumSpcs & "      Height            = " & (330 Or 0))
+        PrintLine(1, mstrNumSpcs & "      Height            = " & DATA_CTL_HEIGHT)
 
         ' Each control gets a 1440-twip slot, counted together with data-bound controls. For
         ' example, 2 bound controls and 1 Adodc give (2+1)*1440-1440 = 2880. A slot that would
@@ -117,7 +115,7 @@ Partial Friend Class frmObjectConverter
         'Height of active form - 330 to fix snag of taller ctls
         intTop = IIf(mblnInTabCtl, mlngObjHeight - 300, mlngObjHeight - 330)
         PrintLine(1, mstrNumSpcs & "      Top               = " & intTop)
-        PrintLine(1, mstrNumSpcs & "      Width             = " & (1440 Or 0))
+        PrintLine(1, mstrNumSpcs & "      Width             = " & DATA_CTL_WIDTH)
         PrintLine(1, mstrNumSpcs & "   End   '" & strAdoName)
         Exit Sub
 

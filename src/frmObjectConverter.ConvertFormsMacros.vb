@@ -44,8 +44,8 @@ Partial Friend Class frmObjectConverter
             ' assignment is skipped, so mlngObjHeight keeps its earlier value.
             mlngObjHeight = mintFrmHdr + mintFrmPgHdr + mintFrmDetail + mintFrmPgFtr + mintFrmFooter + 120
 
-            If mlngObjHeight > 11520 Then
-                mlngObjHeight = 11520
+            If mlngObjHeight > MAX_VB_FORM_HEIGHT Then
+                mlngObjHeight = MAX_VB_FORM_HEIGHT
             End If
         End With
 
@@ -63,12 +63,12 @@ Partial Friend Class frmObjectConverter
         Dim blnTooManyControls As Boolean
         Dim lngRetVal As Integer
         Dim strMsg As String
-        Dim strMsgCharView As String
+        Dim strSeconds As String
         Dim strOldForm As String
         Dim strCharView As String
         Dim strPgCount As String
         Dim strNewForm As String
-        Dim strMsgTime As String
+        Dim strMinutes As String
         Dim strTotalTime As String
         Dim prjFrmProject As Object
 
@@ -80,7 +80,7 @@ Partial Friend Class frmObjectConverter
         '----- General Variables -----
         Dim intRetVal As Integer
         Dim lngCharView As Integer
-        Dim findA As Integer
+        Dim lngAccessWnd As Integer
 
         Dim dtmConvertStart As DateTime
         Dim dtmConvertStop As DateTime
@@ -88,7 +88,7 @@ Partial Friend Class frmObjectConverter
         Dim intCtr As Short
         Dim intIndex As Short
         Dim intCount As Short
-        Dim intMinuteIndex As Short
+        Dim intNumMultiPageForms As Short
         Dim intNumContForms As Short
 
         strPgCount = ""
@@ -99,8 +99,8 @@ Partial Friend Class frmObjectConverter
         strOldForm = ""
         strProjectName = ""
         strCharView = ""
-        strMsgTime = ""
-        strMsgCharView = ""
+        strMinutes = ""
+        strSeconds = ""
         strTotalTime = ""
         lngRetVal = 0
         intRetVal = 0
@@ -108,7 +108,7 @@ Partial Friend Class frmObjectConverter
         intIndex = 0S
         intNumContForms = 0S
         intCount = 0S
-        intMinuteIndex = 0S
+        intNumMultiPageForms = 0S
         intCtr = 0S
         prjFrmProject = Nothing
 
@@ -292,8 +292,7 @@ Partial Friend Class frmObjectConverter
                             pAccessApp.DoCmd.Close(AcObjectType.acForm, strFormName, AcCloseSave.acSaveNo) 'Close the current FORM
                             intIndex = intIndex + 1S
 
-                            ' The 254 here must match the limit quoted in the messages below.
-                            If mlngNumControls > 254 Then
+                            If mlngNumControls > MAX_CONTROLS Then
                                 mstrArrFormNames(UBound(mstrArrFormNames)) = strFormName & " has" & Str(mlngNumControls) & " controls."
                                 ReDim Preserve mstrArrFormNames(UBound(mstrArrFormNames) + 1)
 
@@ -311,7 +310,7 @@ Partial Friend Class frmObjectConverter
             End If
         Next intCtr
 
-        If intIndex > 0S Or intMinuteIndex > 0S Then
+        If intIndex > 0S Or intNumMultiPageForms > 0S Then
             If intIndex = 1S Then
 
                 strMsg = "Successfully converted Access Form: " & strOldForm & " to VB.NET Form: " & pstrCnvFrm & "." & vbCrLf & vbCrLf
@@ -326,8 +325,8 @@ Partial Friend Class frmObjectConverter
                 strMsg = strMsg & "A VB.NET Project file: " & strNewForm & " is saved in directory: " & mstrVbDestDir & vbCrLf & vbCrLf
                 strMsg = strMsg & "Converted Form is saved in directory: " & mstrVbDestDir & vbCrLf & vbCrLf
 
-                If mlngNumControls > 254 Then
-                    strMsg = strMsg & "NOTE: There are" & Str(mlngNumControls) & " controls in the current Form. This exceeds the Visual Basic limit of " & 254 & " control names for a Form. Too many controls on a Form may cause Visual Basic to crash. Refer to the online Help for more information." & vbCrLf & vbCrLf
+                If mlngNumControls > MAX_CONTROLS Then
+                    strMsg = strMsg & "NOTE: There are" & Str(mlngNumControls) & " controls in the current Form. This exceeds the Visual Basic limit of " & MAX_CONTROLS & " control names for a Form. Too many controls on a Form may cause Visual Basic to crash. Refer to the online Help for more information." & vbCrLf & vbCrLf
                 End If
 
             ElseIf intIndex > 1S Then
@@ -365,7 +364,7 @@ Partial Friend Class frmObjectConverter
                         End If
                     Next intCtr
 
-                    strMsg = strMsg & vbCrLf & "This exceeds the VB.NET limit of " & 254 & " control names for a Form. Too many controls on a Form may cause Visual Basic to crash. Refer to the online Help for more information." & vbCrLf & vbCrLf
+                    strMsg = strMsg & vbCrLf & "This exceeds the VB.NET limit of " & MAX_CONTROLS & " control names for a Form. Too many controls on a Form may cause Visual Basic to crash. Refer to the online Help for more information." & vbCrLf & vbCrLf
                 End If
 
             End If
@@ -373,7 +372,7 @@ Partial Friend Class frmObjectConverter
             If blnMultiPageForm Then
                 strCharView = CStr(IIf(optMultiPage(0).Checked = True, "Tab Form", "single Forms"))
 
-                If intMinuteIndex = 1S Then
+                If intNumMultiPageForms = 1S Then
                     If strCharView = "Tab Form" Then
                         strMsg = strMsg & "One Multi-page Form was converted to a " & strCharView & "." & vbCrLf
 
@@ -384,7 +383,7 @@ Partial Friend Class frmObjectConverter
                         strMsg = strMsg & "To convert these Forms to VB.NET, close and then re-open the database again." & vbCrLf & vbCrLf
                     End If
                 Else
-                    strMsg = Str(intMinuteIndex) & " Multi-page Forms were converted to " & strCharView & "." & vbCrLf
+                    strMsg = Str(intNumMultiPageForms) & " Multi-page Forms were converted to " & strCharView & "." & vbCrLf
                     strMsg = strMsg & "To convert these Forms to VB.NET, close and then re-open the database again." & vbCrLf & vbCrLf
                 End If
             End If
@@ -398,17 +397,17 @@ Partial Friend Class frmObjectConverter
             ' Minutes and Seconds are components from 0 to 59, so hours are not shown. Example: 75
             ' seconds gives "01:15".
             If datDiffTime.Minutes < 10 Then
-                strMsgTime = "0" & CStr(datDiffTime.Minutes)
+                strMinutes = "0" & CStr(datDiffTime.Minutes)
             Else
-                strMsgTime = CStr(datDiffTime.Minutes)
+                strMinutes = CStr(datDiffTime.Minutes)
             End If
             If datDiffTime.Seconds < 10 Then
-                strMsgCharView = "0" & CStr(datDiffTime.Seconds)
+                strSeconds = "0" & CStr(datDiffTime.Seconds)
             Else
-                strMsgCharView = CStr(datDiffTime.Seconds)
+                strSeconds = CStr(datDiffTime.Seconds)
             End If
 
-            strTotalTime = strMsgTime & ":" & strMsgCharView
+            strTotalTime = strMinutes & ":" & strSeconds
 
             ' Only the last two characters are tested, so any time ending in ":01" uses the
             ' singular.
@@ -463,8 +462,8 @@ Error_Handler:
                     Dim ax As Microsoft.Office.Interop.Access.Application = pAccessApp
                     If AccessActive() Then
                         Dim strFindAccess As String = "OMain"
-                        findA = FindWindow(strFindAccess, 0)
-                        If findA <> 0 Then findA = DestroyWindow(findA)
+                        lngAccessWnd = FindWindow(strFindAccess, 0)
+                        If lngAccessWnd <> 0 Then lngAccessWnd = DestroyWindow(lngAccessWnd)
                     End If
                     My.Forms.frmObjectConverterStartup.Close()
                     ax.DoCmd.Hourglass(False)
@@ -612,14 +611,14 @@ Error_Handler:
                     .DoCmd.SelectObject(AcObjectType.acMacro, strOldObject, True)
                     Dim strFindAccess As String = "OFormPopup"
                     lngRetVal = FindWindow(strFindAccess, 0)
-                    ' ShowWindow with 1 (SW_SHOWNORMAL) brings the OFormPopup window forward, so
+                    ' ShowWindow with SW_SHOWNORMAL brings the OFormPopup window forward, so
                     ' the convert dialog can be seen.
-                    lngRetVal = ShowWindow(lngRetVal, 1)
+                    lngRetVal = ShowWindow(lngRetVal, SW_SHOWNORMAL)
                     .DoCmd.RunCommand(AcCommand.acCmdConvertMacrosToVisualBasic)
 
                     strFindAccess = "OFormPopup"
                     lngRetVal = FindWindow(strFindAccess, 0)
-                    lngRetVal = ShowWindow(lngRetVal, 1)
+                    lngRetVal = ShowWindow(lngRetVal, SW_SHOWNORMAL)
                     .DoCmd.RunCommand(AcCommand.acCmdWindowHide)
 
                     .DoCmd.SetWarnings(True)
@@ -630,7 +629,7 @@ Error_Handler:
                 Focus()
 
                 If lngRetVal <> 2601 Then
-                    intValidMod = (CShort(intValidMod + 1S))
+                    intValidMod = intValidMod + 1S
                 End If
 
             End If
@@ -696,7 +695,7 @@ Error_Handler:
         oKB = New KEYBDINPUT
         oInput = New INPUT
 
-        oInput.dwType = 1 'INPUT_KEYBOARD
+        oInput.dwType = INPUT_KEYBOARD
 
         oInput.mkhi.ki = oKB
 
