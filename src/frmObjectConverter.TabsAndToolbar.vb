@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
 Imports Microsoft.VisualBasic.Compatibility
 Imports System.IO
 Imports VB = Microsoft.VisualBasic
@@ -14,8 +13,6 @@ Imports System.Web.Mail
 Imports System.Object
 Imports System.String
 Imports System.Security.Cryptography
-Imports ADOX
-Imports Microsoft.Vbe.Interop
 Imports Microsoft.VisualBasic.Compatibility.VB6
 Imports System.Drawing.Color
 Imports System.Windows.Forms

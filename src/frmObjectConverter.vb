@@ -1,8 +1,6 @@
 Option Explicit On
 Option Strict Off
 
-Imports dao
-Imports office
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 Imports Microsoft.Office.Interop
