@@ -61,23 +61,23 @@ MyERROR:
 	Private Sub lstForms_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lstForms.MouseUp
 		' MouseButtons.Right is &H200000, and dividing by &H100000 gives 2, which matches VB6
 		' RightButton. Left (&H100000) gives 1.
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
+		Dim Button As Short = eventArgs.Button \ &H100000
 		' Shift (&H10000), Control (&H20000) and Alt (&H40000) become 1, 2 and 4, the VB6 shift
 		' mask.
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
 		Dim strMsgTitle As String = ""
 		Dim strMsg As String = ""
 		Dim intCntlIndex As Short = 0
-		If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			' Send queues the F1 without waiting for it to be handled. The keyword and navigator
 			' set below are in place by the time the help provider processes the key.
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
 				' The number is a help topic ID, matching the TopicId navigator below.
-				.SetHelpKeyword(lstForms, CStr(480))
+				.SetHelpKeyword(lstForms, 480)
 				.SetHelpNavigator(lstForms, System.Windows.Forms.HelpNavigator.TopicId)
 			End With
 		End If
@@ -85,18 +85,18 @@ MyERROR:
 	End Sub
 
 	Private Sub lstMacros_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lstMacros.MouseUp
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Button As Short = eventArgs.Button \ &H100000
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
 		Dim strMsgTitle As String = ""
 		Dim strMsg As String = ""
 		Dim intCntlIndex As Short = 0
-		If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
-				.SetHelpKeyword(lstMacros, CStr(510))
+				.SetHelpKeyword(lstMacros, 510)
 				.SetHelpNavigator(lstMacros, System.Windows.Forms.HelpNavigator.TopicId)
 			End With
 		End If
@@ -108,18 +108,18 @@ MyERROR:
 	End Sub
 
 	Private Sub LstModules_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lstModules.MouseUp
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Button As Short = eventArgs.Button \ &H100000
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
 		Dim strMsgTitle As String = ""
 		Dim strMsg As String = ""
 		Dim intCntlIndex As Short = 0
-		If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
-				.SetHelpKeyword(lstModules, CStr(490))
+				.SetHelpKeyword(lstModules, 490)
 				.SetHelpNavigator(lstModules, System.Windows.Forms.HelpNavigator.TopicId)
 			End With
 		End If
@@ -131,18 +131,18 @@ MyERROR:
 	End Sub
 
 	Private Sub LstObjects_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lstObjects.MouseUp
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Button As Short = eventArgs.Button \ &H100000
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
 		Dim strMsgTitle As String = ""
 		Dim strMsg As String = ""
 		Dim intCntlIndex As Short = 0
-		If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
-				.SetHelpKeyword(lstObjects, CStr(500))
+				.SetHelpKeyword(lstObjects, 500)
 				.SetHelpNavigator(lstObjects, System.Windows.Forms.HelpNavigator.TopicId)
 			End With
 		End If
@@ -158,18 +158,18 @@ MyERROR:
 	End Sub
 
 	Private Sub lstQueries_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lstQueries.MouseUp
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Button As Short = eventArgs.Button \ &H100000
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
 		Dim strMsgTitle As String = ""
 		Dim strMsg As String = ""
 		Dim intCntlIndex As Short = 0
-		If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
-				.SetHelpKeyword(lstQueries, CStr(520))
+				.SetHelpKeyword(lstQueries, 520)
 				.SetHelpNavigator(lstQueries, System.Windows.Forms.HelpNavigator.TopicId)
 			End With
 		End If
@@ -181,18 +181,18 @@ MyERROR:
 	End Sub
 
 	Private Sub LstReports_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles lstReports.MouseUp
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Button As Short = eventArgs.Button \ &H100000
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
 		Dim strMsgTitle As String = ""
 		Dim strMsg As String = ""
 		Dim intCntlIndex As Short = 0
-		If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
-				.SetHelpKeyword(lstReports, CStr(530))
+				.SetHelpKeyword(lstReports, 530)
 				.SetHelpNavigator(lstReports, System.Windows.Forms.HelpNavigator.TopicId)
 			End With
 		End If
@@ -200,8 +200,8 @@ MyERROR:
 	End Sub
 
 	Private Sub optContinuous_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles optContinuous.MouseUp
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Button As Short = eventArgs.Button \ &H100000
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 		Dim intIndex As Short = optContinuous.GetIndex(eventSender)
@@ -212,18 +212,18 @@ MyERROR:
 		' Both option buttons open the same topic, 710. The branches differ only in which element
 		' gets the keyword.
 		If intIndex = 0 Then
-			If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+			If Button = VB6.MouseButtonConstants.RightButton Then
 				System.Windows.Forms.SendKeys.Send("{F1}")
 				With hlpVboc
-					.SetHelpKeyword(optContinuous(0), CStr(710))
+					.SetHelpKeyword(optContinuous(0), 710)
 					.SetHelpNavigator(optContinuous(0), System.Windows.Forms.HelpNavigator.TopicId)
 				End With
 			End If
 		Else
-			If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+			If Button = VB6.MouseButtonConstants.RightButton Then
 				System.Windows.Forms.SendKeys.Send("{F1}")
 				With hlpVboc
-					.SetHelpKeyword(optContinuous(1), CStr(710))
+					.SetHelpKeyword(optContinuous(1), 710)
 					.SetHelpNavigator(optContinuous(1), System.Windows.Forms.HelpNavigator.TopicId)
 				End With
 			End If
@@ -232,8 +232,8 @@ MyERROR:
 	End Sub
 
 	Private Sub optMultiPage_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles optMultiPage.MouseUp
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Button As Short = eventArgs.Button \ &H100000
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 		Dim intIndex As Short = optMultiPage.GetIndex(eventSender)
@@ -244,13 +244,13 @@ MyERROR:
 		' Index 0 is the Tab Form choice and any other index is the Single Forms choice. Help is
 		' shown through DispHelp rather than the help file.
 		If intIndex = 0 Then
-			If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+			If Button = VB6.MouseButtonConstants.RightButton Then
 				strMsgTitle = "Convert Multi-Page Forms"
 				strMsg = "Select Tab Form to convert Multi-Page Forms to a single Form containing a Tab Control with tab pages for each Form page." & vbCrLf & vbCrLf & "Note: A Form will only be created in the current database if the database is the default Access version."
 				intCntlIndex = DispHelp(strMsgTitle, strMsg, 1)
 			End If
 		Else
-			If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+			If Button = VB6.MouseButtonConstants.RightButton Then
 				strMsgTitle = "Convert Multi-Page Forms"
 				strMsg = "Select Single Forms to convert Multi-Page Forms to individual Forms depending on the number of pages on the Form. A new Form will be created for each page on the Form selected and each Form will be named Form1, Form2 etc. If a Form called Form1 already exists, then the new Form names will start at Form2 and so on." & vbCrLf & vbCrLf & "Note: The Forms will only be created in the current database if the database is the default Access version."
 				intCntlIndex = DispHelp(strMsgTitle, strMsg, 1)
@@ -260,15 +260,15 @@ MyERROR:
 	End Sub
 
 	Private Sub chkMultiSel_MouseUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.MouseEventArgs) Handles chkMultiSel.MouseUp
-		Dim Button As Short = CShort(eventArgs.Button \ &H100000)
-		Dim Shift As Short = CShort(System.Windows.Forms.Control.ModifierKeys \ &H10000)
+		Dim Button As Short = eventArgs.Button \ &H100000
+		Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
 		Dim strMsgTitle As String = ""
 		Dim strMsg As String = ""
 		Dim intCntlIndex As Short = 0
-		If Button = CInt(VB6.MouseButtonConstants.RightButton) Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			strMsgTitle = "Convert Multiple Query Selections"
 			strMsg = "Click to convert multiple Query selections into a single Visual Basic Module (.bas) file. Queries are converted into individual Visual Basic Module files if this option is not set. " & vbCrLf & vbCrLf & "To select or deselect multiple Queries use the Shift or Ctrl keys in combination with the mouse and or up and down arrow keys."
 			intCntlIndex = DispHelp(strMsgTitle, strMsg, 1)

@@ -156,7 +156,7 @@ MatchReportSections_Err:
             ' F1 is handled.
             Call System.Windows.Forms.SendKeys.Send("{F1}")
             With hlpVboc
-                .SetHelpKeyword(cboFormNames, CStr(330))
+                .SetHelpKeyword(cboFormNames, 330)
                 .SetHelpNavigator(cboFormNames, System.Windows.Forms.HelpNavigator.TopicId)
             End With
         End If
@@ -186,7 +186,7 @@ MatchReportSections_Err:
         Me.Focus()
         Call System.Windows.Forms.SendKeys.Send("{F1}")
         With hlpVboc
-            .SetHelpKeyword(Me, CStr(90))
+            .SetHelpKeyword(Me, 90)
             .SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TableOfContents)
         End With
     End Sub

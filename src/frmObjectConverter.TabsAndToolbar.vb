@@ -303,7 +303,7 @@ CreateVbActiveXProjectzzErr:
 
             With hlpVboc
 
-                .SetHelpKeyword(Me, CStr(90))
+                .SetHelpKeyword(Me, 90)
                 .SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TableOfContents)
 
             End With
