@@ -333,7 +333,7 @@ L0:
 		With fraWin
 			' While the frame is narrower than 10095 twips, it is stretched from its left edge to
 			' the form's right edge. Wider frames are left to ResizeForm.
-			If VB6.PixelsToTwipsX(.Width) < 10095 Then
+			If VB6.PixelsToTwipsX(.Width) < FRAME_WIDTH Then
 				.Width = VB6.TwipsToPixelsX(VB6.PixelsToTwipsX(Me.ClientRectangle.Width) - VB6.PixelsToTwipsX(.Left))
 			Else
 				modResize.ResizeForm((Me), tabSelect)

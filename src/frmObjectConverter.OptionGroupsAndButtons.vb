@@ -405,7 +405,7 @@ GetOptionGroupProps_Err:
         ConvertReports(True)
         ' Paging restarts after every report conversion, so Prev is disabled at page 0.
         lblCurrentPage.Text = 0
-        lblLastPage.Text = 6
+        lblLastPage.Text = TOTAL_PAGES
         cmdPrev.Enabled = False
     End Sub
 

@@ -151,7 +151,7 @@ MatchReportSections_Err:
         Dim Button As Short = e.Button \ &H100000
         Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 
-        If Button = 2 Then
+        If Button = Compatibility.VB6.MouseButtonConstants.RightButton Then
             ' SendKeys queues F1 for the message loop, so the keyword set below is in place when
             ' F1 is handled.
             Call System.Windows.Forms.SendKeys.Send("{F1}")

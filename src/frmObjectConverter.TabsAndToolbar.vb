@@ -179,16 +179,16 @@ CreateVbActiveXProjectzzErr:
 
         ' The page counter follows the first visible lblInfo label (0 to 6), not the tab index. If
         ' no label is visible, the counter and buttons stay as they were.
-        For i = 0 To 6
+        For i = 0 To TOTAL_PAGES
             If lblInfo(i).Visible = True Then
-                lblCurrentPage.Text = CStr(i)
-                lblLastPage.Text = CStr(6)
+                lblCurrentPage.Text = i
+                lblLastPage.Text = TOTAL_PAGES
 
                 ' Prev is off on the first page and Next is off on the last page.
                 If i = 0 Then
                     cmdPrev.Enabled = False
                     cmdNext.Enabled = True
-                ElseIf i = 6 Then
+                ElseIf i = TOTAL_PAGES Then
                     cmdPrev.Enabled = True
                     cmdNext.Enabled = False
                 Else
@@ -221,7 +221,7 @@ CreateVbActiveXProjectzzErr:
 
         ' Help is shown only for a right-click, and it describes the tab that is currently
         ' selected.
-        If Button = 2 Then
+        If Button = MouseButtonConstants.RightButton Then
             Select Case Me.tabSelect.SelectedIndex
                 Case 0
                     strPgTitle = "Query Selections"
@@ -323,7 +323,7 @@ CreateVbActiveXProjectzzErr:
         lngResult = 0
         lngTask = 0
         lngData2 = 0
-        lngTask = 3
+        lngTask = HELP_CONTENTS
         lngData2 = 0
         lngResult = 0
 
@@ -374,7 +374,7 @@ CreateVbActiveXProjectzzErr:
         Dim lngReturn As Short
         lngReturn = 0
 
-        If Button = 2 Then
+        If Button = MouseButtonConstants.RightButton Then
 
         End If
 
@@ -393,7 +393,7 @@ CreateVbActiveXProjectzzErr:
         lngReturn = 0
 
         ' Help is shown only for a right-click on the folder box.
-        If Button = 2 Then
+        If Button = MouseButtonConstants.RightButton Then
             strPgTitle = "Save in Folder"
 
             strPgText = "Type a path and folder name or use the default folder displayed for saving your selections."
