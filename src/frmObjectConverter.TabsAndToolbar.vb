@@ -41,7 +41,7 @@ Partial Friend Class frmObjectConverter
         i = 0
         j = 0
         Err.Clear()
-        On Error GoTo CreateVbActiveXProjectzzErr
+        On Error GoTo CreateVbActiveXProject_Err
 
         ' Both files use channel 1, so this file must be closed before the group file is opened on
         ' the same number.
@@ -141,7 +141,7 @@ Partial Friend Class frmObjectConverter
         ' next call.
         mstrArrContForms = Nothing
         Exit Sub
-CreateVbActiveXProjectzzErr:
+CreateVbActiveXProject_Err:
         ' Error 55 closes channel 1 and then retries the same statement. The close must come
         ' before Resume, or the retry meets the same open channel again. Codes 52, 54 and 62 close
         ' the channel and skip the statement, while 5, 9, 53 and 2447 are skipped silently. Any
@@ -164,7 +164,6 @@ CreateVbActiveXProjectzzErr:
 
 
     Private Sub tabSelect_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles tabSelect.SelectedIndexChanged
-        'originally tabSelect_Click()
 
         Dim i As Short
         ' A Static initialiser runs only on the first call, so later calls keep the value stored
