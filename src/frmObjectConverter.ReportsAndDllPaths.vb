@@ -426,18 +426,18 @@ FindDLLPath_Click_Error:
 
     Private Sub cmdObjProps_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdObjProps.Click
 
-        Dim strRptName As String
+        Dim strFormName As String
         Dim Index As Short
 
-        strRptName = ""
+        strFormName = ""
         Index = 0
 
         ' Only the first highlighted form is previewed.
         For Index = 0 To lstForms.Items.Count - 1
             If lstForms.Items(Index).Selected Then
                 ' Get selected Form.
-                strRptName = lstForms.Items(Index).Text
-                Call PreviewForm(strRptName)
+                strFormName = lstForms.Items(Index).Text
+                Call PreviewForm(strFormName)
                 Exit For
             End If
         Next
@@ -453,17 +453,17 @@ FindDLLPath_Click_Error:
         Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
         Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 
-        Dim strCtrlName As String
+        Dim strHeading As String
         Dim strMsg As String
-        Dim intTrueFalse As Short
-        strCtrlName = ""
+        Dim intReturn As Short
+        strHeading = ""
         strMsg = ""
-        intTrueFalse = 0
+        intReturn = 0
         ' A right-click shows help text instead of running the preview.
         If Button = VB6.MouseButtonConstants.RightButton Then
-            strCtrlName = "Preview Access Forms"
+            strHeading = "Preview Access Forms"
             strMsg = "Click to preview how the currently selected " & "Access Form will look when converted and running " & "in Visual Basic."
-            intTrueFalse = DispHelp(strCtrlName, strMsg, 1)
+            intReturn = DispHelp(strHeading, strMsg, 1)
         End If
     End Sub
 End Class
