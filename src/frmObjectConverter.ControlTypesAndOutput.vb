@@ -48,7 +48,7 @@ L1:
                 MsgBox("Preview Report: Microsoft Access is no longer open. Close and then re-open the Object Converter and try again.", MsgBoxStyle.Critical, "Print Preview")
                 Me.tabSelect.Enabled = False
             Case Else
-                MsgBox(CStr(Err.Number) & ": " & Err.Description, MsgBoxStyle.MsgBoxSetForeground, "Preview Report")
+                MsgBox(Err.Number & ": " & Err.Description, MsgBoxStyle.MsgBoxSetForeground, "Preview Report")
         End Select
         Resume L0
     End Sub
@@ -64,7 +64,7 @@ L0:
         Exit Sub
 
 L1:
-        MsgBox(CStr(Err.Number) & ": " & Err.Description, MsgBoxStyle.MsgBoxSetForeground, "Print Report")
+        MsgBox(Err.Number & ": " & Err.Description, MsgBoxStyle.MsgBoxSetForeground, "Print Report")
         Resume L0
     End Sub      
 
@@ -326,7 +326,7 @@ L1:
 ' Error 9 (subscript out of range) is ignored without a message.
 L0:
 		If Err.Number <> 9 Then
-			MsgBox("Form_Load() - " & CStr(Err.Number) & vbCrLf & Err.Description, MsgBoxStyle.Critical, "PTS")
+			MsgBox("Form_Load() - " & Err.Number & vbCrLf & Err.Description, MsgBoxStyle.Critical, "PTS")
 		End If
 	End Sub
 	Private Sub frmObjectConverter_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Resize
@@ -418,7 +418,7 @@ L0:
             ' carries on with the first statement inside this If, which is how the create prompt
             ' is reached.
             If (GetAttr(mstrVbDestDir) And vbDirectory) <> vbDirectory Then
-                If MsgBox("Directory " & mstrVbDestDir & " does not exist.  Do you want to create it?", CType(MsgBoxStyle.ApplicationModal + MsgBoxStyle.YesNo + MsgBoxStyle.Question, MsgBoxStyle), "Access to Visual Basic .NET Object Converter (Eval)") = MsgBoxResult.Yes Then
+                If MsgBox("Directory " & mstrVbDestDir & " does not exist.  Do you want to create it?", MsgBoxStyle.ApplicationModal + MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Access to Visual Basic .NET Object Converter (Eval)") = MsgBoxResult.Yes Then
                     MkDir(mstrVbDestDir)
                     GetOutputDir = True
                 Else
@@ -454,7 +454,7 @@ L0:
                 Exit Function
 
             Case Else
-                MsgBox("GetOutputDir() - Error #" & CStr(Err.Number) & vbCrLf & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
+                MsgBox("GetOutputDir() - Error #" & Err.Number & vbCrLf & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
         End Select
         Exit Function
     End Function
@@ -505,7 +505,7 @@ L0:
 ' error shows a message and then continues after the failing line.
 L0:
         If Err.Number <> 55 Then
-            MsgBox("SetupQueryNames() - Error #" & CStr(Err.Number) & vbCrLf & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("SetupQueryNames() - Error #" & Err.Number & vbCrLf & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
         Else
             FileClose(1)
             Resume
@@ -549,7 +549,7 @@ L0:
 ' error shows a message and then continues after the failing line.
 L0:
         If Err.Number <> 55 Then
-            MsgBox("SetupFormNames() - Error #" & CStr(Err.Number) & vbCrLf & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("SetupFormNames() - Error #" & Err.Number & vbCrLf & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
         Else
             FileClose(1)
             Resume

@@ -242,13 +242,13 @@ Partial Friend Class frmObjectConverter
                 If tspTotalTime.Minutes < 10 Then
                     strMinutes = "0" & tspTotalTime.Minutes
                 Else
-                    strMinutes = CStr(tspTotalTime.Minutes)
+                    strMinutes = tspTotalTime.Minutes
                 End If
 
                 If tspTotalTime.Seconds < 10 Then
                     strSeconds = "0" & tspTotalTime.Seconds
                 Else
-                    strSeconds = CStr(tspTotalTime.Seconds)
+                    strSeconds = tspTotalTime.Seconds
                 End If
 
                 strTime = strMinutes & ":" & strSeconds
