@@ -2,7 +2,6 @@ Imports System
 Imports Microsoft.VisualBasic.PowerPacks.ShapeContainer
 Imports Microsoft.VisualBasic.PowerPacks.Shape
 Imports Microsoft.VisualBasic.PowerPacks.LineShape
-Imports STD = Microsoft.VisualBasic
 Imports Microsoft.Office.Interop.Access
 Imports Microsoft.VisualBasic.Compatibility.VB6
 
