@@ -557,9 +557,4 @@ L0:
         Resume Next
     End Sub
 
-
-#Region "Windows Form Designer generated code "
-
-#End Region
-
 End Class

@@ -2,8 +2,6 @@ Imports VB = Microsoft.VisualBasic
 Imports Access = Microsoft.Office.Interop.Access
 Partial Friend Class frmObjectConverter
     Inherits System.Windows.Forms.Form
-#Region " Windows Form Designer generated code "
-#End Region
 
     Public Sub GetObjectNames()
         Dim intFormsMods As Short
