@@ -2,8 +2,6 @@ Imports VB = Microsoft.VisualBasic
 Imports Access = Microsoft.Office.Interop.Access
 Partial Friend Class frmObjectConverter
     Inherits System.Windows.Forms.Form
-#Region " Windows Form Designer generated code "
-#End Region
 
     Public Sub GetObjectNames()
         Dim intFormsMods As Short
@@ -405,7 +403,7 @@ GetOptionGroupProps_Err:
         ConvertReports(True)
         ' Paging restarts after every report conversion, so Prev is disabled at page 0.
         lblCurrentPage.Text = 0
-        lblLastPage.Text = 6
+        lblLastPage.Text = TOTAL_PAGES
         cmdPrev.Enabled = False
     End Sub
 

@@ -151,12 +151,12 @@ MatchReportSections_Err:
         Dim Button As Short = e.Button \ &H100000
         Dim Shift As Short = System.Windows.Forms.Control.ModifierKeys \ &H10000
 
-        If Button = 2 Then
+        If Button = Compatibility.VB6.MouseButtonConstants.RightButton Then
             ' SendKeys queues F1 for the message loop, so the keyword set below is in place when
             ' F1 is handled.
             Call System.Windows.Forms.SendKeys.Send("{F1}")
             With hlpVboc
-                .SetHelpKeyword(cboFormNames, CStr(330))
+                .SetHelpKeyword(cboFormNames, 330)
                 .SetHelpNavigator(cboFormNames, System.Windows.Forms.HelpNavigator.TopicId)
             End With
         End If
@@ -186,7 +186,7 @@ MatchReportSections_Err:
         Me.Focus()
         Call System.Windows.Forms.SendKeys.Send("{F1}")
         With hlpVboc
-            .SetHelpKeyword(Me, CStr(90))
+            .SetHelpKeyword(Me, 90)
             .SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TableOfContents)
         End With
     End Sub

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Microsoft.VisualBasic.PowerPacks.Printing.Compatibility.VB6
 Imports Microsoft.VisualBasic.Compatibility
 Imports System.IO
 Imports VB = Microsoft.VisualBasic
@@ -14,8 +13,6 @@ Imports System.Web.Mail
 Imports System.Object
 Imports System.String
 Imports System.Security.Cryptography
-Imports ADOX
-Imports Microsoft.Vbe.Interop
 Imports Microsoft.VisualBasic.Compatibility.VB6
 Imports System.Drawing.Color
 Imports System.Windows.Forms
@@ -44,7 +41,7 @@ Partial Friend Class frmObjectConverter
         i = 0
         j = 0
         Err.Clear()
-        On Error GoTo CreateVbActiveXProjectzzErr
+        On Error GoTo CreateVbActiveXProject_Err
 
         ' Both files use channel 1, so this file must be closed before the group file is opened on
         ' the same number.
@@ -144,7 +141,7 @@ Partial Friend Class frmObjectConverter
         ' next call.
         mstrArrContForms = Nothing
         Exit Sub
-CreateVbActiveXProjectzzErr:
+CreateVbActiveXProject_Err:
         ' Error 55 closes channel 1 and then retries the same statement. The close must come
         ' before Resume, or the retry meets the same open channel again. Codes 52, 54 and 62 close
         ' the channel and skip the statement, while 5, 9, 53 and 2447 are skipped silently. Any
@@ -167,7 +164,6 @@ CreateVbActiveXProjectzzErr:
 
 
     Private Sub tabSelect_SelectedIndexChanged(ByVal eventSender As Object, ByVal eventArgs As System.EventArgs) Handles tabSelect.SelectedIndexChanged
-        'originally tabSelect_Click()
 
         Dim i As Short
         ' A Static initialiser runs only on the first call, so later calls keep the value stored
@@ -182,16 +178,16 @@ CreateVbActiveXProjectzzErr:
 
         ' The page counter follows the first visible lblInfo label (0 to 6), not the tab index. If
         ' no label is visible, the counter and buttons stay as they were.
-        For i = 0 To 6
+        For i = 0 To TOTAL_PAGES
             If lblInfo(i).Visible = True Then
-                lblCurrentPage.Text = CStr(i)
-                lblLastPage.Text = CStr(6)
+                lblCurrentPage.Text = i
+                lblLastPage.Text = TOTAL_PAGES
 
                 ' Prev is off on the first page and Next is off on the last page.
                 If i = 0 Then
                     cmdPrev.Enabled = False
                     cmdNext.Enabled = True
-                ElseIf i = 6 Then
+                ElseIf i = TOTAL_PAGES Then
                     cmdPrev.Enabled = True
                     cmdNext.Enabled = False
                 Else
@@ -224,7 +220,7 @@ CreateVbActiveXProjectzzErr:
 
         ' Help is shown only for a right-click, and it describes the tab that is currently
         ' selected.
-        If Button = 2 Then
+        If Button = MouseButtonConstants.RightButton Then
             Select Case Me.tabSelect.SelectedIndex
                 Case 0
                     strPgTitle = "Query Selections"
@@ -306,7 +302,7 @@ CreateVbActiveXProjectzzErr:
 
             With hlpVboc
 
-                .SetHelpKeyword(Me, CStr(90))
+                .SetHelpKeyword(Me, 90)
                 .SetHelpNavigator(Me, System.Windows.Forms.HelpNavigator.TableOfContents)
 
             End With
@@ -326,7 +322,7 @@ CreateVbActiveXProjectzzErr:
         lngResult = 0
         lngTask = 0
         lngData2 = 0
-        lngTask = 3
+        lngTask = HELP_CONTENTS
         lngData2 = 0
         lngResult = 0
 
@@ -377,7 +373,7 @@ CreateVbActiveXProjectzzErr:
         Dim lngReturn As Short
         lngReturn = 0
 
-        If Button = 2 Then
+        If Button = MouseButtonConstants.RightButton Then
 
         End If
 
@@ -396,7 +392,7 @@ CreateVbActiveXProjectzzErr:
         lngReturn = 0
 
         ' Help is shown only for a right-click on the folder box.
-        If Button = 2 Then
+        If Button = MouseButtonConstants.RightButton Then
             strPgTitle = "Save in Folder"
 
             strPgText = "Type a path and folder name or use the default folder displayed for saving your selections."
