@@ -25,23 +25,23 @@ Partial Friend Class frmObjectConverter
         Dim mstrParentName As String
 
         Dim mvarPage
-        Dim mintObjType As Integer
+        Dim mintErrNum As Integer
         Dim mintPageCount As Short
         Dim mintCtlCount As Short
-        Dim mintCtlType As Short
-        Dim mintCtlParentType As Short
+        Dim mintParentType As Short
+        Dim mintGrandParentType As Short
         Dim mintGCtlCount As Short
         Dim mintCount As Short
-        Dim mintOptType As Short
+        Dim mintErrCt As Short
 
         mintGCtlCount = 0
-        mintObjType = 0
+        mintErrNum = 0
 
 
         mintPageCount = 0
         mintCtlCount = 0
-        mintCtlType = 0
-        mintCtlParentType = 0
+        mintParentType = 0
+        mintGrandParentType = 0
 
         mstrTabPageName = ""
         mstrTabPageCaption = ""
@@ -52,7 +52,7 @@ Partial Friend Class frmObjectConverter
         mstrSrcObject = ""
         mstrParentName = ""
 
-        mintOptType = 0
+        mintErrCt = 0
         mintCount = 0
 
         ' Most errors below resume at the next statement, so a failed assignment keeps the
@@ -88,17 +88,17 @@ Partial Friend Class frmObjectConverter
                 mstrTabPageCaption = mvarPage.Caption
                 For Each mctlPageObj In mvarPage.Controls
                     mctlPageCtrlObj = mctlPageObj
-                    mintCtlType = 0
-                    mintCtlParentType = 0
-                    mintCtlType = CShort(mctlPageCtrlObj.Parent.ControlType)
-                    mintCtlParentType =
+                    mintParentType = 0
+                    mintGrandParentType = 0
+                    mintParentType = CShort(mctlPageCtrlObj.Parent.ControlType)
+                    mintGrandParentType =
                                 CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
                     ' Declares a control only if its parent or grandparent is a page, and it is
                     ' neither an option group, an option button, nor a child of an option group.
-                    If (mintCtlType = Access.AcControlType.acPage Or mintCtlParentType = Access.AcControlType.acPage) _
-                                And (mintCtlType <> Access.AcControlType.acOptionGroup _
-                                And mintCtlType <> Access.AcControlType.acOptionButton) _
-                                And mintCtlParentType <> Access.AcControlType.acOptionGroup Then
+                    If (mintParentType = Access.AcControlType.acPage Or mintGrandParentType = Access.AcControlType.acPage) _
+                                And (mintParentType <> Access.AcControlType.acOptionGroup _
+                                And mintParentType <> Access.AcControlType.acOptionButton) _
+                                And mintGrandParentType <> Access.AcControlType.acOptionGroup Then
                         mstrObjName = CStr(modObjectConverter.ChkObjName(mctlPageCtrlObj.Name))
 
                         mstrCtlTypeName = mctlPageCtrlObj.GetType.Name
@@ -126,35 +126,35 @@ Partial Friend Class frmObjectConverter
                             mblnSubformInTab = True
                         Else
                             mfrmPgCtlSub = mfrmCurr.Controls(mstrGrpName).Form
-                            If mintObjType > 0 Then
+                            If mintErrNum > 0 Then
                                 pAccessApp.DoCmd.OpenForm(mstrGrpName, Access.AcFormView.acDesign,
                                         WindowMode:=Access.AcWindowMode.acIcon)
-                                If mintObjType = 7784 Then
+                                If mintErrNum = 7784 Then
                                     mfrmPgCtlSub = mfrmCurr.Controls(mstrGrpName).Form
                                 Else
                                     mfrmPgCtlSub = pAccessApp.Forms(mstrGrpName)
                                 End If
                             End If
                             ' Reset so the next subform starts without a recorded error.
-                            mintObjType = 0
+                            mintErrNum = 0
                         End If
 
 
                         ' This loop reuses mctlPageCtrlObj, so after it the outer control is no
                         ' longer referenced.
                         For Each mctlPageCtrlObj In mfrmPgCtlSub.Controls
-                            mintCtlType = 0
-                            mintCtlParentType = 0
-                            mintCtlType =
+                            mintParentType = 0
+                            mintGrandParentType = 0
+                            mintParentType =
                                     CShort(mctlPageCtrlObj.Parent.ControlType)
-                            mintCtlParentType =
+                            mintGrandParentType =
                                       CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
 
                             If (mctlPageCtrlObj.ControlType = Access.AcControlType.acSubform Or
-                                      mintCtlType = Access.AcControlType.acSubform Or
-                                      mintCtlParentType = Access.AcControlType.acSubform) And (mintCtlType <> Access.AcControlType.acOptionGroup _
-                                      And mintCtlType <> Access.AcControlType.acOptionButton) _
-                                      And mintCtlParentType <> Access.AcControlType.acOptionGroup Then 'paranoid check
+                                      mintParentType = Access.AcControlType.acSubform Or
+                                      mintGrandParentType = Access.AcControlType.acSubform) And (mintParentType <> Access.AcControlType.acOptionGroup _
+                                      And mintParentType <> Access.AcControlType.acOptionButton) _
+                                      And mintGrandParentType <> Access.AcControlType.acOptionGroup Then 'paranoid check
 
                                 ' Uses the subform's total control count. An empty subform ends
                                 ' this inner loop.
@@ -177,11 +177,11 @@ Partial Friend Class frmObjectConverter
                     mctlPageCtrlObj = Nothing
                     If (mctlPageObj.ControlType = Access.AcControlType.acSubform Or
                             mctlPageObj.ControlType = Access.AcControlType.acPage Or
-                            mintCtlType = Access.AcControlType.acPage Or mintCtlParentType = Access.AcControlType.acPage Or
-                            mintCtlType = Access.AcControlType.acSubform) And
-                            (mintCtlType <> Access.AcControlType.acOptionGroup _
-                            And mintCtlType <> Access.AcControlType.acOptionButton) _
-                            And mintCtlParentType <> Access.AcControlType.acOptionGroup Then
+                            mintParentType = Access.AcControlType.acPage Or mintGrandParentType = Access.AcControlType.acPage Or
+                            mintParentType = Access.AcControlType.acSubform) And
+                            (mintParentType <> Access.AcControlType.acOptionGroup _
+                            And mintParentType <> Access.AcControlType.acOptionButton) _
+                            And mintGrandParentType <> Access.AcControlType.acOptionGroup Then
                         mintCount = mintCount + 1
                     End If
                 Next mctlPageObj
@@ -199,15 +199,15 @@ Partial Friend Class frmObjectConverter
             If mintCtlCount > 0 Then
                 For Each mctlPageObj In mvarPage.Controls
                     mctlPageCtrlObj = mctlPageObj
-                    mintCtlType = 0
-                    mintCtlParentType = 0
+                    mintParentType = 0
+                    mintGrandParentType = 0
                     mstrObjName = CStr(modObjectConverter.ChkObjName(mctlPageCtrlObj.Name))
-                    mintCtlType = CShort(mctlPageCtrlObj.Parent.ControlType)
-                    mintCtlParentType =
+                    mintParentType = CShort(mctlPageCtrlObj.Parent.ControlType)
+                    mintGrandParentType =
                                 CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
-                    If (mintCtlType <> Access.AcControlType.acOptionGroup _
-                            And mintCtlType <> Access.AcControlType.acOptionButton) _
-                            And mintCtlParentType <> Access.AcControlType.acOptionGroup Then
+                    If (mintParentType <> Access.AcControlType.acOptionGroup _
+                            And mintParentType <> Access.AcControlType.acOptionButton) _
+                            And mintGrandParentType <> Access.AcControlType.acOptionGroup Then
                         mblnInTabCtl = True
                     End If
 
@@ -226,17 +226,17 @@ Partial Friend Class frmObjectConverter
         Exit Sub
 
 Err_Handler:
-        mintObjType = Err.Number
+        mintErrNum = Err.Number
         Select Case Err.Number
             Case 2455, 2452, 2459, 2462, 2465, 2186
                 Resume Next
             Case 92, 91, 438, 424, 484, 7784
                 Resume Next
             Case 2121, 2450, 2457, 2494, 2102, 2467
-                mintOptType = mintOptType + 1
-                ' mintOptType is never reset in this call. Only the first of these errors re-reads
+                mintErrCt = mintErrCt + 1
+                ' mintErrCt is never reset in this call. Only the first of these errors re-reads
                 ' SourceObject and retries the failing statement; later ones skip it.
-                If mintOptType > 1 Then
+                If mintErrCt > 1 Then
                     Resume Next
                 End If
                 mstrSrcObject = mctlPageObj.SourceObject
