@@ -10,22 +10,22 @@ Partial Friend Class frmObjectConverter
     ''' in.
     ''' </summary>
     Public Sub InitTabControl(ByRef mctlCurr As Object)
-        On Error GoTo ControlCopy_Err
+        On Error GoTo InitTabControl_Err
 
-        Dim mintSource As Short
-        Dim mintSourceParent As Short
+        Dim mintParentType As Short
+        Dim mintGrandParentType As Short
         Dim mintNumCtls As Short
         Dim mintNumPages As Short
         Dim mintErrCt As Short
         Dim mintLoopCt As Short
-        Dim mintXpos As Short
+        Dim mintSubCtlCount As Short
 
-        Dim mfrmPage As Object
+        Dim mpagCurr As Object
 
         Dim mctlCopyPageObj As Object
         Dim mfrmSubForm As Object
         Dim mctlTabObj As Object
-        Dim mintCtlCntr As Integer
+        Dim mintErrNum As Integer
         Dim mstrPageCaption, mstrParent As String
         Dim mstrName, mstrCurrName, mstrCopyPageCtlName As String
         Dim mstrTabName, mstrCtlName, mstrCtlType As String
@@ -43,13 +43,13 @@ Partial Friend Class frmObjectConverter
         mintNumPages = mctlTabObj.Pages.Count
         mintPageNum = 0
 
-        For Each mfrmPage In mctlTabObj.Pages
-            With mfrmPage
+        For Each mpagCurr In mctlTabObj.Pages
+            With mpagCurr
                 mstrTabName = .Name
                 PrintLine(3, "    Me." & mstrTabName & " = New System.Windows.Forms.TabPage 'InitTabControl(1)")
                 mintNumCtls = .Controls.Count
                 mintLoopCt = 0
-                mintXpos = 0
+                mintSubCtlCount = 0
 
                 If mintNumCtls > 0 Then
                     mstrPageCaption = .Caption
@@ -58,17 +58,17 @@ Partial Friend Class frmObjectConverter
                         With mctlPageObj
                             ' Both values are cleared before they are read, so a failed read
                             ' of Parent leaves 0 rather than the previous control's type.
-                            mintSource = 0
-                            mintSourceParent = 0
-                            mintSource = .Parent.ControlType
-                            mintSourceParent = .Parent.Parent.ControlType
+                            mintParentType = 0
+                            mintGrandParentType = 0
+                            mintParentType = .Parent.ControlType
+                            mintGrandParentType = .Parent.Parent.ControlType
 
                             ' A control is declared only when it sits on a page directly or
                             ' one level below one, and not inside an option group or on an
                             ' option button.
-                            If ((mintSource = Access.AcControlType.acPage Or mintSourceParent = Access.AcControlType.acPage) _
-                              And (mintSource <> Access.AcControlType.acOptionGroup And mintSource <> Access.AcControlType.acOptionButton) _
-                              And (mintSourceParent <> Access.AcControlType.acOptionGroup)) Then
+                            If ((mintParentType = Access.AcControlType.acPage Or mintGrandParentType = Access.AcControlType.acPage) _
+                              And (mintParentType <> Access.AcControlType.acOptionGroup And mintParentType <> Access.AcControlType.acOptionButton) _
+                              And (mintGrandParentType <> Access.AcControlType.acOptionGroup)) Then
 
                                 mstrObjName = ChkObjName(.Name)
 
@@ -106,34 +106,34 @@ Partial Friend Class frmObjectConverter
                                     ' A subform is opened in design view only after an error
                                     ' has been recorded. If that error was 7784, the embedded
                                     ' form is read again instead of the opened one.
-                                    If mintCtlCntr > 0 Then
+                                    If mintErrNum > 0 Then
                                         pAccessApp.DoCmd.OpenForm(mstrCtlName, Access.AcFormView.acDesign, _
                                                                   DataMode:=Access.AcFormOpenDataMode.acFormPropertySettings, _
                                                                   WindowMode:=Access.AcWindowMode.acIcon)
-                                        If mintCtlCntr = 7784 Then
+                                        If mintErrNum = 7784 Then
                                             mfrmSubForm = mfrmCurr.Controls(mstrCtlName).Form
                                         Else
                                             mfrmSubForm = pAccessApp.Forms(mstrCtlName)
                                         End If
                                     End If
-                                    mintCtlCntr = 0
+                                    mintErrNum = 0
                                 End If
 
                                 For Each mctlCopyPageObj In mfrmSubForm.Controls
 
                                     With mctlCopyPageObj
-                                        mintSource = 0
-                                        mintSourceParent = 0
-                                        mintSource = .Parent.ControlType
-                                        mintSourceParent = .Parent.Parent.ControlType
+                                        mintParentType = 0
+                                        mintGrandParentType = 0
+                                        mintParentType = .Parent.ControlType
+                                        mintGrandParentType = .Parent.Parent.ControlType
 
-                                        If (.ControlType = Access.AcControlType.acSubform Or mintSource = Access.AcControlType.acSubform _
-                                          Or mintSourceParent = Access.AcControlType.acSubform) And (mintSource <> Access.AcControlType.acOptionGroup _
-                                          And mintSource <> Access.AcControlType.acOptionButton) And (mintSourceParent <> Access.AcControlType.acOptionGroup) Then
-                                            ' mintXpos holds the subform's control count. When
+                                        If (.ControlType = Access.AcControlType.acSubform Or mintParentType = Access.AcControlType.acSubform _
+                                          Or mintGrandParentType = Access.AcControlType.acSubform) And (mintParentType <> Access.AcControlType.acOptionGroup _
+                                          And mintParentType <> Access.AcControlType.acOptionButton) And (mintGrandParentType <> Access.AcControlType.acOptionGroup) Then
+                                            ' mintSubCtlCount holds the subform's control count. When
                                             ' it is 0, the subform scan stops.
-                                            mintXpos = mfrmSubForm.Controls.Count
-                                            If mintXpos > 0 Then
+                                            mintSubCtlCount = mfrmSubForm.Controls.Count
+                                            If mintSubCtlCount > 0 Then
                                                 mstrName = ChkObjName(.Name)
                                                 PrintLine(3, "    Me." & mstrName & " = New System.Windows.Forms.GroupBox 'InitTabControl(4)")
                                                 mintLoopCt = mintLoopCt + 1
@@ -154,12 +154,12 @@ Partial Friend Class frmObjectConverter
 
                         If (mctlPageObj.ControlType = Access.AcControlType.acSubform _
                           Or mctlPageObj.ControlType = Access.AcControlType.acPage _
-                          Or mintSource = Access.AcControlType.acPage _
-                          Or mintSourceParent = Access.AcControlType.acPage _
-                          Or mintSource = Access.AcControlType.acSubform) _
-                          And (mintSource <> Access.AcControlType.acOptionGroup _
-                            And mintSource <> Access.AcControlType.acOptionButton) _
-                          And (mintSourceParent <> Access.AcControlType.acOptionGroup) Then
+                          Or mintParentType = Access.AcControlType.acPage _
+                          Or mintGrandParentType = Access.AcControlType.acPage _
+                          Or mintParentType = Access.AcControlType.acSubform) _
+                          And (mintParentType <> Access.AcControlType.acOptionGroup _
+                            And mintParentType <> Access.AcControlType.acOptionButton) _
+                          And (mintGrandParentType <> Access.AcControlType.acOptionGroup) Then
                             mintLoopCt = mintLoopCt + 1
                         End If
 
@@ -174,8 +174,8 @@ Partial Friend Class frmObjectConverter
 
         mintPageNum = 0
 
-        For Each mfrmPage In mctlTabObj.Pages
-            With mfrmPage
+        For Each mpagCurr In mctlTabObj.Pages
+            With mpagCurr
                 mstrTabName = .Name
                 PrintLine(3, "    Me." & mstrTabName & " = New System.Windows.Forms.TabPage 'InitTabControl(5)")
 
@@ -183,15 +183,15 @@ Partial Friend Class frmObjectConverter
                 If mintNumCtls > 0 Then
                     For Each mctlPageObj In .Controls
                         With mctlPageObj
-                            mintSource = 0
-                            mintSourceParent = 0
+                            mintParentType = 0
+                            mintGrandParentType = 0
                             mstrObjName = ChkObjName(.Name)
 
-                            mintSource = .Parent.ControlType
-                            mintSourceParent = .Parent.Parent.ControlType
+                            mintParentType = .Parent.ControlType
+                            mintGrandParentType = .Parent.Parent.ControlType
 
-                            If (mintSource <> Access.AcControlType.acOptionGroup And mintSource <> Access.AcControlType.acOptionButton) _
-                              And (mintSourceParent <> Access.AcControlType.acOptionGroup) Then
+                            If (mintParentType <> Access.AcControlType.acOptionGroup And mintParentType <> Access.AcControlType.acOptionButton) _
+                              And (mintGrandParentType <> Access.AcControlType.acOptionGroup) Then
                                 mblnInTabCtl = True
                             End If
 
@@ -205,10 +205,10 @@ Partial Friend Class frmObjectConverter
                     Exit For
                 End If
 
-            End With 'mfrmPage
+            End With 'mpagCurr
 
             mintPageNum = mintPageNum + 1
-        Next mfrmPage
+        Next mpagCurr
 
         mctlPageObj = Nothing
 
@@ -216,10 +216,10 @@ Partial Friend Class frmObjectConverter
 
         Exit Sub
 
-ControlCopy_Err:
-        ' The error number is kept in mintCtlCntr so the subform branch can tell that an error
+InitTabControl_Err:
+        ' The error number is kept in mintErrNum so the subform branch can tell that an error
         ' happened since it last reset the value to 0.
-        mintCtlCntr = Err.Number
+        mintErrNum = Err.Number
 
         ' Resume Next skips the failing statement and continues, so any value it would have
         ' set keeps its previous content.
