@@ -12,7 +12,7 @@ Partial Friend Class frmObjectConverter
     ''' </summary>
     Public Sub GetTabControlProps(ByVal mctlCurr As Object)
 
-        Dim mctlCtrls As Object = Nothing
+        Dim mctlSubform As Object = Nothing
         Dim mfrmSub As Object = Nothing
 
         Dim mctlObj As Object = Nothing
@@ -21,21 +21,21 @@ Partial Friend Class frmObjectConverter
         Dim mintErrNum As Integer = 0
         Dim mintNumPages As Short = 0
         Dim mintNumObjs As Short = 0
-        Dim mintCtrlType, mintCtrlParentType As Short
+        Dim mintParentType, mintGrandParentType As Short
         Dim mintObjCnt As Short = 0
-        Dim mintRecCnt As Short = 0
+        Dim mintErrCt As Short = 0
         Dim mintDataCtlCnt As Short = 0
         Dim mstrCtrlName As String = ""
         Dim mstrSubObjName As String = ""
         Dim mstrTabObjName As String = ""
         Dim mstrPageName As String = ""
         Dim mstrCaption As String = ""
-        Dim mstrSourceObj As String = ""
+        Dim mstrParentName As String = ""
         Dim mstrPgObjName As String = ""
 
         ' Many errors listed in the handler resume at the next statement, so a failing read leaves
         ' its variable at its previous value.
-        On Error GoTo GetTabPageProps_Err
+        On Error GoTo GetTabControlProps_Err
 
         ' The tab's name is kept here because mstrObjName is overwritten inside the loops. It is
         ' used for the sub-form lookup and the error message.
@@ -71,15 +71,15 @@ Partial Friend Class frmObjectConverter
 
                         ' These are reset so that if reading Parent fails and the handler resumes,
                         ' the tests below see 0 and not the previous control's types.
-                        mintCtrlType = 0
-                        mintCtrlParentType = 0
+                        mintParentType = 0
+                        mintGrandParentType = 0
 
-                        mintCtrlType = mctlPageObj.Parent.ControlType
-                        mintCtrlParentType = mctlPageObj.Parent.Parent.ControlType
+                        mintParentType = mctlPageObj.Parent.ControlType
+                        mintGrandParentType = mctlPageObj.Parent.Parent.ControlType
 
-                        If (mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acPage Or mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acPage) _
-                             And Not mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup And Not mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acOptionButton _
-                             And Not mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
+                        If (mintParentType = Microsoft.Office.Interop.Access.AcControlType.acPage Or mintGrandParentType = Microsoft.Office.Interop.Access.AcControlType.acPage) _
+                             And Not mintParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup And Not mintParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionButton _
+                             And Not mintGrandParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
 
                             mstrObjName = ChkObjName(mctlPageObj.Name)
                             PrintLine(3, "    Me." & mstrPageName & ".Controls.Add(Me." & mstrObjName & ")")
@@ -101,10 +101,10 @@ Partial Friend Class frmObjectConverter
                             ' reached through its parent's name, then the tab, then the page.
                             If mblnInSubForm = True Then
 
-                                mstrSourceObj = mctlCurr.Parent.Name
-                                mctlCtrls = mfrmCurr.Controls(mstrSourceObj)(mstrTabObjName).Pages(mstrPageName).Controls(mstrCtrlName)
+                                mstrParentName = mctlCurr.Parent.Name
+                                mctlSubform = mfrmCurr.Controls(mstrParentName)(mstrTabObjName).Pages(mstrPageName).Controls(mstrCtrlName)
 
-                                mfrmSub = mctlCtrls.Form
+                                mfrmSub = mctlSubform.Form
                                 mblnSubformInTab = True
 
                             Else
@@ -131,17 +131,17 @@ Partial Friend Class frmObjectConverter
 
                             For Each mctlObj In mfrmSub.Controls
 
-                                mintCtrlType = 0
-                                mintCtrlParentType = 0
+                                mintParentType = 0
+                                mintGrandParentType = 0
 
-                                mintCtrlType = mctlObj.Parent.ControlType
-                                mintCtrlParentType = mctlObj.Parent.Parent.ControlType
+                                mintParentType = mctlObj.Parent.ControlType
+                                mintGrandParentType = mctlObj.Parent.Parent.ControlType
 
                                 If (mctlObj.ControlType = Microsoft.Office.Interop.Access.AcControlType.acSubform _
-                                        Or mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acSubform _
-                                        Or mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acSubform) _
-                                        And Not mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup And Not mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acOptionButton _
-                                        And Not mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
+                                        Or mintParentType = Microsoft.Office.Interop.Access.AcControlType.acSubform _
+                                        Or mintGrandParentType = Microsoft.Office.Interop.Access.AcControlType.acSubform) _
+                                        And Not mintParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup And Not mintParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionButton _
+                                        And Not mintGrandParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
 
                                     ' A sub-form with no controls ends its loop.
                                     mintDataCtlCnt = mfrmSub.Controls.Count
@@ -165,11 +165,11 @@ Partial Friend Class frmObjectConverter
 
                         ' Counts this control toward the page total used by the Exit For checks.
                         If (mctlPageObj.ControlType = Microsoft.Office.Interop.Access.AcControlType.acSubform Or mctlPageObj.ControlType = Microsoft.Office.Interop.Access.AcControlType.acPage _
-                                Or mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acPage _
-                                Or mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acPage _
-                                Or mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acSubform) _
-                                And Not mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup And Not mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acOptionButton _
-                                And Not mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
+                                Or mintParentType = Microsoft.Office.Interop.Access.AcControlType.acPage _
+                                Or mintGrandParentType = Microsoft.Office.Interop.Access.AcControlType.acPage _
+                                Or mintParentType = Microsoft.Office.Interop.Access.AcControlType.acSubform) _
+                                And Not mintParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup And Not mintParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionButton _
+                                And Not mintGrandParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
                             mintObjCnt = mintObjCnt + 1
                         End If
 
@@ -191,16 +191,16 @@ Partial Friend Class frmObjectConverter
                 If mintNumObjs > 0 Then
 
                     For Each mctlPageObj In mpagCurr.Controls
-                        mintCtrlType = 0
-                        mintCtrlParentType = 0
+                        mintParentType = 0
+                        mintGrandParentType = 0
 
                         mstrObjName = ChkObjName(mctlPageObj.Name)
 
-                        mintCtrlType = mctlPageObj.Parent.ControlType
-                        mintCtrlParentType = mctlPageObj.Parent.Parent.ControlType
+                        mintParentType = mctlPageObj.Parent.ControlType
+                        mintGrandParentType = mctlPageObj.Parent.Parent.ControlType
 
-                        If Not mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup And Not mintCtrlType = Microsoft.Office.Interop.Access.AcControlType.acOptionButton _
-                            And Not mintCtrlParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
+                        If Not mintParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup And Not mintParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionButton _
+                            And Not mintGrandParentType = Microsoft.Office.Interop.Access.AcControlType.acOptionGroup Then
 
                             mblnInTabCtl = True
                             GetControlProps(mctlPageObj)
@@ -224,7 +224,7 @@ Partial Friend Class frmObjectConverter
 
         Exit Sub
 
-GetTabPageProps_Err:
+GetTabControlProps_Err:
         mintErrNum = Err.Number
 
         Select Case Err.Number
@@ -235,11 +235,11 @@ GetTabPageProps_Err:
             Case 91, 92, 424, 438, 484, 7784
                 Resume Next
 
-            ' mintRecCnt is never reset in this call. Only the first of these errors reads
+            ' mintErrCt is never reset in this call. Only the first of these errors reads
             ' SourceObject and retries the failing statement; later ones are skipped.
             Case 2102, 2121, 2450, 2457, 2467, 2494
-                mintRecCnt = mintRecCnt + 1
-                If mintRecCnt > 1 Then
+                mintErrCt = mintErrCt + 1
+                If mintErrCt > 1 Then
                     Resume Next
                 End If
                 mstrPgObjName = mctlPageObj.SourceObject
