@@ -77,7 +77,7 @@ Partial Friend Class frmObjectConverter
         ' mctlPageObj is a module field so the error handler can read SourceObject from the
         ' control being processed.
         For Each mvarPage In mctlCurr.Pages
-            mstrTabPageName = CStr(mvarPage.Name)
+            mstrTabPageName = mvarPage.Name
 
             PrintLine(3, vbTab & "Friend WithEvents " & mstrTabPageName & " As System.Windows.Forms.TabPage 'SetupTabControlWithEvents(1)")
             mintCtlCount = mvarPage.Controls.Count
@@ -90,16 +90,16 @@ Partial Friend Class frmObjectConverter
                     mctlPageCtrlObj = mctlPageObj
                     mintParentType = 0
                     mintGrandParentType = 0
-                    mintParentType = CShort(mctlPageCtrlObj.Parent.ControlType)
+                    mintParentType = mctlPageCtrlObj.Parent.ControlType
                     mintGrandParentType =
-                                CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
+                                mctlPageCtrlObj.Parent.Parent.ControlType
                     ' Declares a control only if its parent or grandparent is a page, and it is
                     ' neither an option group, an option button, nor a child of an option group.
                     If (mintParentType = Access.AcControlType.acPage Or mintGrandParentType = Access.AcControlType.acPage) _
                                 And (mintParentType <> Access.AcControlType.acOptionGroup _
                                 And mintParentType <> Access.AcControlType.acOptionButton) _
                                 And mintGrandParentType <> Access.AcControlType.acOptionGroup Then
-                        mstrObjName = CStr(modObjectConverter.ChkObjName(mctlPageCtrlObj.Name))
+                        mstrObjName = modObjectConverter.ChkObjName(mctlPageCtrlObj.Name)
 
                         mstrCtlTypeName = mctlPageCtrlObj.GetType.Name
                         ' Drops the last five characters of the type name, e.g. a 12-character
@@ -113,12 +113,12 @@ Partial Friend Class frmObjectConverter
                         Exit For
                     End If
                     If mctlPageCtrlObj.ControlType = Access.AcControlType.acSubform Then
-                        mstrSrcObject = CStr(mctlPageCtrlObj.Name)
+                        mstrSrcObject = mctlPageCtrlObj.Name
                         mstrGrpName = modObjectConverter.ChkObjName(mstrSrcObject)
                         PrintLine(3, vbTab & "Friend WithEvents " & mstrGrpName & " As System.Windows.Forms.GroupBox 'SetupTabControlWithEvents(3)")
 
                         If mblnInSubForm Then
-                            mstrParentName = CStr(mctlCurr.Parent.Name)
+                            mstrParentName = mctlCurr.Parent.Name
                             ' Inside a subform, the embedded form is reached through the parent
                             ' control, the tab control, the page and the subform control by name.
                             mfrmPgCtlSub = mfrmCurr.Controls(mstrParentName)(mstrTabCtlName).Pages(mstrTabPageName). _
@@ -146,9 +146,9 @@ Partial Friend Class frmObjectConverter
                             mintParentType = 0
                             mintGrandParentType = 0
                             mintParentType =
-                                    CShort(mctlPageCtrlObj.Parent.ControlType)
+                                    mctlPageCtrlObj.Parent.ControlType
                             mintGrandParentType =
-                                      CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
+                                      mctlPageCtrlObj.Parent.Parent.ControlType
 
                             If (mctlPageCtrlObj.ControlType = Access.AcControlType.acSubform Or
                                       mintParentType = Access.AcControlType.acSubform Or
@@ -158,7 +158,7 @@ Partial Friend Class frmObjectConverter
 
                                 ' Uses the subform's total control count. An empty subform ends
                                 ' this inner loop.
-                                mintGCtlCount = CShort(mfrmPgCtlSub.Controls.Count)
+                                mintGCtlCount = mfrmPgCtlSub.Controls.Count
                                 If mintGCtlCount > 0 Then
                                     mstrGrpCtlName = modObjectConverter.ChkObjName(mctlPageCtrlObj.Name)
                                     PrintLine(3, vbTab & "Friend WithEvents " & mstrGrpCtlName & " As System.Windows.Forms.GroupBox 'SetupTabControlWithEvents(4)")
@@ -194,17 +194,17 @@ Partial Friend Class frmObjectConverter
         ' The second pass declares nothing; it stops at the first page that has no controls.
         mintPageNum = 0
         For Each mvarPage In mctlCurr.Pages
-            mstrTabPageName = CStr(mvarPage.Name)
+            mstrTabPageName = mvarPage.Name
             mintCtlCount = mvarPage.Controls.Count
             If mintCtlCount > 0 Then
                 For Each mctlPageObj In mvarPage.Controls
                     mctlPageCtrlObj = mctlPageObj
                     mintParentType = 0
                     mintGrandParentType = 0
-                    mstrObjName = CStr(modObjectConverter.ChkObjName(mctlPageCtrlObj.Name))
-                    mintParentType = CShort(mctlPageCtrlObj.Parent.ControlType)
+                    mstrObjName = modObjectConverter.ChkObjName(mctlPageCtrlObj.Name)
+                    mintParentType = mctlPageCtrlObj.Parent.ControlType
                     mintGrandParentType =
-                                CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
+                                mctlPageCtrlObj.Parent.Parent.ControlType
                     If (mintParentType <> Access.AcControlType.acOptionGroup _
                             And mintParentType <> Access.AcControlType.acOptionButton) _
                             And mintGrandParentType <> Access.AcControlType.acOptionGroup Then
