@@ -1,5 +1,3 @@
-Imports Microsoft.Office.Interop
-
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	

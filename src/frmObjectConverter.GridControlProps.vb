@@ -3,7 +3,6 @@ Option Explicit On
 
 Imports VB = Microsoft.VisualBasic
 Imports System.Math
-Imports Microsoft.Office.Interop
 
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form

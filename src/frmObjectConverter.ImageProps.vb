@@ -1,8 +1,5 @@
 Option Strict Off
 Option Explicit On 
-Imports VB = Microsoft.VisualBasic
-Imports VB6 = Microsoft.VisualBasic.Compatibility
-Imports Scripting
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	

@@ -1,4 +1,3 @@
-Imports Microsoft.Office.Core
 Imports Access = Microsoft.Office.Interop.Access
 
 Partial Friend Class frmObjectConverter

@@ -1,9 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
-Imports dao
-Imports Microsoft.Win32
-Imports Microsoft.Office.Interop
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	'===============================================================================

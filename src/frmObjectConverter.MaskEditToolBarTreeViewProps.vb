@@ -1,7 +1,3 @@
-Imports Microsoft.VisualBasic.Compatibility
-Imports dao = Microsoft.Office.Interop.Access.Dao
-Imports msAccess = Microsoft.Office.Interop.Access
-
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	

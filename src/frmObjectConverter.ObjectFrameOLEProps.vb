@@ -1,10 +1,5 @@
 Option Explicit On
 
-Imports Microsoft.Office
-Imports Microsoft.Office.Interop
-Imports Microsoft.VisualBasic.Compatibility
-Imports Microsoft.VisualBasic.PowerPacks
-
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	

@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Scripting
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	

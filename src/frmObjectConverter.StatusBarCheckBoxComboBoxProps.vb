@@ -1,8 +1,3 @@
-Imports Microsoft.Office.Interop
-Imports DAO
-Imports Scripting
-Imports Microsoft.Win32
-
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 

@@ -1,13 +1,3 @@
-Imports Microsoft.VisualBasic.PowerPacks.VS
-Imports Microsoft.VisualBasic.Compatibility
-Imports MSComctlLib
-Imports Microsoft.Office.Interop
-Imports Microsoft.Office.Interop.Access
-Imports System.Windows
-Imports VB = Microsoft.VisualBasic
-Imports System
-Imports System.Data.OleDb
-
 Partial Friend Class frmObjectConverter
     Inherits System.Windows.Forms.Form
 

@@ -1,9 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports VB = Microsoft.VisualBasic
-Imports Microsoft.VisualBasic.Compatibility
-Imports Microsoft.Office.Interop
-Imports Microsoft.VisualBasic.PowerPacks
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	
