@@ -11,8 +11,6 @@ Partial Friend Class frmObjectConverter
 		' ---------------------------------------------------------------------------------------
 		' this routine handles the command button controls
 		' ---------------------------------------------------------------------------------------
-		Dim strLType As String
-		Dim strLCapt As String
 		Dim lngLeft As Short
 		Dim lngTop As Short
 		

@@ -14,7 +14,6 @@ Partial Friend Class frmObjectConverter
 	Public Sub SetupWithEvents(ByVal mctlcurr As Object)
 
 		Dim strClass As String
-		Dim strObjDataType As String
 		Dim lngPos As Short
 		Dim strLibrary As String
 		Dim intNumGridWiths As Short
@@ -22,7 +21,6 @@ Partial Friend Class frmObjectConverter
 		Dim chkName As String
 
 		Dim strOLEClass As String = ""
-		strObjDataType = ""
 		strLibrary = ""
 		strClass = ""
 		Dim strVBNativeClass As String = ""

@@ -5,11 +5,8 @@ Partial Friend Class frmObjectConverter
 	
 	Public Sub PrintImageProps(ByRef mctlCurr As Object)
 		
-		Dim strVal As String
 		Dim intLeft As Short
 		Dim intTop As Short
-		
-		strVal = ""
 		
 		intLeft = 0
 		intTop = 0

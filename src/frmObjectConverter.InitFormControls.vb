@@ -16,7 +16,6 @@ Partial Friend Class frmObjectConverter
     ''' </summary>
     Public Sub InitFormControls(ByVal mctlCurr As Object)
         Dim lngColIdx As Short
-        Dim vntTmpClass As Object
         Dim lstrLib As String
         Dim lstrClass As String
         Dim lstrctlTpName As String
@@ -26,7 +25,6 @@ Partial Friend Class frmObjectConverter
         Dim lintAccessFormDefaultView As Short
         Dim lintDataGridInit As Short
 
-        vntTmpClass = Nothing
         lstrActiveX = ""
         lstrClass = ""
         lstrLib = ""

@@ -13,13 +13,9 @@ Partial Friend Class frmObjectConverter
 		'
 		'10/14/00 Replace quotes for Caption and Text property values
 		'
-		Dim nCtlCount As Short
-		Dim vNewCtl As Object
 		Dim nWidth As Short
 		Dim nLeft As Short
 		Dim nTop As Short
-		
-		vNewCtl = Nothing
 		
 		' Any property that fails to read only skips its own line, so a label may get fewer lines
 		' than listed here.

@@ -8,7 +8,6 @@ Partial Friend Class frmObjectConverter
 	
 	Public Sub PrintMaskEditProps(ByVal mctlCurr As Object)
 		
-		Dim intTemp As Short
 		Dim lngWidth As Integer
 		Dim lngHeight As Integer
 		

@@ -6,10 +6,8 @@ Partial Friend Class frmObjectConverter
 	
 	Public Sub PrintObjectFrameProps(ByRef mctlCurr As Object)
 		
-		Dim mstrCtlClass As String
 		Dim mlngLeft As Short
 		Dim mlngTop As Short
-		mstrCtlClass = ""
 		mlngLeft = 0
 		mlngTop = 0
 		Err.Clear()

@@ -4,7 +4,7 @@ Partial Friend Class frmObjectConverter
 	
 	Public Sub PrintOptionButtonProps(ByRef mctlCurr As Object)
 		
-		Dim mlngTRP, mlngLeft, mlngTop As Short
+		Dim mlngLeft, mlngTop As Short
 		
 		mlngLeft = 0
 		mlngTop = 0
@@ -85,8 +85,8 @@ Partial Friend Class frmObjectConverter
 	End Sub
 	Public Sub PrintOptionGroupProps(ByRef mctlCurr As Object)
 		
-		Dim lngTRP, lngTop As Short
-		Dim lngLeft, lngWidth As Short
+		Dim lngTop As Short
+		Dim lngLeft As Short
 		
 		lngLeft = 0
 		lngTop = 0
@@ -138,8 +138,8 @@ Partial Friend Class frmObjectConverter
 	End Sub
 	Public Sub PrintProgressBarProps(ByRef mctlCurr As Object)
 		
-		Dim lngTRP, lngTop As Short
-		Dim lngLeft, lngWidth As Short
+		Dim lngTop As Short
+		Dim lngLeft As Short
 		
 		lngLeft = 0
 		lngTop = 0

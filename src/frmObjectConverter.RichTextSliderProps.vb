@@ -14,8 +14,6 @@ Partial Friend Class frmObjectConverter
 		Dim X As Short
 		Dim Y As Short
 		
-		Dim objCurrForm As Microsoft.Office.Interop.Access.Form
-		
 		Err.Clear()
 		' A statement that fails is skipped and output goes on, so a missing property drops its
 		' line.
@@ -79,8 +77,6 @@ Partial Friend Class frmObjectConverter
 	''' 0, and Left, Top, Width and Height stay in Access units.
 	''' </summary>
 	Public Sub PrintSliderProps(ByRef mctlCurr As Object)
-		
-		Dim objCurrForm As Microsoft.Office.Interop.Access.Form
 		
 		Err.Clear()
 		On Error Resume Next

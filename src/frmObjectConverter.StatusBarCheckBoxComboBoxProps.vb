@@ -82,7 +82,6 @@ Partial Friend Class frmObjectConverter
         ' ***              along with the appropriate Declarations.
         Dim intLeft, intTop As Short
         Dim ctlChkBox As Object
-        Dim varTagTest As Object
 
         Err.Clear()
 
@@ -170,14 +169,9 @@ Partial Friend Class frmObjectConverter
         ' *** Purpose:     Prints the ComboBox control's Properties
         ' ***              along with the appropriate Declarations.
 
-        Dim strBackColor, strForeColor As String
-        Dim strRowSource As String
         Dim intLeft, intTop As Integer
         Dim ctlCmbBox As Object
 
-        strBackColor = ""
-        strForeColor = ""
-        strRowSource = ""
         intTop = 0
         intLeft = 0
 

@@ -17,7 +17,6 @@ Partial Friend Class frmObjectConverter
 
         Dim mctlObj As Object = Nothing
         Dim mpagCurr As Object = Nothing
-        Dim mpagObj As Object = Nothing
         Dim mintErrNum As Integer = 0
         Dim mintNumPages As Short = 0
         Dim mintNumObjs As Short = 0
@@ -55,7 +54,6 @@ Partial Friend Class frmObjectConverter
             mintPageNum = 0
 
             For Each mpagCurr In .Pages
-                mpagObj = mpagCurr
                 mstrPageName = ChkObjName(mpagCurr.Name)
                 mintNumObjs = mpagCurr.Controls.Count
                 mintObjCnt = 0
@@ -176,7 +174,6 @@ Partial Friend Class frmObjectConverter
                     Next
 
                 End If
-                mpagObj = Nothing
                 mintPageNum = mintPageNum + 1
             Next
             ' Page numbering restarts for the property pass.
@@ -184,7 +181,6 @@ Partial Friend Class frmObjectConverter
 
             'Now set up properties
             For Each mpagCurr In .Pages
-                mpagObj = mpagCurr
                 mstrPageName = mpagCurr.Name
                 mintNumObjs = mpagCurr.Controls.Count
 
@@ -210,7 +206,6 @@ Partial Friend Class frmObjectConverter
 
                 End If
 
-                mpagObj = Nothing
                 mintPageNum = mintPageNum + 1
             Next
 

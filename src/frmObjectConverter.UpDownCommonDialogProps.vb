@@ -62,7 +62,6 @@ Partial Friend Class frmObjectConverter
     Sub PrintCommonDialogProps(ByRef mctlCurr As Object)
 
         Dim col As Short
-        Dim sec As Short
 
         On Error Resume Next
 
