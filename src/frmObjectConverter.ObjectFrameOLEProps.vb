@@ -1,5 +1,7 @@
 Option Explicit On
 
+Imports Microsoft.Office.Interop
+
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	
@@ -18,7 +20,7 @@ Partial Friend Class frmObjectConverter
 		' BackStyle 0 takes the colour of the section holding the control, so mfrmCurr must
 		' already be set.
 		PrintLine(3, "    Me." & mstrObjName & ".BackColor     = System.Drawing.ColorTranslator.FromWin32(" & IIf(mctlCurr.BackStyle = 0, mfrmCurr.Section(mctlCurr.Section).BackColor, mctlCurr.BackColor) & ")")
-		If mctlCurr.ControlType = 108 And mblnDataCtl Then
+		If mctlCurr.ControlType = Access.AcControlType.acBoundObjectFrame And mblnDataCtl Then
 		End If
 		PrintLine(3, "    Me." & mstrObjName & ".Enabled       = " & IIf(mctlCurr.Enabled, "True", "False"))
 		mlngLeft = GetControlLeft(mctlCurr)
@@ -59,7 +61,7 @@ Partial Friend Class frmObjectConverter
 		PrintLine(3, mstrNumSpcs & "      BackColor     = " & IIf(mctlCurr.BackStyle = 0, mfrmCurr.Section(mctlCurr.Section).BackColor, mctlCurr.BackColor))
 		PrintLine(3, mstrNumSpcs & "      BorderStyle   = " & IIf(mctlCurr.BorderStyle >= 2, 1, mctlCurr.BorderStyle))
 		PrintLine(3, mstrNumSpcs & "      Class         = """ & Trim(mctlCurr.Class) & """")
-		If mctlCurr.ControlType = 108 And mblnDataCtl Then
+		If mctlCurr.ControlType = Access.AcControlType.acBoundObjectFrame And mblnDataCtl Then
 			' A ControlSource starting with "=" is an expression, so DataField is left empty.
 			PrintLine(3, mstrNumSpcs & "      DataField     = """ & IIf(Microsoft.VisualBasic.Left(mctlCurr.ControlSource, 1) = "=", "", mctlCurr.ControlSource) & """")
 			PrintLine(3, mstrNumSpcs & "      DataSource    = ""Data1""")
