@@ -8,8 +8,8 @@ Partial Friend Class frmObjectConverter
 	''' </summary>
 	Sub PrintUpDownProps(ByVal mctlCurr)
 		
-		Dim col As Short
-		Dim sec As Short
+		Dim intLeft As Short
+		Dim intTop As Short
 		
 		' A property that fails to read skips only its own output line, and the remaining lines
 		' are still written.
@@ -20,31 +20,31 @@ Partial Friend Class frmObjectConverter
 		PrintLine(3, "'")
 		
         With mctlCurr
-			col = GetControlLeft(mctlCurr)
+			intLeft = GetControlLeft(mctlCurr)
 			' Dividing by 27 and then doubling scales by 2/27, so a Left of 1350 becomes 100. The
-			' result is rounded to a Short, and a value that overflows leaves col unchanged.
-			col = col / 27 * 2
+			' result is rounded to a Short, and a value that overflows leaves intLeft unchanged.
+			intLeft = intLeft / 27 * 2
 			
-			sec = GetFormSection(mctlCurr)
+			intTop = GetFormSection(mctlCurr)
 			If mblnInTabCtl Then
 				' Controls inside a tab control are moved up 18 and those inside a frame down 9.
 				' If both flags are set, the tab check wins. Example: a value of 2700 gives 200 -
 				' 18 = 182.
-				sec = sec / 27 * 2 - 18
+				intTop = intTop / 27 * 2 - 18
 			ElseIf mblnInFrameCtl Then 
-				sec = sec / 27 * 2 + 9
+				intTop = intTop / 27 * 2 + 9
 			Else
-				sec = sec / 27 * 2
+				intTop = intTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location =  New System.Drawing.Point(" & col & "," & sec & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location =  New System.Drawing.Point(" & intLeft & "," & intTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name     = " & Chr(34) & mstrObjName & Chr(34))
 			
-			col = (.Width / 27) * 2
-			sec = (.Height / 27) * 2
+			intLeft = (.Width / 27) * 2
+			intTop = (.Height / 27) * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size     =  New System.Drawing.Size(" & col & "," & sec & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size     =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".TabIndex = " & .TabIndex)
 			
