@@ -209,7 +209,7 @@ Partial Friend Class frmObjectConverter
 
     Public Function ExtractSQL(ByRef strQueryName As String) As String
         Dim strSQL As String
-        Dim objQuerryDef As DAO.QueryDef
+        Dim objQueryDef As DAO.QueryDef
         Dim intErrNum As Integer
         strSQL = ""
         intErrNum = 0
@@ -220,8 +220,8 @@ Partial Friend Class frmObjectConverter
 
         On Error GoTo ErrHandler
 
-        For Each objQuerryDef In mdbsCurr.QueryDefs
-            With objQuerryDef
+        For Each objQueryDef In mdbsCurr.QueryDefs
+            With objQueryDef
                 If .Name = strQueryName Then
                     'this code should exclude properties of objects in report querys
                     If Strings.Left(strQueryName, 1) <> "~" Then

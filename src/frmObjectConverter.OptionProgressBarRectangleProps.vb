@@ -39,7 +39,7 @@ Partial Friend Class frmObjectConverter
 				
 				Case "FormClass"
 					mlngTop = mlngTop / 27 * 2
-				Case Else 'Myabe Option Group?
+				Case Else 'Maybe Option Group?
 					' Or does not short-circuit, so .Parent.Parent is read even when .Parent
 					' already matches. A missing grandparent raises an error that Resume Next
 					' skips, and execution falls into the block. The Err.Number checks below tell
