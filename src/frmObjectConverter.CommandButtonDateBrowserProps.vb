@@ -55,14 +55,14 @@ Partial Friend Class frmObjectConverter
 				lngTop = lngTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location = New System.Drawing.Point(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location = New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			' The same variables now carry width and height. For example, 1350 becomes 100.
 			lngLeft = .Width / 27 * 2
 			lngTop = .Height / 27 * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size = New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size = New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			' Buttons inside a frame get neither a TabStop nor a TabIndex line.
 			If Not mblnInFrameCtl Then
 				PrintLine(3, "    Me." & mstrObjName & ".TabStop = " & IIf(.TabStop, "True", "False"))
@@ -116,13 +116,13 @@ Partial Friend Class frmObjectConverter
 				lngTop = lngTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
 			
 			lngLeft = .Width / 27 * 2
 			lngTop = .Height / 27 * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			PrintLine(3, "    Me." & mstrObjName & ".TabIndex   = " & .TabIndex)
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Visible    = " & IIf(.Visible, "True", "False"))
@@ -160,13 +160,13 @@ Partial Friend Class frmObjectConverter
 				lngTop = lngTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
 			
 			lngLeft = .Width / 27 * 2
 			lngTop = .Height / 27 * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".TabIndex          = " & .TabIndex)
 			' A blank or whitespace-only Tag is written unchanged.
@@ -208,19 +208,19 @@ Partial Friend Class frmObjectConverter
 				lngTop = lngTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location    =  New System.Drawing.Point(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location    =  New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			
 			' A fixed 20 by 20 minimum, independent of the Access control's size.
 			lngLeft = 20
 			lngTop = 20
-			PrintLine(3, "    Me." & mstrObjName & ".MinimumSize =  New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".MinimumSize =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name        = """ & mstrObjName & """")
 			
 			lngLeft = .Width / 27 * 2
 			lngTop = .Height / 27 * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size        =  New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size        =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".TabIndex    = " & .TabIndex)
 			mstrObjProp = IIf(Len(Trim(.Tag)) <> 0, CheckObjProp(.Tag), .Tag)

@@ -60,7 +60,7 @@ Partial Friend Class frmObjectConverter
 				intTop = intTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location = New System.Drawing.Point(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location = New System.Drawing.Point(" & intLeft & "," & intTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			
@@ -68,7 +68,7 @@ Partial Friend Class frmObjectConverter
 			intLeft = (.Width / 27) * 2
             intTop = (.Height / 27) * 2
             ' intLeft and intTop hold width and height here; e.g. 1350 by 540 gives 100 by 40.
-            PrintLine(3, "    Me." & mstrObjName & ".Size =  New System.Drawing.Size(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Size =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
             ' handle the Tag property - convert the field names if needed
             mstrObjProp = IIf(Len(Trim(.Tag)), modObjectConverter.CheckObjProp(.Tag), .Tag)
             PrintLine(3, "    Me." & mstrObjName & ".Tag = """ & mstrObjProp & """")
@@ -100,13 +100,13 @@ Partial Friend Class frmObjectConverter
             ' frame offset.
             intTop = GetFormSection(mctlCurr)
             intTop = intTop / 27 * 2
-            PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & intLeft & "," & intTop & ")")
             PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
 
             'get the height and width properties
             intLeft = (.Width / 27) * 2
             intTop = (.Height / 27) * 2
-            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
             PrintLine(3, "    Me." & mstrObjName & ".TabIndex   = " & .TabIndex)
             ' Concatenating the Boolean writes "True" or "False".
             PrintLine(3, "    Me." & mstrObjName & ".TabStop    = " & .TabStop)
@@ -133,7 +133,7 @@ Partial Friend Class frmObjectConverter
             PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
             intLeft = (.ImageWidth / 27) * 2
             intTop = (.ImageHeight / 27) * 2
-            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
             PrintLine(3, "    Me." & mstrObjName & ".TransparentColor     = System.Drawing.Color.Transparent")
             PrintLine(3, "    Me." & mstrObjName & ".UseMaskColor  = " & IIf(.UseMaskColor, "True", "False"))
         End With

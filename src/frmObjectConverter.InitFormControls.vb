@@ -235,7 +235,7 @@ Partial Friend Class frmObjectConverter
 									' The grid is written under a numbered name, not mstrObjName.
 									' It is added beside the GroupBox written above, not in place
 									' of it.
-									PrintLine(mconFFCloseSub, "    Me.DataGridView" & CStr(lintDataGridInit) & " = New System.Windows.Forms.DataGridView")
+									PrintLine(mconFFCloseSub, "    Me.DataGridView" & lintDataGridInit & " = New System.Windows.Forms.DataGridView")
 									mblnDataGrd = True
 								Case False
 									mblnDataRepeater = True
@@ -253,7 +253,7 @@ Partial Friend Class frmObjectConverter
 								''Not set on subsequent opens (just requeries the record source with the current ListSource)
 								mintNumGridInits = mintNumGridInits + 1
 								lintDataGridInit = mintNumGridInits
-								PrintLine(mconFFCloseSub, "    Me.DataGridView" & CStr(lintDataGridInit) & " = New System.Windows.Forms.DataGridView")
+								PrintLine(mconFFCloseSub, "    Me.DataGridView" & lintDataGridInit & " = New System.Windows.Forms.DataGridView")
 								mblnDataGrd = True
 							Else
 								mblnDataRepeater = True

@@ -239,7 +239,7 @@ InitTabControl_Err:
                 mstrCopyPageCtlName = mctlPageObj.SourceObject
                 Resume
             Case Else
-                MsgBox("InitTabControl(" & mstrCurrName & ") - Error #" & CStr(Err.Number) & " " & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
+                MsgBox("InitTabControl(" & mstrCurrName & ") - Error #" & Err.Number & " " & ErrorToString(), MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
                 Resume Next
         End Select
     End Sub

@@ -36,7 +36,7 @@ Partial Friend Class frmObjectConverter
             End If
 
             intLeftPos = GetControlLeft(mctlCurr)
-            PrintLine(3, mstrNumSpcs & "      X1          = " & CStr(intLeftPos))
+            PrintLine(3, mstrNumSpcs & "      X1          = " & intLeftPos)
             If mblnIsReport = True Then
                 intSection = GetReportSection(mctlCurr)
             Else

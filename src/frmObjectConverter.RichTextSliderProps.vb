@@ -51,11 +51,11 @@ Partial Friend Class frmObjectConverter
             Else
                 Y = (Y / 27) * 2
             End If
-            PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & CStr(X) & "," & CStr(Y) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & X & "," & Y & ")")
             ' Size uses the same ratio but takes no tab offset.
             X = (.Width / 27) * 2
             Y = (.Height / 27) * 2
-            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(X) & "," & CStr(Y) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & X & "," & Y & ")")
 
             PrintLine(3, "    Me." & mstrObjName & ".MaxLength     = " & .MaxLength)
             PrintLine(3, "    Me." & mstrObjName & ".MousePointer  = " & .MousePointer)
