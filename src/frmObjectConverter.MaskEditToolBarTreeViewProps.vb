@@ -1,7 +1,3 @@
-Imports Microsoft.VisualBasic.Compatibility
-Imports dao = Microsoft.Office.Interop.Access.Dao
-Imports msAccess = Microsoft.Office.Interop.Access
-
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	
@@ -12,7 +8,6 @@ Partial Friend Class frmObjectConverter
 	
 	Public Sub PrintMaskEditProps(ByVal mctlCurr As Object)
 		
-		Dim intTemp As Short
 		Dim lngWidth As Integer
 		Dim lngHeight As Integer
 		

@@ -1,5 +1,3 @@
-Imports Microsoft.Office.Interop
-
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	
@@ -13,8 +11,6 @@ Partial Friend Class frmObjectConverter
 		' ---------------------------------------------------------------------------------------
 		' this routine handles the command button controls
 		' ---------------------------------------------------------------------------------------
-		Dim strLType As String
-		Dim strLCapt As String
 		Dim lngLeft As Short
 		Dim lngTop As Short
 		
@@ -59,14 +55,14 @@ Partial Friend Class frmObjectConverter
 				lngTop = lngTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location = New System.Drawing.Point(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location = New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			' The same variables now carry width and height. For example, 1350 becomes 100.
 			lngLeft = .Width / 27 * 2
 			lngTop = .Height / 27 * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size = New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size = New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			' Buttons inside a frame get neither a TabStop nor a TabIndex line.
 			If Not mblnInFrameCtl Then
 				PrintLine(3, "    Me." & mstrObjName & ".TabStop = " & IIf(.TabStop, "True", "False"))
@@ -120,13 +116,13 @@ Partial Friend Class frmObjectConverter
 				lngTop = lngTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
 			
 			lngLeft = .Width / 27 * 2
 			lngTop = .Height / 27 * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			PrintLine(3, "    Me." & mstrObjName & ".TabIndex   = " & .TabIndex)
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Visible    = " & IIf(.Visible, "True", "False"))
@@ -164,13 +160,13 @@ Partial Friend Class frmObjectConverter
 				lngTop = lngTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
 			
 			lngLeft = .Width / 27 * 2
 			lngTop = .Height / 27 * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".TabIndex          = " & .TabIndex)
 			' A blank or whitespace-only Tag is written unchanged.
@@ -212,19 +208,19 @@ Partial Friend Class frmObjectConverter
 				lngTop = lngTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location    =  New System.Drawing.Point(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location    =  New System.Drawing.Point(" & lngLeft & "," & lngTop & ")")
 			
 			' A fixed 20 by 20 minimum, independent of the Access control's size.
 			lngLeft = 20
 			lngTop = 20
-			PrintLine(3, "    Me." & mstrObjName & ".MinimumSize =  New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".MinimumSize =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name        = """ & mstrObjName & """")
 			
 			lngLeft = .Width / 27 * 2
 			lngTop = .Height / 27 * 2
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Size        =  New System.Drawing.Size(" & CStr(lngLeft) & "," & CStr(lngTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Size        =  New System.Drawing.Size(" & lngLeft & "," & lngTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".TabIndex    = " & .TabIndex)
 			mstrObjProp = IIf(Len(Trim(.Tag)) <> 0, CheckObjProp(.Tag), .Tag)

@@ -25,23 +25,23 @@ Partial Friend Class frmObjectConverter
         Dim mstrParentName As String
 
         Dim mvarPage
-        Dim mintObjType As Integer
+        Dim mintErrNum As Integer
         Dim mintPageCount As Short
         Dim mintCtlCount As Short
-        Dim mintCtlType As Short
-        Dim mintCtlParentType As Short
+        Dim mintParentType As Short
+        Dim mintGrandParentType As Short
         Dim mintGCtlCount As Short
         Dim mintCount As Short
-        Dim mintOptType As Short
+        Dim mintErrCt As Short
 
         mintGCtlCount = 0
-        mintObjType = 0
+        mintErrNum = 0
 
 
         mintPageCount = 0
         mintCtlCount = 0
-        mintCtlType = 0
-        mintCtlParentType = 0
+        mintParentType = 0
+        mintGrandParentType = 0
 
         mstrTabPageName = ""
         mstrTabPageCaption = ""
@@ -52,7 +52,7 @@ Partial Friend Class frmObjectConverter
         mstrSrcObject = ""
         mstrParentName = ""
 
-        mintOptType = 0
+        mintErrCt = 0
         mintCount = 0
 
         ' Most errors below resume at the next statement, so a failed assignment keeps the
@@ -77,7 +77,7 @@ Partial Friend Class frmObjectConverter
         ' mctlPageObj is a module field so the error handler can read SourceObject from the
         ' control being processed.
         For Each mvarPage In mctlCurr.Pages
-            mstrTabPageName = CStr(mvarPage.Name)
+            mstrTabPageName = mvarPage.Name
 
             PrintLine(3, vbTab & "Friend WithEvents " & mstrTabPageName & " As System.Windows.Forms.TabPage 'SetupTabControlWithEvents(1)")
             mintCtlCount = mvarPage.Controls.Count
@@ -88,18 +88,18 @@ Partial Friend Class frmObjectConverter
                 mstrTabPageCaption = mvarPage.Caption
                 For Each mctlPageObj In mvarPage.Controls
                     mctlPageCtrlObj = mctlPageObj
-                    mintCtlType = 0
-                    mintCtlParentType = 0
-                    mintCtlType = CShort(mctlPageCtrlObj.Parent.ControlType)
-                    mintCtlParentType =
-                                CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
+                    mintParentType = 0
+                    mintGrandParentType = 0
+                    mintParentType = mctlPageCtrlObj.Parent.ControlType
+                    mintGrandParentType =
+                                mctlPageCtrlObj.Parent.Parent.ControlType
                     ' Declares a control only if its parent or grandparent is a page, and it is
                     ' neither an option group, an option button, nor a child of an option group.
-                    If (mintCtlType = Access.AcControlType.acPage Or mintCtlParentType = Access.AcControlType.acPage) _
-                                And (mintCtlType <> Access.AcControlType.acOptionGroup _
-                                And mintCtlType <> Access.AcControlType.acOptionButton) _
-                                And mintCtlParentType <> Access.AcControlType.acOptionGroup Then
-                        mstrObjName = CStr(modObjectConverter.ChkObjName(mctlPageCtrlObj.Name))
+                    If (mintParentType = Access.AcControlType.acPage Or mintGrandParentType = Access.AcControlType.acPage) _
+                                And (mintParentType <> Access.AcControlType.acOptionGroup _
+                                And mintParentType <> Access.AcControlType.acOptionButton) _
+                                And mintGrandParentType <> Access.AcControlType.acOptionGroup Then
+                        mstrObjName = modObjectConverter.ChkObjName(mctlPageCtrlObj.Name)
 
                         mstrCtlTypeName = mctlPageCtrlObj.GetType.Name
                         ' Drops the last five characters of the type name, e.g. a 12-character
@@ -113,12 +113,12 @@ Partial Friend Class frmObjectConverter
                         Exit For
                     End If
                     If mctlPageCtrlObj.ControlType = Access.AcControlType.acSubform Then
-                        mstrSrcObject = CStr(mctlPageCtrlObj.Name)
+                        mstrSrcObject = mctlPageCtrlObj.Name
                         mstrGrpName = modObjectConverter.ChkObjName(mstrSrcObject)
                         PrintLine(3, vbTab & "Friend WithEvents " & mstrGrpName & " As System.Windows.Forms.GroupBox 'SetupTabControlWithEvents(3)")
 
                         If mblnInSubForm Then
-                            mstrParentName = CStr(mctlCurr.Parent.Name)
+                            mstrParentName = mctlCurr.Parent.Name
                             ' Inside a subform, the embedded form is reached through the parent
                             ' control, the tab control, the page and the subform control by name.
                             mfrmPgCtlSub = mfrmCurr.Controls(mstrParentName)(mstrTabCtlName).Pages(mstrTabPageName). _
@@ -126,39 +126,39 @@ Partial Friend Class frmObjectConverter
                             mblnSubformInTab = True
                         Else
                             mfrmPgCtlSub = mfrmCurr.Controls(mstrGrpName).Form
-                            If mintObjType > 0 Then
+                            If mintErrNum > 0 Then
                                 pAccessApp.DoCmd.OpenForm(mstrGrpName, Access.AcFormView.acDesign,
                                         WindowMode:=Access.AcWindowMode.acIcon)
-                                If mintObjType = 7784 Then
+                                If mintErrNum = 7784 Then
                                     mfrmPgCtlSub = mfrmCurr.Controls(mstrGrpName).Form
                                 Else
                                     mfrmPgCtlSub = pAccessApp.Forms(mstrGrpName)
                                 End If
                             End If
                             ' Reset so the next subform starts without a recorded error.
-                            mintObjType = 0
+                            mintErrNum = 0
                         End If
 
 
                         ' This loop reuses mctlPageCtrlObj, so after it the outer control is no
                         ' longer referenced.
                         For Each mctlPageCtrlObj In mfrmPgCtlSub.Controls
-                            mintCtlType = 0
-                            mintCtlParentType = 0
-                            mintCtlType =
-                                    CShort(mctlPageCtrlObj.Parent.ControlType)
-                            mintCtlParentType =
-                                      CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
+                            mintParentType = 0
+                            mintGrandParentType = 0
+                            mintParentType =
+                                    mctlPageCtrlObj.Parent.ControlType
+                            mintGrandParentType =
+                                      mctlPageCtrlObj.Parent.Parent.ControlType
 
                             If (mctlPageCtrlObj.ControlType = Access.AcControlType.acSubform Or
-                                      mintCtlType = Access.AcControlType.acSubform Or
-                                      mintCtlParentType = Access.AcControlType.acSubform) And (mintCtlType <> Access.AcControlType.acOptionGroup _
-                                      And mintCtlType <> Access.AcControlType.acOptionButton) _
-                                      And mintCtlParentType <> Access.AcControlType.acOptionGroup Then 'paranoid check
+                                      mintParentType = Access.AcControlType.acSubform Or
+                                      mintGrandParentType = Access.AcControlType.acSubform) And (mintParentType <> Access.AcControlType.acOptionGroup _
+                                      And mintParentType <> Access.AcControlType.acOptionButton) _
+                                      And mintGrandParentType <> Access.AcControlType.acOptionGroup Then 'paranoid check
 
                                 ' Uses the subform's total control count. An empty subform ends
                                 ' this inner loop.
-                                mintGCtlCount = CShort(mfrmPgCtlSub.Controls.Count)
+                                mintGCtlCount = mfrmPgCtlSub.Controls.Count
                                 If mintGCtlCount > 0 Then
                                     mstrGrpCtlName = modObjectConverter.ChkObjName(mctlPageCtrlObj.Name)
                                     PrintLine(3, vbTab & "Friend WithEvents " & mstrGrpCtlName & " As System.Windows.Forms.GroupBox 'SetupTabControlWithEvents(4)")
@@ -177,11 +177,11 @@ Partial Friend Class frmObjectConverter
                     mctlPageCtrlObj = Nothing
                     If (mctlPageObj.ControlType = Access.AcControlType.acSubform Or
                             mctlPageObj.ControlType = Access.AcControlType.acPage Or
-                            mintCtlType = Access.AcControlType.acPage Or mintCtlParentType = Access.AcControlType.acPage Or
-                            mintCtlType = Access.AcControlType.acSubform) And
-                            (mintCtlType <> Access.AcControlType.acOptionGroup _
-                            And mintCtlType <> Access.AcControlType.acOptionButton) _
-                            And mintCtlParentType <> Access.AcControlType.acOptionGroup Then
+                            mintParentType = Access.AcControlType.acPage Or mintGrandParentType = Access.AcControlType.acPage Or
+                            mintParentType = Access.AcControlType.acSubform) And
+                            (mintParentType <> Access.AcControlType.acOptionGroup _
+                            And mintParentType <> Access.AcControlType.acOptionButton) _
+                            And mintGrandParentType <> Access.AcControlType.acOptionGroup Then
                         mintCount = mintCount + 1
                     End If
                 Next mctlPageObj
@@ -194,20 +194,20 @@ Partial Friend Class frmObjectConverter
         ' The second pass declares nothing; it stops at the first page that has no controls.
         mintPageNum = 0
         For Each mvarPage In mctlCurr.Pages
-            mstrTabPageName = CStr(mvarPage.Name)
+            mstrTabPageName = mvarPage.Name
             mintCtlCount = mvarPage.Controls.Count
             If mintCtlCount > 0 Then
                 For Each mctlPageObj In mvarPage.Controls
                     mctlPageCtrlObj = mctlPageObj
-                    mintCtlType = 0
-                    mintCtlParentType = 0
-                    mstrObjName = CStr(modObjectConverter.ChkObjName(mctlPageCtrlObj.Name))
-                    mintCtlType = CShort(mctlPageCtrlObj.Parent.ControlType)
-                    mintCtlParentType =
-                                CShort(mctlPageCtrlObj.Parent.Parent.ControlType)
-                    If (mintCtlType <> Access.AcControlType.acOptionGroup _
-                            And mintCtlType <> Access.AcControlType.acOptionButton) _
-                            And mintCtlParentType <> Access.AcControlType.acOptionGroup Then
+                    mintParentType = 0
+                    mintGrandParentType = 0
+                    mstrObjName = modObjectConverter.ChkObjName(mctlPageCtrlObj.Name)
+                    mintParentType = mctlPageCtrlObj.Parent.ControlType
+                    mintGrandParentType =
+                                mctlPageCtrlObj.Parent.Parent.ControlType
+                    If (mintParentType <> Access.AcControlType.acOptionGroup _
+                            And mintParentType <> Access.AcControlType.acOptionButton) _
+                            And mintGrandParentType <> Access.AcControlType.acOptionGroup Then
                         mblnInTabCtl = True
                     End If
 
@@ -226,17 +226,17 @@ Partial Friend Class frmObjectConverter
         Exit Sub
 
 Err_Handler:
-        mintObjType = Err.Number
+        mintErrNum = Err.Number
         Select Case Err.Number
             Case 2455, 2452, 2459, 2462, 2465, 2186
                 Resume Next
             Case 92, 91, 438, 424, 484, 7784
                 Resume Next
             Case 2121, 2450, 2457, 2494, 2102, 2467
-                mintOptType = mintOptType + 1
-                ' mintOptType is never reset in this call. Only the first of these errors re-reads
+                mintErrCt = mintErrCt + 1
+                ' mintErrCt is never reset in this call. Only the first of these errors re-reads
                 ' SourceObject and retries the failing statement; later ones skip it.
-                If mintOptType > 1 Then
+                If mintErrCt > 1 Then
                     Resume Next
                 End If
                 mstrSrcObject = mctlPageObj.SourceObject

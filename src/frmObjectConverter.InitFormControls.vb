@@ -1,4 +1,3 @@
-Imports Microsoft.Office.Core
 Imports Access = Microsoft.Office.Interop.Access
 
 Partial Friend Class frmObjectConverter
@@ -17,7 +16,6 @@ Partial Friend Class frmObjectConverter
     ''' </summary>
     Public Sub InitFormControls(ByVal mctlCurr As Object)
         Dim lngColIdx As Short
-        Dim vntTmpClass As Object
         Dim lstrLib As String
         Dim lstrClass As String
         Dim lstrctlTpName As String
@@ -27,7 +25,6 @@ Partial Friend Class frmObjectConverter
         Dim lintAccessFormDefaultView As Short
         Dim lintDataGridInit As Short
 
-        vntTmpClass = Nothing
         lstrActiveX = ""
         lstrClass = ""
         lstrLib = ""
@@ -238,7 +235,7 @@ Partial Friend Class frmObjectConverter
 									' The grid is written under a numbered name, not mstrObjName.
 									' It is added beside the GroupBox written above, not in place
 									' of it.
-									PrintLine(mconFFCloseSub, "    Me.DataGridView" & CStr(lintDataGridInit) & " = New System.Windows.Forms.DataGridView")
+									PrintLine(mconFFCloseSub, "    Me.DataGridView" & lintDataGridInit & " = New System.Windows.Forms.DataGridView")
 									mblnDataGrd = True
 								Case False
 									mblnDataRepeater = True
@@ -256,7 +253,7 @@ Partial Friend Class frmObjectConverter
 								''Not set on subsequent opens (just requeries the record source with the current ListSource)
 								mintNumGridInits = mintNumGridInits + 1
 								lintDataGridInit = mintNumGridInits
-								PrintLine(mconFFCloseSub, "    Me.DataGridView" & CStr(lintDataGridInit) & " = New System.Windows.Forms.DataGridView")
+								PrintLine(mconFFCloseSub, "    Me.DataGridView" & lintDataGridInit & " = New System.Windows.Forms.DataGridView")
 								mblnDataGrd = True
 							Else
 								mblnDataRepeater = True

@@ -1,18 +1,12 @@
 Option Strict Off
 Option Explicit On 
-Imports VB = Microsoft.VisualBasic
-Imports VB6 = Microsoft.VisualBasic.Compatibility
-Imports Scripting
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	
 	Public Sub PrintImageProps(ByRef mctlCurr As Object)
 		
-		Dim strVal As String
 		Dim intLeft As Short
 		Dim intTop As Short
-		
-		strVal = ""
 		
 		intLeft = 0
 		intTop = 0
@@ -66,7 +60,7 @@ Partial Friend Class frmObjectConverter
 				intTop = intTop / 27 * 2
 			End If
 			
-			PrintLine(3, "    Me." & mstrObjName & ".Location = New System.Drawing.Point(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+			PrintLine(3, "    Me." & mstrObjName & ".Location = New System.Drawing.Point(" & intLeft & "," & intTop & ")")
 			
 			PrintLine(3, "    Me." & mstrObjName & ".Name = """ & mstrObjName & """")
 			
@@ -74,7 +68,7 @@ Partial Friend Class frmObjectConverter
 			intLeft = (.Width / 27) * 2
             intTop = (.Height / 27) * 2
             ' intLeft and intTop hold width and height here; e.g. 1350 by 540 gives 100 by 40.
-            PrintLine(3, "    Me." & mstrObjName & ".Size =  New System.Drawing.Size(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Size =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
             ' handle the Tag property - convert the field names if needed
             mstrObjProp = IIf(Len(Trim(.Tag)), modObjectConverter.CheckObjProp(.Tag), .Tag)
             PrintLine(3, "    Me." & mstrObjName & ".Tag = """ & mstrObjProp & """")
@@ -106,13 +100,13 @@ Partial Friend Class frmObjectConverter
             ' frame offset.
             intTop = GetFormSection(mctlCurr)
             intTop = intTop / 27 * 2
-            PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Location   =  New System.Drawing.Point(" & intLeft & "," & intTop & ")")
             PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
 
             'get the height and width properties
             intLeft = (.Width / 27) * 2
             intTop = (.Height / 27) * 2
-            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
             PrintLine(3, "    Me." & mstrObjName & ".TabIndex   = " & .TabIndex)
             ' Concatenating the Boolean writes "True" or "False".
             PrintLine(3, "    Me." & mstrObjName & ".TabStop    = " & .TabStop)
@@ -139,7 +133,7 @@ Partial Friend Class frmObjectConverter
             PrintLine(3, "    Me." & mstrObjName & ".Name       = """ & mstrObjName & """")
             intLeft = (.ImageWidth / 27) * 2
             intTop = (.ImageHeight / 27) * 2
-            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(intLeft) & "," & CStr(intTop) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & intLeft & "," & intTop & ")")
             PrintLine(3, "    Me." & mstrObjName & ".TransparentColor     = System.Drawing.Color.Transparent")
             PrintLine(3, "    Me." & mstrObjName & ".UseMaskColor  = " & IIf(.UseMaskColor, "True", "False"))
         End With

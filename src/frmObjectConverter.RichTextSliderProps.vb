@@ -1,7 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Scripting
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
 	
@@ -14,8 +13,6 @@ Partial Friend Class frmObjectConverter
 		
 		Dim X As Short
 		Dim Y As Short
-		
-		Dim objCurrForm As Microsoft.Office.Interop.Access.Form
 		
 		Err.Clear()
 		' A statement that fails is skipped and output goes on, so a missing property drops its
@@ -54,11 +51,11 @@ Partial Friend Class frmObjectConverter
             Else
                 Y = (Y / 27) * 2
             End If
-            PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & CStr(X) & "," & CStr(Y) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Location       =  New System.Drawing.Point(" & X & "," & Y & ")")
             ' Size uses the same ratio but takes no tab offset.
             X = (.Width / 27) * 2
             Y = (.Height / 27) * 2
-            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & CStr(X) & "," & CStr(Y) & ")")
+            PrintLine(3, "    Me." & mstrObjName & ".Size       =  New System.Drawing.Size(" & X & "," & Y & ")")
 
             PrintLine(3, "    Me." & mstrObjName & ".MaxLength     = " & .MaxLength)
             PrintLine(3, "    Me." & mstrObjName & ".MousePointer  = " & .MousePointer)
@@ -80,8 +77,6 @@ Partial Friend Class frmObjectConverter
 	''' 0, and Left, Top, Width and Height stay in Access units.
 	''' </summary>
 	Public Sub PrintSliderProps(ByRef mctlCurr As Object)
-		
-		Dim objCurrForm As Microsoft.Office.Interop.Access.Form
 		
 		Err.Clear()
 		On Error Resume Next
