@@ -6,13 +6,12 @@ Partial Friend Class frmObjectConverter
 
 	Private Sub GetAccModuleCode()
 
-		Dim lngD1 As Integer
-		Dim lngD2 As Integer
-		Dim lngD4 As Integer
-		Dim lngD3, intD2 As Short
-		Dim OpenModul As Microsoft.Office.Interop.Access.Module
+		Dim lngNumLines As Integer
+		Dim lngErrNum As Integer
+		Dim intHeaderDone, intLineNum As Short
+		Dim mdlCurr As Microsoft.Office.Interop.Access.Module
 		Dim strTmpFile As String
-		Dim strQMark As String = ""
+		Dim strObjName As String = ""
 
 		Dim strModuleName As String
 		Dim strTmpModName As String
@@ -27,11 +26,10 @@ Partial Friend Class frmObjectConverter
 		strAllCode = ""
 		strModuleName = ""
 
-		lngD1 = 0
-		lngD3 = 0
-		lngD2 = 0
-		lngD4 = 0
-		intD2 = 0
+		intHeaderDone = 0
+		lngNumLines = 0
+		lngErrNum = 0
+		intLineNum = 0
 
 		Err.Clear()
 
@@ -52,20 +50,20 @@ Partial Friend Class frmObjectConverter
 		End If
 
 		With pAccessApp
-			lngD2 = .Modules.Item(strModuleName).CountOfLines
+			lngNumLines = .Modules.Item(strModuleName).CountOfLines
 
 			' A module with no lines ends here, before the temp file is written.
-			If lngD2 > 0 Then
-				OpenModul = pAccessApp.Modules.Item(strModuleName)
-				With OpenModul
-					lngD2 = .CountOfLines + .CountOfDeclarationLines
+			If lngNumLines > 0 Then
+				mdlCurr = pAccessApp.Modules.Item(strModuleName)
+				With mdlCurr
+					lngNumLines = .CountOfLines + .CountOfDeclarationLines
 
 					strModuleName = .Name
 					' CShort limits the loop to 32767 lines; a larger count raises an overflow
 					' that the Case Else branch reports.
-					For intD2 = 1 To CShort(lngD2)
-						strAllCode = strAllCode & .Lines(intD2, 1) & vbCrLf
-					Next intD2
+					For intLineNum = 1 To CShort(lngNumLines)
+						strAllCode = strAllCode & .Lines(intLineNum, 1) & vbCrLf
+					Next intLineNum
 					strAllCode = strAllCode & vbCrLf & vbCrLf & vbCrLf
 
 					FileOpen(2, strTmpFile, OpenMode.Output)
@@ -77,7 +75,7 @@ Partial Friend Class frmObjectConverter
 			End If
 		End With
 
-		If lngD2 > 0 Then
+		If lngNumLines > 0 Then
 			FileOpen(2, strTmpFile, OpenMode.Input)
 		Else
 			FileClose(2)
@@ -103,10 +101,10 @@ Partial Friend Class frmObjectConverter
 					If Strings.Left(mvntFileData, 15) = OPT_EXPL Then
 						PrintLine(1, "'OC: Changed Option Explicit to... ")
 						PrintLine(1, mvntFileData & " On")
-						' lngD3 makes sure only the first Option line opens the Class or Module.
+						' intHeaderDone makes sure only the first Option line opens the Class or Module.
 						' If the module has no Option line, no header is written, but the closing
 						' line at the end still is.
-						If lngD3 = 0 Then
+						If intHeaderDone = 0 Then
 							If mblnClassMod Then
 								' The type name is mstrVbBasName up to its first dot, so
 								' "Utils.vb" gives "Utils"; a name with no dot makes the Mid
@@ -115,17 +113,17 @@ Partial Friend Class frmObjectConverter
 							Else
 								PrintLine(1, "Module " & Mid(mstrVbBasName, 1, InStr(mstrVbBasName, ".") - 1))
 							End If
-							lngD3 = 1
+							intHeaderDone = 1
 						End If
 					ElseIf Strings.Left(mvntFileData, 6) = "Option" Then
 						PrintLine(1, "'OC: " & mvntFileData)
-						If lngD3 = 0 Then
+						If intHeaderDone = 0 Then
 							If mblnClassMod Then
 								PrintLine(1, "Friend Class " & Mid(mstrVbBasName, 1, InStr(mstrVbBasName, ".") - 1))
 							Else
 								PrintLine(1, "Module " & Mid(mstrVbBasName, 1, InStr(mstrVbBasName, ".") - 1))
 							End If
-							lngD3 = 1
+							intHeaderDone = 1
 						End If
 					ElseIf Strings.Left(mvntFileData, 6) = "Global" Then
 						PrintLine(1, "'OC: Changed Global to... ")
@@ -245,14 +243,14 @@ Partial Friend Class frmObjectConverter
 								' A line that is already a comment is copied unchanged instead of
 								' being converted.
 								If Strings.Left(Trim(mvntFileData), 1) <> "'" Then
-									strQMark = ExtractObjName(Trim(mvntFileData))
-									If Len(strQMark) Then
+									strObjName = ExtractObjName(Trim(mvntFileData))
+									If Len(strObjName) Then
 										' An object name containing a comma is kept as a marked
 										' comment rather than converted to a Close call.
-										If InStr(strQMark, ",") = 0 Then
-											strQMark = ChkObjName(strQMark)
+										If InStr(strObjName, ",") = 0 Then
+											strObjName = ChkObjName(strObjName)
 											PrintLine(1, " 'OC: Changed DoCmd.Close to...")
-											PrintLine(1, strQMark & ".Close() '" & mvntFileData)
+											PrintLine(1, strObjName & ".Close() '" & mvntFileData)
 										Else
 											PrintLine(1, "'OC: " & mvntFileData)
 										End If
@@ -265,11 +263,11 @@ Partial Friend Class frmObjectConverter
 
 							Case "GotoControl"
 								If Strings.Left(Trim(mvntFileData), 1) <> "'" Then
-									strQMark = ExtractObjName(Trim(mvntFileData))
-									If Len(strQMark) Then
-										strQMark = ChkObjName(strQMark)
+									strObjName = ExtractObjName(Trim(mvntFileData))
+									If Len(strObjName) Then
+										strObjName = ChkObjName(strObjName)
 										PrintLine(1, " 'OC: Changed GotoControl to...")
-										PrintLine(1, strQMark & ".Focus()   ' " & mvntFileData)
+										PrintLine(1, strObjName & ".Focus()   ' " & mvntFileData)
 									Else
 										PrintLine(1, "'OC: " & mvntFileData)
 									End If
@@ -288,23 +286,23 @@ Partial Friend Class frmObjectConverter
 
 							Case "OpenForm"
 								If Strings.Left(Trim(mvntFileData), 1) <> "'" Then
-									strQMark = ExtractObjName(Trim(mvntFileData))
-									If Len(strQMark) = 0 Then
+									strObjName = ExtractObjName(Trim(mvntFileData))
+									If Len(strObjName) = 0 Then
 										PrintLine(1, "'OC: " & mvntFileData)
 									Else
-										strQMark = ChkObjName(strQMark)
+										strObjName = ChkObjName(strObjName)
 										PrintLine(1, "'OC: Changed OpenForm to .Show()")
-										PrintLine(1, strQMark & ".Show ' " & mvntFileData)
+										PrintLine(1, strObjName & ".Show ' " & mvntFileData)
 									End If
 								End If
 
 							Case "Requery"
 								If Strings.Left(Trim(mvntFileData), 1) <> "'" Then
-									strQMark = ExtractObjName(Trim(mvntFileData))
-									If Len(strQMark) Then
-										strQMark = ChkObjName(strQMark)
+									strObjName = ExtractObjName(Trim(mvntFileData))
+									If Len(strObjName) Then
+										strObjName = ChkObjName(strObjName)
 										PrintLine(1, "'OC: Changed Requery to...")
-										PrintLine(1, strQMark & ".Refresh()   ' " & mvntFileData)
+										PrintLine(1, strObjName & ".Refresh()   ' " & mvntFileData)
 									Else
 										PrintLine(1, "'OC: " & mvntFileData)
 									End If
@@ -326,7 +324,7 @@ Partial Friend Class frmObjectConverter
 			End If
 		Loop
 
-		If lngD2 > 0 Then
+		If lngNumLines > 0 Then
 			If mblnClassMod Then
 				PrintLine(1, "End Class")
 				' The flag is reset so that the next conversion defaults to a Module.
@@ -342,7 +340,7 @@ Partial Friend Class frmObjectConverter
 		Kill(strTmpFile)
 		FileClose(1)
 
-		OpenModul = Nothing
+		mdlCurr = Nothing
 
 		Exit Sub
 
@@ -351,7 +349,7 @@ Partial Friend Class frmObjectConverter
 ' continues with the next statement.
 GetAccModuleCode_Err:
 
-		lngD4 = Err.Number
+		lngErrNum = Err.Number
 		Select Case Err.Number
 			Case 52, 54 ' 52 Bad File Name Or Number 54 Bad File Mode
 				FileClose(2)
