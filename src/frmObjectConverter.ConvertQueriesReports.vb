@@ -63,7 +63,7 @@ Partial Friend Class frmObjectConverter
         End If
 
         If blnItemSelected = False Then
-            MsgBox("Please select a Query to convert from the displayed list first.", 64, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("Please select a Query to convert from the displayed list first.", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
             Exit Sub
         Else
             ' Stops without converting if GetOutputDir returns False.
@@ -76,7 +76,7 @@ Partial Friend Class frmObjectConverter
         On Error GoTo ConvertQueries_Err
 
         If mintNumQrys = 0 Then
-            MsgBox("There are no Queries to convert.", 64, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("There are no Queries to convert.", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
         Else
             Dim dteConversionDate As Date
             If shtNumConv > 50 Then
@@ -324,7 +324,7 @@ NextItem:
             End If
 
             System.Windows.Forms.Cursor.Current = Cursors.Default
-            MsgBox(strMsg, 64 + 0, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox(strMsg, MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
 
             Me.lblCurDb.Visible = True
             Me.lblPct.Text = ""
@@ -348,7 +348,7 @@ ConvertQueries_Err:
                 Resume Next
             ' Any other error shows a message and ends the conversion.
             Case Else
-                MsgBox("ConvertQueries() - Error #" & Err.Number & vbCrLf & ErrorToString, 16, "Access to Visual Basic .NET Object Converter (Eval)")
+                MsgBox("ConvertQueries() - Error #" & Err.Number & vbCrLf & ErrorToString, MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 Exit Sub
         End Select
@@ -375,7 +375,7 @@ ConvertQueries_Err:
 		
         Dim mstrFmName As String = ""
 		
-		If Button = 2 Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			' Send does not wait for the key to be handled, so the keyword and navigator set below
 			' are in place when the F1 is processed.
 			SendKeys.Send("{F1}")
@@ -427,12 +427,12 @@ ConvertQueries_Err:
         Next
 
         If blnItemSelected = False Then
-            MsgBox("Please select a Report to convert from the displayed list first.", 64, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("Please select a Report to convert from the displayed list first.", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
             Exit Sub
         End If
 
         If mintNumReports = 0 Then
-            MsgBox("There are no Reports to convert.", 64, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("There are no Reports to convert.", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
         Else
             Me.lblPct.Text = "Report: " & strRptRecOld
         End If
@@ -452,10 +452,10 @@ ConvertReports_Err:
         ' does not end the method early.
         Select Case Err.Number
             Case 2601
-                MsgBox("You don't have permission to open Report " & strRptName & ".", 64 + 0, "Access to Visual Basic .NET Object Converter (Eval)")
+                MsgBox("You don't have permission to open Report " & strRptName & ".", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
                 Resume Next
             Case Else
-                MsgBox("ConvertReports_Click() - Error #" & Err.Number & vbCrLf & ErrorToString, 16, "Access to Visual Basic .NET Object Converter (Eval)")
+                MsgBox("ConvertReports_Click() - Error #" & Err.Number & vbCrLf & ErrorToString, MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 Resume Next
         End Select
