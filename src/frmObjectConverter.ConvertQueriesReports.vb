@@ -25,12 +25,9 @@ Partial Friend Class frmObjectConverter
         Dim strTimeCnvD As String = ""
         Dim intErrNum As Integer = 0
 
-        Dim shtNumQryErr As Short = 0
         Dim shtNumConv As Short = 0
         Dim shtNumQryConvErr As Short = 0
         Dim shtCtr As Short = 0
-        Dim shtCtr2 As Short = 0
-        Dim shtBtn As Short = 0
         Dim blnItemSelected As Boolean = False
         Dim blnMultiQrys As Boolean = False
 
@@ -293,13 +290,13 @@ NextItem:
                     End If
                 End If
 
-                Dim strCTime2 As Date
+                Dim datCTime2 As Date
                 Dim ts As System.TimeSpan
-                strCTime2 = DateTime.Now
+                datCTime2 = DateTime.Now
                 ' datCTime comes from TimeOfDay, which carries no date, while Now does, so the
                 ' span includes whole days. Only its Minutes and Seconds parts are used, so hours
                 ' are dropped: a run from 10:58:50 to 11:00:05 shows "01:15".
-                ts = strCTime2.Subtract(datCTime)
+                ts = datCTime2.Subtract(datCTime)
                 If ts.Minutes < 10 Then strMin = "0" & ts.Minutes Else strMin = ts.Minutes
                 If ts.Seconds < 10 Then strSec = "0" & ts.Seconds Else strSec = ts.Seconds
                 strTimeCnvD = strMin & ":" & strSec
@@ -373,8 +370,6 @@ ConvertQueries_Err:
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 		
-        Dim mstrFmName As String = ""
-		
 		If Button = VB6.MouseButtonConstants.RightButton Then
 			' Send does not wait for the key to be handled, so the keyword and navigator set below
 			' are in place when the F1 is processed.
@@ -396,19 +391,11 @@ ConvertQueries_Err:
 
         Dim strRptRecOld As String = ""
         Dim strRptName As String = ""
-        Dim strRptCnvTrk As String = ""
-        Dim strMsg As String = ""
-        Dim strMin As String = ""
-        Dim strSec As String = ""
-        Dim strTimeCnvD As String = ""
         Dim intErrNum As Integer = 0
 
         Dim blnItemSelected As Boolean = False
 
-        Dim shtNumRecsSelected As Short = 0
         Dim shtCtr As Short = 0
-
-        Dim objCurRep As Object = Nothing
 
         ReDim mstrArrVbRpts(1)
 
