@@ -118,7 +118,7 @@ Partial Friend Class frmObjectConverter
 			datStart = VB.DateAndTime.TimeOfDay 'Get the start time of the conversion.
 			
 			'... Display the progress percentage bar for the Converting Object operation.
-			strFormList = CStr(IIf(mintNumObjs = 1, "Converting Object...", "Converting Objects..."))
+			strFormList = IIf(mintNumObjs = 1, "Converting Object...", "Converting Objects...")
 			lblCurDb.Visible = False
 			lblPct.Visible = True
 			lblPercent.Visible = True
@@ -300,8 +300,8 @@ Partial Friend Class frmObjectConverter
 				Else
 					' Chooses the word for the count: 1 gives "Form", 2 or more gives "Forms", 0
 					' gives an empty string.
-					strFormMsg = CStr(IIf(intFormCtr > 1, "Forms", IIf(intFormCtr = 0, "", "Form")))
-					strModMsg = CStr(IIf(intModCtr > 1, "Modules", IIf(intModCtr = 0, "", "Module")))
+					strFormMsg = IIf(intFormCtr > 1, "Forms", IIf(intFormCtr = 0, "", "Form"))
+					strModMsg = IIf(intModCtr > 1, "Modules", IIf(intModCtr = 0, "", "Module"))
 					
 					If intFormCtr > 0 And intModCtr > 0 Then
 						strFormList = "Successfully converted " & LTrim(Str(intFormCtr)) & " Access " & strFormMsg & " and " & LTrim(Str(intModCtr)) & " " & strModMsg & " to Visual Basic .NET. " & vbCrLf & vbCrLf
@@ -455,7 +455,7 @@ HandleError:
 		strTitle = "" 'Initialize the title.
 		
 		'--Display the online help topic for the query conversion.
-		If Button = 2 Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
 				.SetHelpKeyword(cmdConvertQry, CStr(450))
