@@ -48,10 +48,8 @@ Partial Friend Class frmObjectConverter
         Dim dtfConvStartTime As DateTime
 
         Dim lngResults As Integer
-        Dim msgResults As Object
-        Dim NdxCtr, mintObjectCount As Short
+        Dim NdxCtr, intObjectCount As Short
         Dim strCurMod As String
-        Dim strLineA As String
         Dim strModuleName As String
         Dim strStatusText As String
         Dim strTimeConversion As String
@@ -60,7 +58,6 @@ Partial Friend Class frmObjectConverter
 
         strCurMod = ""
         strModuleName = ""
-        strLineA = ""
         strStatusText = ""
         strTimeConversion = ""
         strTimeMin = ""
@@ -68,9 +65,7 @@ Partial Friend Class frmObjectConverter
 
         lngResults = 0
         NdxCtr = 0
-        mintObjectCount = 0
-
-        msgResults = Nothing
+        intObjectCount = 0
 
         ' =========================================================================
         ' Depending on which menu option the user selected, blnSelectAllMods() 
@@ -198,15 +193,15 @@ Partial Friend Class frmObjectConverter
                             ' =========================================================================
                             ' Increment converted objects counter.
                             ' =========================================================================
-                            mintObjectCount = mintObjectCount + 1
+                            intObjectCount = intObjectCount + 1
                         End If
                     End If
                 End If
             Next NdxCtr
 
             '  Update status bar.
-            If mintObjectCount > 0 Then
-                If mintObjectCount = 1 Then
+            If intObjectCount > 0 Then
+                If intObjectCount = 1 Then
                     strStatusText = "Successfully converted Access " & _
                                  "Module: " & strModuleName & " to Visual Basic .NET " & _
                                  "Module: " & pstrCnvMod & "." & vbCrLf & vbCrLf & _
@@ -214,7 +209,7 @@ Partial Friend Class frmObjectConverter
                                   mstrVbDestDir & vbCrLf & vbCrLf
                 Else
                     strStatusText = "Successfully converted " & _
-                                  LTrim(Str(mintObjectCount)) & _
+                                  LTrim(Str(intObjectCount)) & _
                                   " Access Modules to Visual Basic .NET Modules. " & vbCrLf & vbCrLf
                     strStatusText = strStatusText & "Converted Modules are saved in directory: " & _
                                 mstrVbDestDir & vbCrLf & vbCrLf

@@ -21,7 +21,6 @@ Partial Friend Class frmObjectConverter
 		Dim strLabelName As String
 		Dim blnErr3581 As Boolean
 		
-		Dim ctlObjects As Object
 		Dim intObjCtr As Short 'Counter of all converted Objects.
 		Dim intAcFormCtr As Short 'Loop counter for the Access Form list.
 		Dim intFormCtr As Short
@@ -61,8 +60,6 @@ Partial Friend Class frmObjectConverter
 		Dim strMinutes As String = ""
 		Dim strSeconds As String = ""
 		Dim strTime As String = ""
-		
-		ctlObjects = Nothing
 		
 		' ReDim to 1 gives slots 0 and 1. The result arrays are written at the top slot and then
 		' grown by one, so entries sit at 1..n, slot 0 stays empty and the top slot is blank.
