@@ -1,9 +1,6 @@
 Option Strict Off
 Option Explicit On
 
-Imports Microsoft.Office.Interop
-Imports Microsoft.VisualBasic.Compatibility
-
 Partial Friend Class frmObjectConverter
 	Inherits System.Windows.Forms.Form
     ''' <summary>
@@ -13,35 +10,24 @@ Partial Friend Class frmObjectConverter
     ''' </summary>
     Public Sub CreateVbProject(ByRef strProjName As String)
 
-        Dim blnOk As Boolean
-        Dim intFrmCnt As Short
-        Dim intModCnt As Short
         Dim intA As Short
         Dim strVbFrm As String
         Dim strDes As String
         Dim vArr() As String
         Dim strFrm As String
-        Dim strName As String
         Dim strMod As String
         Dim strRootName As String
         Dim strStartupObj As String
-        Dim intPos As Integer
         Dim blnMatch As Boolean
         Dim intX As Short
 
         strStartupObj = ""
-        strName = ""
         strVbFrm = ""
         strDes = ""
-        Dim strTmp As String = ""
         strMod = ""
         strFrm = ""
-        strName = ""
-        intPos = 0
         blnMatch = False
         intX = 0
-        intFrmCnt = 0
-        intModCnt = 0
         intA = 0
 
         Err.Clear()
