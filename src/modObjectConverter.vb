@@ -2074,15 +2074,15 @@ PROC_ERR:
 		i = rpt
 		sngWidth = i.Width
 
-		If sngWidth >= 12240 Then
-			sngWidth = 11520
-			sngMargin = (12240 - sngWidth) \ 2
+		If sngWidth >= DEF_RPT_WIDTH Then
+			sngWidth = RPT_PRN_WIDTH
+			sngMargin = (DEF_RPT_WIDTH - sngWidth) \ 2
 		Else
-			sngMargin = 12240 - sngWidth
+			sngMargin = DEF_RPT_WIDTH - sngWidth
 			If sngMargin <= 2 Then
 				sngMargin = 0
 			Else
-				sngMargin = (12240 - sngWidth) \ 2
+				sngMargin = (DEF_RPT_WIDTH - sngWidth) \ 2
 			End If
 		End If
 
