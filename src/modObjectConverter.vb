@@ -1650,9 +1650,9 @@ PROC_ERR:
 
 		frmNew = UpgradeSupport.AccessApplication_definst.CreateForm()
 
-		tmpCtl = UpgradeSupport.AccessApplication_definst.CreateControl(frmNew.Name, 123) '-- the tab control
+		tmpCtl = UpgradeSupport.AccessApplication_definst.CreateControl(frmNew.Name, Microsoft.Office.Interop.Access.AcControlType.acTabCtl) '-- the tab control
 
-		tmpCtl = UpgradeSupport.AccessApplication_definst.CreateControl(frmNew.Name, 109, , "Page2") 'A control on Page2
+		tmpCtl = UpgradeSupport.AccessApplication_definst.CreateControl(frmNew.Name, Microsoft.Office.Interop.Access.AcControlType.acTextBox, , "Page2") 'A control on Page2
 		tmpCtl.Top = VB6.TwipsToPixelsY(720) 'Setback the top...this will do for now...
 
 		UpgradeSupport.AccessApplication_definst.DoCmd.SelectObject(Microsoft.Office.Interop.Access.AcObjectType.acForm, frmNew.Name)
@@ -1715,7 +1715,7 @@ PROC_ERR:
             strNewFormName = newObj.Name
             'now add a tab control to the new empty form frmNew
 
-            tmpCtlOLD = pAccessApp.CreateControl(newObj.Name, 123) '-- the tab control
+            tmpCtlOLD = pAccessApp.CreateControl(newObj.Name, Microsoft.Office.Interop.Access.AcControlType.acTabCtl) '-- the tab control
 
             tmpCtlOLD.Top = 0 'Always create the tab control at the top
             'Then, open the previously converted form ( strFormName ) in design mode!
@@ -1807,7 +1807,7 @@ PROC_ERR:
                                                             Case "EventProcPrefix", "ControlType", "Section", "PictureData", "ObjectPalette", "LpOleObject", "ObjectVerbsCount", "Action", "OLEType", "Text", "SelText", "SelStart", "SelLength", "InSelection", "ListCount", "Item"
 
                                                             Case "Top"
-                                                                If intType <> 100 Then
+                                                                If intType <> Microsoft.Office.Interop.Access.AcControlType.acLabel Then
                                                                     .Properties(i) = IIf(intSctn = 0, sngOrigTopVal, sngOrigTopVal - 300)
                                                                 Else
                                                                     .Properties(i) = arrPropVal(i).ToString
