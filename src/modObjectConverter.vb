@@ -591,10 +591,10 @@ PROC_ERR:
 				int4thChar = InStr(strTmp, " ")
 				If int4thChar Then
 					Mid(strTmp, int4thChar, 1) = "_"
-					' The fourth argument of Replace is the start position, not a count, so 1 + 1
-					' - 1 starts at 1 and every occurrence is replaced.
-					strParams = Replace(strParams, "[" & strParamArr(intCounter) & "]", strTmp, 1 + 1 - 1)
-					strSQL = Replace(strSQL, "[" & strParamArr(intCounter) & "]", strTmp, 1 + 1 - 1)
+					' The fourth argument of Replace is the start position, not a count, so starting at 1
+					' every occurrence is replaced.
+					strParams = Replace(strParams, "[" & strParamArr(intCounter) & "]", strTmp, 1)
+					strSQL = Replace(strSQL, "[" & strParamArr(intCounter) & "]", strTmp, 1)
 				Else
 					Continue For
 				End If
@@ -1491,7 +1491,7 @@ PROC_ERR:
 													Else
 														For i = 0 To UBound(arrPropVal)
 															strPropNm = .Properties(i).Name
-															If strPropNm = CStr(arrPropNm(i)) Then
+															If strPropNm = arrPropNm(i) Then
 																Select Case strPropNm
 																	Case "EventProcPrefix", "ControlType", "Section", "PictureData", "ObjectPalette", "LpOleObject", "ObjectVerbsCount", "Action", "OLEType", "Text", "SelText", "SelStart", "SelLength", "InSelection", "ListCount", "Item"
 
@@ -1594,7 +1594,7 @@ PROC_ERR:
 		Dim intCRLFLen As Short
 		Dim strVBCRLF As String
 
-		strVBCRLF = "" & Chr(13) & Chr(10) & ""
+		strVBCRLF = vbCrLf
 		intCRLFLen = Len(strSource)
 
 		For sngCharPos = intCRLFLen To 1 Step -1
@@ -1637,7 +1637,7 @@ PROC_ERR:
 
 		intSecs = intNumSecs Mod 60
 		intSecs = IIf(intSecs = 60, 0, IIf(intSecs > 60, intSecs - 60, intSecs))
-		intSecs = IIf(intSecs < 10, CStr(0) & intSecs, intSecs)
+		intSecs = IIf(intSecs < 10, "0" & intSecs, intSecs)
 
 		CalcConversionTime = Format(intHrs, "00") & ":" & Format(intMins, "00") & ":" & Format(intSecs, "00") & " seconds"
 
@@ -1791,7 +1791,7 @@ PROC_ERR:
                                         ' their original parent name.
                                         If intSctn = 0 Then
                                             sngOrigTopVal = IIf(sngOrigTopVal - sngTop < 0, sngOrigTopVal, sngOrigTopVal - sngTop)
-                                            tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, CStr("Page" & LTrim(Str(intFormCtr + 1))), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
+                                            tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, "Page" & LTrim(Str(intFormCtr + 1)), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                         Else
                                             tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, intSctn, strNewName, , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                         End If
@@ -1829,7 +1829,7 @@ PROC_ERR:
                                         If sngOrigTopVal >= sngPrevTop And sngOrigTopVal < sngTop Then
                                             If intSctn = 0 Then
                                                 sngOrigTopVal = IIf(sngOrigTopVal - sngPrevTop < 0, sngOrigTopVal, sngOrigTopVal - sngPrevTop)
-                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, CStr("Page" & LTrim(Str(intPrevTop + 1))), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
+                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, "Page" & LTrim(Str(intPrevTop + 1)), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             Else
                                                 tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, intSctn, strNewName, , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             End If
@@ -1860,7 +1860,7 @@ PROC_ERR:
                                         If sngOrigTopVal >= sngPrevTop Then
                                             If intSctn = 0 Then
                                                 sngOrigTopVal = IIf(sngOrigTopVal - sngPrevTop < 0, sngOrigTopVal, sngOrigTopVal - sngPrevTop)
-                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, CStr("Page" & LTrim(Str(intFormCtr + 1))), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
+                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, "Page" & LTrim(Str(intFormCtr + 1)), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             Else
                                                 tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, intSctn, strNewName, , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             End If
