@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports Scripting
-Imports System.Data.OleDb
 Imports Microsoft.VisualBasic.Compatibility
 Module modObjectConverter
 

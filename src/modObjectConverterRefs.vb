@@ -1,10 +1,6 @@
 Option Explicit On
 
 Imports VB = Microsoft.VisualBasic
-Imports Office = Microsoft.Office.Core
-Imports System.Reflection
-Imports System.Runtime.InteropServices
-Imports Access = Microsoft.Office.Interop.Access
 
 
 ''' <summary>
