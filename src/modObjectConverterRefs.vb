@@ -300,7 +300,7 @@ LocalErr:
         Dim objRefs As Object
         Dim strPathToFile As String
         Dim strRefString() As String
-        Dim mstrRef() As String
+        Dim strRefPaths() As String
         Dim strRefName As String
         Dim lngTotalRefs As Short
 
@@ -313,7 +313,7 @@ LocalErr:
         lngTotalRefs = 0
         X = 0
 
-        ReDim mstrRef(1)
+        ReDim strRefPaths(1)
         objRefs = AccessApplication_definst.References.Item("Access")
 
         lngTotalRefs = objRefs.Collection.Count
@@ -321,8 +321,8 @@ LocalErr:
         For Each objRefs In AccessApplication_definst.References
             strPathToFile = objRefs.FullPath
             If strPathToFile <> "" Then
-                mstrRef(UBound(mstrRef)) = strPathToFile
-                ReDim Preserve mstrRef(UBound(mstrRef) + 1)
+                strRefPaths(UBound(strRefPaths)) = strPathToFile
+                ReDim Preserve strRefPaths(UBound(strRefPaths) + 1)
             End If
         Next objRefs
 
@@ -355,7 +355,7 @@ LocalErr:
 
         objRefs = Nothing
 
-        Erase mstrRef
+        Erase strRefPaths
         Array.Clear(strRefString, 0, strRefString.Length)
 
     End Sub
@@ -391,12 +391,12 @@ LocalErr:
     Public Function GetPathFromString(ByRef strPath As String) As String
 
         Dim i As Short
-        Dim strString As Short
+        Dim intLen As Short
         Dim intFound As Short
 
-        strString = CShort(Len(strPath))
+        intLen = CShort(Len(strPath))
 
-        For i = strString To 1 Step -1
+        For i = intLen To 1 Step -1
             intFound = InStr(i, strPath, "\")
 
             If intFound <> 0 Then
@@ -419,29 +419,29 @@ LocalErr:
         Dim strDBFileName As String
         ' Each call holds its own folder, so a folder that cannot be opened leaves it Nothing
         ' instead of an earlier call's folder.
-        Dim mfld As Scripting.Folder
+        Dim fld As Scripting.Folder
 
 
         On Error GoTo LocalErr
 
         '  Get all the directories in this folder.
-        mfld = mfso.GetFolder(strFolder)
+        fld = mfso.GetFolder(strFolder)
 
         ' Includes read-only, hidden and system files as well as normal ones. strFile is used
         ' as a Dir pattern.
-        strDBFileName = VB.Dir(mfso.BuildPath(mfld.Path, strFile), _
+        strDBFileName = VB.Dir(mfso.BuildPath(fld.Path, strFile), _
                                CType(FileAttribute.ReadOnly Or _
                                      FileAttribute.Hidden Or _
                                      FileAttribute.System, FileAttribute))
 
         Do While Len(strDBFileName) <> 0
             lngTotalSize = CInt(lngTotalSize + _
-                           VB.FileSystem.FileLen(mfso.BuildPath(mfld.Path, strDBFileName)))
+                           VB.FileSystem.FileLen(mfso.BuildPath(fld.Path, strDBFileName)))
             intNumFiles = intNumFiles + 1
 
             If strFile = strDBFileName Then
                 'Set the DBase Path
-                strDir = mfld.Path
+                strDir = fld.Path
 
                 Return lngTotalSize
             End If
@@ -454,8 +454,8 @@ LocalErr:
 
         intNumDirs = intNumDirs + 1
 
-        If mfld.SubFolders.Count > 0 Then
-            For Each objFolder As Scripting.Folder In mfld.SubFolders
+        If fld.SubFolders.Count > 0 Then
+            For Each objFolder As Scripting.Folder In fld.SubFolders
                 System.Windows.Forms.Application.DoEvents()
                 lngTotalSize = lngTotalSize + FindFile(objFolder.Path, strFile, intNumDirs, intNumFiles, strDir)
             Next
