@@ -114,7 +114,7 @@ Friend Module modObjectConverterRefs
 
         ofstr = New OFSTRUCT
         ofstr.Initialize()
-        rtn = CShort(OpenFile(strSearchFile, ofstr, OF_EXIST))
+        rtn = OpenFile(strSearchFile, ofstr, OF_EXIST)
 
         If rtn <> -1 Then
             ' The trailing nulls copied here are dropped by GetPathFromString together with
@@ -191,7 +191,7 @@ Friend Module modObjectConverterRefs
             If Not objRef.IsBroken Then
                 strPathName = objRef.FullPath
             Else
-                strPathName = CStr(objRef.FullPath)
+                strPathName = objRef.FullPath
             End If
 
             If Right(strPathName, 10) = "DAO360.DLL" Then
@@ -394,7 +394,7 @@ LocalErr:
         Dim intLen As Short
         Dim intFound As Short
 
-        intLen = CShort(Len(strPath))
+        intLen = Len(strPath)
 
         For i = intLen To 1 Step -1
             intFound = InStr(i, strPath, "\")
