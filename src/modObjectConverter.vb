@@ -1932,16 +1932,14 @@ PROC_ERR:
 		Dim sngSects As Short
 		Dim sngCounter As Short
 		Dim intErr As Integer
-		Dim tmpSect As Object
 
 		On Error GoTo PROC_ERR
 
 		sngSects = 0
-		tmpSect = rpt
 		sngCounter = 0
 		Do
 			intErr = 0
-			If tmpSect.Section(sngCounter).Visible Then
+			If rpt.Section(sngCounter).Visible Then
 				' intErr is cleared before each probe and set by the handler. When the Visible
 				' test raises 2462, Resume Next carries on with the next statement, which is this
 				' Select, so checking intErr keeps that missing section from being counted.
@@ -2028,14 +2026,12 @@ PROC_ERR:
 		On Error GoTo PROC_ERR
 
 		Dim intCounter As Short
-		Dim i As Microsoft.Office.Interop.Access.Report
 
-		i = rpt
 		intCounter = 0
 		' Levels 0 to 8 are probed. Error 2464 ends the walk and keeps the names found so far; any
 		' other error also ends the Sub, without a message.
 		Do
-			With i
+			With rpt
 				If .GroupLevel(intCounter).ControlSource <> "" Then
 					parrGroupNames(intCounter) = .GroupLevel(intCounter).ControlSource
 					ReDim Preserve parrGroupNames(UBound(parrGroupNames) + 1)
@@ -2045,7 +2041,6 @@ PROC_ERR:
 		Loop While intCounter <= 8
 
 PROC_EXIT:
-		i = Nothing
 		Exit Sub
 
 PROC_ERR:
@@ -2064,13 +2059,11 @@ PROC_ERR:
 	Public Function GetReportMargin(ByRef rpt As Microsoft.Office.Interop.Access.Report) As Short
 
 		Dim sngWidth, sngMargin As Short
-		Dim i As Microsoft.Office.Interop.Access.Report
 
 		sngWidth = 0
 		sngMargin = 0
 
-		i = rpt
-		sngWidth = i.Width
+		sngWidth = rpt.Width
 
 		If sngWidth >= DEF_RPT_WIDTH Then
 			sngWidth = RPT_PRN_WIDTH
@@ -2083,8 +2076,6 @@ PROC_ERR:
 				sngMargin = (DEF_RPT_WIDTH - sngWidth) \ 2
 			End If
 		End If
-
-		i = Nothing
 
 		GetReportMargin = sngMargin
 
@@ -2293,18 +2284,18 @@ ERR_RETRIEVEPROPERTY:
 
 		Dim intCounter As Short
 		Dim intNumGroups As Short
-		Dim i As Microsoft.Office.Interop.Access.Report
+		Dim rpt As Microsoft.Office.Interop.Access.Report
 
 		On Error GoTo PROC_ERR
 
 		UpgradeSupport.AccessApplication_definst.DoCmd.OpenReport("Products By Category", Microsoft.Office.Interop.Access.AcView.acViewDesign)
 
-		i = UpgradeSupport.AccessApplication_definst.Reports("Products By Category")
+		rpt = UpgradeSupport.AccessApplication_definst.Reports("Products By Category")
 
 		intNumGroups = 0
 		intCounter = 0
 		Do
-			With i
+			With rpt
 				If .GroupLevel(intCounter).ControlSource <> "" Then
 					If .GroupLevel(intCounter).GroupHeader Then
 						intNumGroups = intNumGroups + 1
@@ -2313,8 +2304,8 @@ ERR_RETRIEVEPROPERTY:
 			End With
 			intCounter = intCounter + 1
 		Loop While intCounter <= 8
-		i.Close()
-		i = Nothing
+		rpt.Close()
+		rpt = Nothing
 
 PROC_EXIT:
 		CountRptGroups = intNumGroups
@@ -2334,16 +2325,16 @@ PROC_ERR:
 	Public Sub ReportTest()
 
 		Dim intGrpCtr, newCount, sngErrCode, intCounter, arrSettings As Short
-		Dim Prop, i As Object
+		Dim Prop, rpt As Object
 		Dim propsCol As Object
 
-		i = pAccessApp.Reports("rptcustomerorderdetails")
+		rpt = pAccessApp.Reports("rptcustomerorderdetails")
 		newCount = 0
 		On Error GoTo ERR_PROCESS
 		intGrpCtr = 0
 
 		Do
-			propsCol = i.GroupLevel(intGrpCtr).Properties
+			propsCol = rpt.GroupLevel(intGrpCtr).Properties
 			For Each Prop In propsCol
 				If sngErrCode <> 2464 Then
 					With Prop
@@ -2359,8 +2350,8 @@ PROC_ERR:
 		Loop
 PROC_EXIT:
 		newCount = intGrpCtr - 1
-		i.Close()
-		i = Nothing
+		rpt.Close()
+		rpt = Nothing
 
 		Exit Sub
 
