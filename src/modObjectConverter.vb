@@ -276,22 +276,22 @@ PROC_ERR:
 		' Parses passed string looking for non-printing characters
 		' and removes them.
 
-		Dim intNumChars As Short
+		Dim intFoundPos As Short
 		Dim intChrPos As Short
-		Dim intNumAsciiChars As Short
+		Dim intAsciiCode As Short
 
 		' Each outer pass replaces at most one control character, the first one of the lowest code
 		' found. Len passes are enough because there cannot be more control characters than
 		' characters. Characters become spaces rather than being removed, so the length is kept,
 		' and the caller's variable changes too.
 		For intChrPos = 1 To Len(strToCheck)
-			For intNumAsciiChars = 0 To 31
-				intNumChars = InStr(strToCheck, Chr(intNumAsciiChars), CompareMethod.Binary)
-				If intNumChars > 0 Then
-					Mid(strToCheck, intNumChars, 1) = " "
+			For intAsciiCode = 0 To 31
+				intFoundPos = InStr(strToCheck, Chr(intAsciiCode), CompareMethod.Binary)
+				If intFoundPos > 0 Then
+					Mid(strToCheck, intFoundPos, 1) = " "
 					Exit For
 				End If
-			Next intNumAsciiChars
+			Next intAsciiCode
 		Next intChrPos
 
 		ChkNonPrintChars = strToCheck
@@ -303,22 +303,22 @@ PROC_ERR:
 		' Parses passed string looking for non-printing characters
 		' and removes them.
 
-		Dim intNumChars As Short
+		Dim intFoundPos As Short
 		Dim intChrPos As Short
-		Dim intNumAsciiChars As Short
+		Dim intAsciiCode As Short
 
 		For intChrPos = 1 To Len(strToCheck)
-			For intNumAsciiChars = 0 To 255
+			For intAsciiCode = 0 To 255
 				' Codes below 32, 127 to 144 and 147 to 159 become spaces, while 145 and 146 are
 				' kept. Chr maps codes above 127 through the current ANSI code page.
-				If intNumAsciiChars < 32 Or (intNumAsciiChars > 126 And intNumAsciiChars < 145) Or (intNumAsciiChars > 146 And intNumAsciiChars < 160) Then
-					intNumChars = InStr(strToCheck, Chr(intNumAsciiChars), CompareMethod.Binary)
-					If intNumChars > 0 Then
-						Mid(strToCheck, intNumChars, 1) = " "
+				If intAsciiCode < 32 Or (intAsciiCode > 126 And intAsciiCode < 145) Or (intAsciiCode > 146 And intAsciiCode < 160) Then
+					intFoundPos = InStr(strToCheck, Chr(intAsciiCode), CompareMethod.Binary)
+					If intFoundPos > 0 Then
+						Mid(strToCheck, intFoundPos, 1) = " "
 						Exit For
 					End If
 				End If
-			Next intNumAsciiChars
+			Next intAsciiCode
 		Next intChrPos
 
 		ChkNonPrintChr = strToCheck
@@ -626,7 +626,7 @@ PROC_ERR:
 
 		Dim strObjChar As Char
 		Dim intObjChars As Short
-		Dim int1stChar As Short
+		Dim intCharPos As Short
 		Dim intChr As Short
 
 		strObjName = Microsoft.VisualBasic.Trim(strObjName)
@@ -639,8 +639,8 @@ PROC_ERR:
 			strObjName = Microsoft.VisualBasic.Left(strObjName, 40)
 		End If
 
-		For int1stChar = 1 To Len(strObjName)
-			strObjChar = Mid(strObjName, int1stChar, 1)
+		For intCharPos = 1 To Len(strObjName)
+			strObjChar = Mid(strObjName, intCharPos, 1)
 
 			' Asc gives the code in the current ANSI code page, so which characters fall in 192 to
 			' 255 depends on that page.
@@ -649,28 +649,28 @@ PROC_ERR:
 			Select Case intChr
 				Case 48 To 57, 65 To 90, 97 To 122, 192 To 255
 					' 0 - 9, A - Z, a - z and accented characters
-					If int1stChar = 1 And (intChr >= 48 And intChr <= 57) Then
-						Mid(strObjName, int1stChar, 1) = "x"
+					If intCharPos = 1 And (intChr >= 48 And intChr <= 57) Then
+						Mid(strObjName, intCharPos, 1) = "x"
 					Else
-						Mid(strObjName, int1stChar, 1) = Chr(intChr)
+						Mid(strObjName, intCharPos, 1) = Chr(intChr)
 					End If
 				Case Else
 					' A leading digit, underscore or any other character becomes "x". Later
 					' underscores stay, and any other character becomes "_".
 					If intChr = 95 Then
-						If int1stChar = 1 Then
-							Mid(strObjName, int1stChar, 1) = "x"
+						If intCharPos = 1 Then
+							Mid(strObjName, intCharPos, 1) = "x"
 						End If
 					Else
-						If int1stChar = 1 Then
-							Mid(strObjName, int1stChar, 1) = "x"
+						If intCharPos = 1 Then
+							Mid(strObjName, intCharPos, 1) = "x"
 						Else
-							Mid(strObjName, int1stChar, 1) = "_"
+							Mid(strObjName, intCharPos, 1) = "_"
 						End If
 					End If
 			End Select
 
-		Next int1stChar
+		Next intCharPos
 
 		intObjChars = Len(strObjName)
 
@@ -1587,20 +1587,20 @@ PROC_ERR:
 
 	Public Function StripCRLF(ByRef strSource As String) As String
 
-		Dim sngCharPos As Short
+		Dim intCharPos As Short
 		Dim intPos As Short
-		Dim intCRLFLen As Short
+		Dim intSrcLen As Short
 		Dim strVBCRLF As String
 
 		strVBCRLF = vbCrLf
-		intCRLFLen = Len(strSource)
+		intSrcLen = Len(strSource)
 
-		For sngCharPos = intCRLFLen To 1 Step -1
-			intPos = InStr(sngCharPos, strSource, strVBCRLF)
+		For intCharPos = intSrcLen To 1 Step -1
+			intPos = InStr(intCharPos, strSource, strVBCRLF)
 			If intPos > 0 Then
-				Mid(strSource, sngCharPos, 3) = "  "
+				Mid(strSource, intCharPos, 3) = "  "
 			End If
-		Next sngCharPos
+		Next intCharPos
 
 		strSource = ChkNonPrintChr(strSource)
 
