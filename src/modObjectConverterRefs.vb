@@ -295,23 +295,17 @@ LocalErr:
     Public Sub CheckRefs()
         Dim strRefString2 As String
         Dim V As Short
-        Dim BooRef As Boolean
-        Dim X As Short
         Dim objRefs As Object
         Dim strPathToFile As String
         Dim strRefString() As String
         Dim strRefPaths() As String
-        Dim strRefName As String
         Dim lngTotalRefs As Short
 
         strRefString2 = ""
-        strRefName = ""
         strPathToFile = ""
 
         ReDim strRefString(9)
-        BooRef = False
         lngTotalRefs = 0
-        X = 0
 
         ReDim strRefPaths(1)
         objRefs = AccessApplication_definst.References.Item("Access")
