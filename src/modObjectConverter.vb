@@ -1,7 +1,5 @@
 Option Strict Off
 Option Explicit On
-Imports Scripting
-Imports System.Data.OleDb
 Imports Microsoft.VisualBasic.Compatibility
 Module modObjectConverter
 
@@ -278,22 +276,22 @@ PROC_ERR:
 		' Parses passed string looking for non-printing characters
 		' and removes them.
 
-		Dim intNumChars As Short
+		Dim intFoundPos As Short
 		Dim intChrPos As Short
-		Dim intNumAsciiChars As Short
+		Dim intAsciiCode As Short
 
 		' Each outer pass replaces at most one control character, the first one of the lowest code
 		' found. Len passes are enough because there cannot be more control characters than
 		' characters. Characters become spaces rather than being removed, so the length is kept,
 		' and the caller's variable changes too.
 		For intChrPos = 1 To Len(strToCheck)
-			For intNumAsciiChars = 0 To 31
-				intNumChars = InStr(strToCheck, Chr(intNumAsciiChars), CompareMethod.Binary)
-				If intNumChars > 0 Then
-					Mid(strToCheck, intNumChars, 1) = " "
+			For intAsciiCode = 0 To 31
+				intFoundPos = InStr(strToCheck, Chr(intAsciiCode), CompareMethod.Binary)
+				If intFoundPos > 0 Then
+					Mid(strToCheck, intFoundPos, 1) = " "
 					Exit For
 				End If
-			Next intNumAsciiChars
+			Next intAsciiCode
 		Next intChrPos
 
 		ChkNonPrintChars = strToCheck
@@ -305,22 +303,22 @@ PROC_ERR:
 		' Parses passed string looking for non-printing characters
 		' and removes them.
 
-		Dim intNumChars As Short
+		Dim intFoundPos As Short
 		Dim intChrPos As Short
-		Dim intNumAsciiChars As Short
+		Dim intAsciiCode As Short
 
 		For intChrPos = 1 To Len(strToCheck)
-			For intNumAsciiChars = 0 To 255
+			For intAsciiCode = 0 To 255
 				' Codes below 32, 127 to 144 and 147 to 159 become spaces, while 145 and 146 are
 				' kept. Chr maps codes above 127 through the current ANSI code page.
-				If intNumAsciiChars < 32 Or (intNumAsciiChars > 126 And intNumAsciiChars < 145) Or (intNumAsciiChars > 146 And intNumAsciiChars < 160) Then
-					intNumChars = InStr(strToCheck, Chr(intNumAsciiChars), CompareMethod.Binary)
-					If intNumChars > 0 Then
-						Mid(strToCheck, intNumChars, 1) = " "
+				If intAsciiCode < 32 Or (intAsciiCode > 126 And intAsciiCode < 145) Or (intAsciiCode > 146 And intAsciiCode < 160) Then
+					intFoundPos = InStr(strToCheck, Chr(intAsciiCode), CompareMethod.Binary)
+					If intFoundPos > 0 Then
+						Mid(strToCheck, intFoundPos, 1) = " "
 						Exit For
 					End If
 				End If
-			Next intNumAsciiChars
+			Next intAsciiCode
 		Next intChrPos
 
 		ChkNonPrintChr = strToCheck
@@ -591,10 +589,10 @@ PROC_ERR:
 				int4thChar = InStr(strTmp, " ")
 				If int4thChar Then
 					Mid(strTmp, int4thChar, 1) = "_"
-					' The fourth argument of Replace is the start position, not a count, so 1 + 1
-					' - 1 starts at 1 and every occurrence is replaced.
-					strParams = Replace(strParams, "[" & strParamArr(intCounter) & "]", strTmp, 1 + 1 - 1)
-					strSQL = Replace(strSQL, "[" & strParamArr(intCounter) & "]", strTmp, 1 + 1 - 1)
+					' The fourth argument of Replace is the start position, not a count, so starting at 1
+					' every occurrence is replaced.
+					strParams = Replace(strParams, "[" & strParamArr(intCounter) & "]", strTmp, 1)
+					strSQL = Replace(strSQL, "[" & strParamArr(intCounter) & "]", strTmp, 1)
 				Else
 					Continue For
 				End If
@@ -628,7 +626,7 @@ PROC_ERR:
 
 		Dim strObjChar As Char
 		Dim intObjChars As Short
-		Dim int1stChar As Short
+		Dim intCharPos As Short
 		Dim intChr As Short
 
 		strObjName = Microsoft.VisualBasic.Trim(strObjName)
@@ -641,8 +639,8 @@ PROC_ERR:
 			strObjName = Microsoft.VisualBasic.Left(strObjName, 40)
 		End If
 
-		For int1stChar = 1 To Len(strObjName)
-			strObjChar = Mid(strObjName, int1stChar, 1)
+		For intCharPos = 1 To Len(strObjName)
+			strObjChar = Mid(strObjName, intCharPos, 1)
 
 			' Asc gives the code in the current ANSI code page, so which characters fall in 192 to
 			' 255 depends on that page.
@@ -651,28 +649,28 @@ PROC_ERR:
 			Select Case intChr
 				Case 48 To 57, 65 To 90, 97 To 122, 192 To 255
 					' 0 - 9, A - Z, a - z and accented characters
-					If int1stChar = 1 And (intChr >= 48 And intChr <= 57) Then
-						Mid(strObjName, int1stChar, 1) = "x"
+					If intCharPos = 1 And (intChr >= 48 And intChr <= 57) Then
+						Mid(strObjName, intCharPos, 1) = "x"
 					Else
-						Mid(strObjName, int1stChar, 1) = Chr(intChr)
+						Mid(strObjName, intCharPos, 1) = Chr(intChr)
 					End If
 				Case Else
 					' A leading digit, underscore or any other character becomes "x". Later
 					' underscores stay, and any other character becomes "_".
 					If intChr = 95 Then
-						If int1stChar = 1 Then
-							Mid(strObjName, int1stChar, 1) = "x"
+						If intCharPos = 1 Then
+							Mid(strObjName, intCharPos, 1) = "x"
 						End If
 					Else
-						If int1stChar = 1 Then
-							Mid(strObjName, int1stChar, 1) = "x"
+						If intCharPos = 1 Then
+							Mid(strObjName, intCharPos, 1) = "x"
 						Else
-							Mid(strObjName, int1stChar, 1) = "_"
+							Mid(strObjName, intCharPos, 1) = "_"
 						End If
 					End If
 			End Select
 
-		Next int1stChar
+		Next intCharPos
 
 		intObjChars = Len(strObjName)
 
@@ -1491,7 +1489,7 @@ PROC_ERR:
 													Else
 														For i = 0 To UBound(arrPropVal)
 															strPropNm = .Properties(i).Name
-															If strPropNm = CStr(arrPropNm(i)) Then
+															If strPropNm = arrPropNm(i) Then
 																Select Case strPropNm
 																	Case "EventProcPrefix", "ControlType", "Section", "PictureData", "ObjectPalette", "LpOleObject", "ObjectVerbsCount", "Action", "OLEType", "Text", "SelText", "SelStart", "SelLength", "InSelection", "ListCount", "Item"
 
@@ -1589,20 +1587,20 @@ PROC_ERR:
 
 	Public Function StripCRLF(ByRef strSource As String) As String
 
-		Dim sngCharPos As Short
+		Dim intCharPos As Short
 		Dim intPos As Short
-		Dim intCRLFLen As Short
+		Dim intSrcLen As Short
 		Dim strVBCRLF As String
 
-		strVBCRLF = "" & Chr(13) & Chr(10) & ""
-		intCRLFLen = Len(strSource)
+		strVBCRLF = vbCrLf
+		intSrcLen = Len(strSource)
 
-		For sngCharPos = intCRLFLen To 1 Step -1
-			intPos = InStr(sngCharPos, strSource, strVBCRLF)
+		For intCharPos = intSrcLen To 1 Step -1
+			intPos = InStr(intCharPos, strSource, strVBCRLF)
 			If intPos > 0 Then
-				Mid(strSource, sngCharPos, 3) = "  "
+				Mid(strSource, intCharPos, 3) = "  "
 			End If
-		Next sngCharPos
+		Next intCharPos
 
 		strSource = ChkNonPrintChr(strSource)
 
@@ -1637,7 +1635,7 @@ PROC_ERR:
 
 		intSecs = intNumSecs Mod 60
 		intSecs = IIf(intSecs = 60, 0, IIf(intSecs > 60, intSecs - 60, intSecs))
-		intSecs = IIf(intSecs < 10, CStr(0) & intSecs, intSecs)
+		intSecs = IIf(intSecs < 10, "0" & intSecs, intSecs)
 
 		CalcConversionTime = Format(intHrs, "00") & ":" & Format(intMins, "00") & ":" & Format(intSecs, "00") & " seconds"
 
@@ -1650,9 +1648,9 @@ PROC_ERR:
 
 		frmNew = UpgradeSupport.AccessApplication_definst.CreateForm()
 
-		tmpCtl = UpgradeSupport.AccessApplication_definst.CreateControl(frmNew.Name, 123) '-- the tab control
+		tmpCtl = UpgradeSupport.AccessApplication_definst.CreateControl(frmNew.Name, Microsoft.Office.Interop.Access.AcControlType.acTabCtl) '-- the tab control
 
-		tmpCtl = UpgradeSupport.AccessApplication_definst.CreateControl(frmNew.Name, 109, , "Page2") 'A control on Page2
+		tmpCtl = UpgradeSupport.AccessApplication_definst.CreateControl(frmNew.Name, Microsoft.Office.Interop.Access.AcControlType.acTextBox, , "Page2") 'A control on Page2
 		tmpCtl.Top = VB6.TwipsToPixelsY(720) 'Setback the top...this will do for now...
 
 		UpgradeSupport.AccessApplication_definst.DoCmd.SelectObject(Microsoft.Office.Interop.Access.AcObjectType.acForm, frmNew.Name)
@@ -1715,7 +1713,7 @@ PROC_ERR:
             strNewFormName = newObj.Name
             'now add a tab control to the new empty form frmNew
 
-            tmpCtlOLD = pAccessApp.CreateControl(newObj.Name, 123) '-- the tab control
+            tmpCtlOLD = pAccessApp.CreateControl(newObj.Name, Microsoft.Office.Interop.Access.AcControlType.acTabCtl) '-- the tab control
 
             tmpCtlOLD.Top = 0 'Always create the tab control at the top
             'Then, open the previously converted form ( strFormName ) in design mode!
@@ -1791,7 +1789,7 @@ PROC_ERR:
                                         ' their original parent name.
                                         If intSctn = 0 Then
                                             sngOrigTopVal = IIf(sngOrigTopVal - sngTop < 0, sngOrigTopVal, sngOrigTopVal - sngTop)
-                                            tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, CStr("Page" & LTrim(Str(intFormCtr + 1))), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
+                                            tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, "Page" & LTrim(Str(intFormCtr + 1)), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                         Else
                                             tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, intSctn, strNewName, , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                         End If
@@ -1807,7 +1805,7 @@ PROC_ERR:
                                                             Case "EventProcPrefix", "ControlType", "Section", "PictureData", "ObjectPalette", "LpOleObject", "ObjectVerbsCount", "Action", "OLEType", "Text", "SelText", "SelStart", "SelLength", "InSelection", "ListCount", "Item"
 
                                                             Case "Top"
-                                                                If intType <> 100 Then
+                                                                If intType <> Microsoft.Office.Interop.Access.AcControlType.acLabel Then
                                                                     .Properties(i) = IIf(intSctn = 0, sngOrigTopVal, sngOrigTopVal - 300)
                                                                 Else
                                                                     .Properties(i) = arrPropVal(i).ToString
@@ -1829,7 +1827,7 @@ PROC_ERR:
                                         If sngOrigTopVal >= sngPrevTop And sngOrigTopVal < sngTop Then
                                             If intSctn = 0 Then
                                                 sngOrigTopVal = IIf(sngOrigTopVal - sngPrevTop < 0, sngOrigTopVal, sngOrigTopVal - sngPrevTop)
-                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, CStr("Page" & LTrim(Str(intPrevTop + 1))), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
+                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, "Page" & LTrim(Str(intPrevTop + 1)), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             Else
                                                 tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, intSctn, strNewName, , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             End If
@@ -1860,7 +1858,7 @@ PROC_ERR:
                                         If sngOrigTopVal >= sngPrevTop Then
                                             If intSctn = 0 Then
                                                 sngOrigTopVal = IIf(sngOrigTopVal - sngPrevTop < 0, sngOrigTopVal, sngOrigTopVal - sngPrevTop)
-                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, CStr("Page" & LTrim(Str(intFormCtr + 1))), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
+                                                tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, 0, "Page" & LTrim(Str(intFormCtr + 1)), , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             Else
                                                 tmpCtlNEW = pAccessApp.CreateControl(strTmp, intType, intSctn, strNewName, , sngNewLeftVal, sngOrigTopVal, sngOrigWidthVal, sngHeight)
                                             End If
@@ -1934,16 +1932,14 @@ PROC_ERR:
 		Dim sngSects As Short
 		Dim sngCounter As Short
 		Dim intErr As Integer
-		Dim tmpSect As Object
 
 		On Error GoTo PROC_ERR
 
 		sngSects = 0
-		tmpSect = rpt
 		sngCounter = 0
 		Do
 			intErr = 0
-			If tmpSect.Section(sngCounter).Visible Then
+			If rpt.Section(sngCounter).Visible Then
 				' intErr is cleared before each probe and set by the handler. When the Visible
 				' test raises 2462, Resume Next carries on with the next statement, which is this
 				' Select, so checking intErr keeps that missing section from being counted.
@@ -2030,14 +2026,12 @@ PROC_ERR:
 		On Error GoTo PROC_ERR
 
 		Dim intCounter As Short
-		Dim i As Microsoft.Office.Interop.Access.Report
 
-		i = rpt
 		intCounter = 0
 		' Levels 0 to 8 are probed. Error 2464 ends the walk and keeps the names found so far; any
 		' other error also ends the Sub, without a message.
 		Do
-			With i
+			With rpt
 				If .GroupLevel(intCounter).ControlSource <> "" Then
 					parrGroupNames(intCounter) = .GroupLevel(intCounter).ControlSource
 					ReDim Preserve parrGroupNames(UBound(parrGroupNames) + 1)
@@ -2047,7 +2041,6 @@ PROC_ERR:
 		Loop While intCounter <= 8
 
 PROC_EXIT:
-		i = Nothing
 		Exit Sub
 
 PROC_ERR:
@@ -2066,27 +2059,23 @@ PROC_ERR:
 	Public Function GetReportMargin(ByRef rpt As Microsoft.Office.Interop.Access.Report) As Short
 
 		Dim sngWidth, sngMargin As Short
-		Dim i As Microsoft.Office.Interop.Access.Report
 
 		sngWidth = 0
 		sngMargin = 0
 
-		i = rpt
-		sngWidth = i.Width
+		sngWidth = rpt.Width
 
-		If sngWidth >= 12240 Then
-			sngWidth = 11520
-			sngMargin = (12240 - sngWidth) \ 2
+		If sngWidth >= DEF_RPT_WIDTH Then
+			sngWidth = RPT_PRN_WIDTH
+			sngMargin = (DEF_RPT_WIDTH - sngWidth) \ 2
 		Else
-			sngMargin = 12240 - sngWidth
+			sngMargin = DEF_RPT_WIDTH - sngWidth
 			If sngMargin <= 2 Then
 				sngMargin = 0
 			Else
-				sngMargin = (12240 - sngWidth) \ 2
+				sngMargin = (DEF_RPT_WIDTH - sngWidth) \ 2
 			End If
 		End If
-
-		i = Nothing
 
 		GetReportMargin = sngMargin
 
@@ -2295,18 +2284,18 @@ ERR_RETRIEVEPROPERTY:
 
 		Dim intCounter As Short
 		Dim intNumGroups As Short
-		Dim i As Microsoft.Office.Interop.Access.Report
+		Dim rpt As Microsoft.Office.Interop.Access.Report
 
 		On Error GoTo PROC_ERR
 
 		UpgradeSupport.AccessApplication_definst.DoCmd.OpenReport("Products By Category", Microsoft.Office.Interop.Access.AcView.acViewDesign)
 
-		i = UpgradeSupport.AccessApplication_definst.Reports("Products By Category")
+		rpt = UpgradeSupport.AccessApplication_definst.Reports("Products By Category")
 
 		intNumGroups = 0
 		intCounter = 0
 		Do
-			With i
+			With rpt
 				If .GroupLevel(intCounter).ControlSource <> "" Then
 					If .GroupLevel(intCounter).GroupHeader Then
 						intNumGroups = intNumGroups + 1
@@ -2315,8 +2304,8 @@ ERR_RETRIEVEPROPERTY:
 			End With
 			intCounter = intCounter + 1
 		Loop While intCounter <= 8
-		i.Close()
-		i = Nothing
+		rpt.Close()
+		rpt = Nothing
 
 PROC_EXIT:
 		CountRptGroups = intNumGroups
@@ -2336,16 +2325,16 @@ PROC_ERR:
 	Public Sub ReportTest()
 
 		Dim intGrpCtr, newCount, sngErrCode, intCounter, arrSettings As Short
-		Dim Prop, i As Object
+		Dim Prop, rpt As Object
 		Dim propsCol As Object
 
-		i = pAccessApp.Reports("rptcustomerorderdetails")
+		rpt = pAccessApp.Reports("rptcustomerorderdetails")
 		newCount = 0
 		On Error GoTo ERR_PROCESS
 		intGrpCtr = 0
 
 		Do
-			propsCol = i.GroupLevel(intGrpCtr).Properties
+			propsCol = rpt.GroupLevel(intGrpCtr).Properties
 			For Each Prop In propsCol
 				If sngErrCode <> 2464 Then
 					With Prop
@@ -2361,8 +2350,8 @@ PROC_ERR:
 		Loop
 PROC_EXIT:
 		newCount = intGrpCtr - 1
-		i.Close()
-		i = Nothing
+		rpt.Close()
+		rpt = Nothing
 
 		Exit Sub
 

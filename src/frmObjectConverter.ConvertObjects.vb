@@ -21,7 +21,6 @@ Partial Friend Class frmObjectConverter
 		Dim strLabelName As String
 		Dim blnErr3581 As Boolean
 		
-		Dim ctlObjects As Object
 		Dim intObjCtr As Short 'Counter of all converted Objects.
 		Dim intAcFormCtr As Short 'Loop counter for the Access Form list.
 		Dim intFormCtr As Short
@@ -61,8 +60,6 @@ Partial Friend Class frmObjectConverter
 		Dim strMinutes As String = ""
 		Dim strSeconds As String = ""
 		Dim strTime As String = ""
-		
-		ctlObjects = Nothing
 		
 		' ReDim to 1 gives slots 0 and 1. The result arrays are written at the top slot and then
 		' grown by one, so entries sit at 1..n, slot 0 stays empty and the top slot is blank.
@@ -118,7 +115,7 @@ Partial Friend Class frmObjectConverter
 			datStart = VB.DateAndTime.TimeOfDay 'Get the start time of the conversion.
 			
 			'... Display the progress percentage bar for the Converting Object operation.
-			strFormList = CStr(IIf(mintNumObjs = 1, "Converting Object...", "Converting Objects..."))
+			strFormList = IIf(mintNumObjs = 1, "Converting Object...", "Converting Objects...")
 			lblCurDb.Visible = False
 			lblPct.Visible = True
 			lblPercent.Visible = True
@@ -300,8 +297,8 @@ Partial Friend Class frmObjectConverter
 				Else
 					' Chooses the word for the count: 1 gives "Form", 2 or more gives "Forms", 0
 					' gives an empty string.
-					strFormMsg = CStr(IIf(intFormCtr > 1, "Forms", IIf(intFormCtr = 0, "", "Form")))
-					strModMsg = CStr(IIf(intModCtr > 1, "Modules", IIf(intModCtr = 0, "", "Module")))
+					strFormMsg = IIf(intFormCtr > 1, "Forms", IIf(intFormCtr = 0, "", "Form"))
+					strModMsg = IIf(intModCtr > 1, "Modules", IIf(intModCtr = 0, "", "Module"))
 					
 					If intFormCtr > 0 And intModCtr > 0 Then
 						strFormList = "Successfully converted " & LTrim(Str(intFormCtr)) & " Access " & strFormMsg & " and " & LTrim(Str(intModCtr)) & " " & strModMsg & " to Visual Basic .NET. " & vbCrLf & vbCrLf
@@ -455,7 +452,7 @@ HandleError:
 		strTitle = "" 'Initialize the title.
 		
 		'--Display the online help topic for the query conversion.
-		If Button = 2 Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
 				.SetHelpKeyword(cmdConvertQry, CStr(450))

@@ -25,12 +25,9 @@ Partial Friend Class frmObjectConverter
         Dim strTimeCnvD As String = ""
         Dim intErrNum As Integer = 0
 
-        Dim shtNumQryErr As Short = 0
         Dim shtNumConv As Short = 0
         Dim shtNumQryConvErr As Short = 0
         Dim shtCtr As Short = 0
-        Dim shtCtr2 As Short = 0
-        Dim shtBtn As Short = 0
         Dim blnItemSelected As Boolean = False
         Dim blnMultiQrys As Boolean = False
 
@@ -63,7 +60,7 @@ Partial Friend Class frmObjectConverter
         End If
 
         If blnItemSelected = False Then
-            MsgBox("Please select a Query to convert from the displayed list first.", 64, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("Please select a Query to convert from the displayed list first.", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
             Exit Sub
         Else
             ' Stops without converting if GetOutputDir returns False.
@@ -76,7 +73,7 @@ Partial Friend Class frmObjectConverter
         On Error GoTo ConvertQueries_Err
 
         If mintNumQrys = 0 Then
-            MsgBox("There are no Queries to convert.", 64, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("There are no Queries to convert.", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
         Else
             Dim dteConversionDate As Date
             If shtNumConv > 50 Then
@@ -293,13 +290,13 @@ NextItem:
                     End If
                 End If
 
-                Dim strCTime2 As Date
+                Dim datCTime2 As Date
                 Dim ts As System.TimeSpan
-                strCTime2 = DateTime.Now
+                datCTime2 = DateTime.Now
                 ' datCTime comes from TimeOfDay, which carries no date, while Now does, so the
                 ' span includes whole days. Only its Minutes and Seconds parts are used, so hours
                 ' are dropped: a run from 10:58:50 to 11:00:05 shows "01:15".
-                ts = strCTime2.Subtract(datCTime)
+                ts = datCTime2.Subtract(datCTime)
                 If ts.Minutes < 10 Then strMin = "0" & ts.Minutes Else strMin = ts.Minutes
                 If ts.Seconds < 10 Then strSec = "0" & ts.Seconds Else strSec = ts.Seconds
                 strTimeCnvD = strMin & ":" & strSec
@@ -324,7 +321,7 @@ NextItem:
             End If
 
             System.Windows.Forms.Cursor.Current = Cursors.Default
-            MsgBox(strMsg, 64 + 0, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox(strMsg, MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
 
             Me.lblCurDb.Visible = True
             Me.lblPct.Text = ""
@@ -348,7 +345,7 @@ ConvertQueries_Err:
                 Resume Next
             ' Any other error shows a message and ends the conversion.
             Case Else
-                MsgBox("ConvertQueries() - Error #" & Err.Number & vbCrLf & ErrorToString, 16, "Access to Visual Basic .NET Object Converter (Eval)")
+                MsgBox("ConvertQueries() - Error #" & Err.Number & vbCrLf & ErrorToString, MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 Exit Sub
         End Select
@@ -373,9 +370,7 @@ ConvertQueries_Err:
 		Dim X As Single = VB6.PixelsToTwipsX(eventArgs.X)
 		Dim Y As Single = VB6.PixelsToTwipsY(eventArgs.Y)
 		
-        Dim mstrFmName As String = ""
-		
-		If Button = 2 Then
+		If Button = VB6.MouseButtonConstants.RightButton Then
 			' Send does not wait for the key to be handled, so the keyword and navigator set below
 			' are in place when the F1 is processed.
 			SendKeys.Send("{F1}")
@@ -396,19 +391,11 @@ ConvertQueries_Err:
 
         Dim strRptRecOld As String = ""
         Dim strRptName As String = ""
-        Dim strRptCnvTrk As String = ""
-        Dim strMsg As String = ""
-        Dim strMin As String = ""
-        Dim strSec As String = ""
-        Dim strTimeCnvD As String = ""
         Dim intErrNum As Integer = 0
 
         Dim blnItemSelected As Boolean = False
 
-        Dim shtNumRecsSelected As Short = 0
         Dim shtCtr As Short = 0
-
-        Dim objCurRep As Object = Nothing
 
         ReDim mstrArrVbRpts(1)
 
@@ -427,12 +414,12 @@ ConvertQueries_Err:
         Next
 
         If blnItemSelected = False Then
-            MsgBox("Please select a Report to convert from the displayed list first.", 64, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("Please select a Report to convert from the displayed list first.", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
             Exit Sub
         End If
 
         If mintNumReports = 0 Then
-            MsgBox("There are no Reports to convert.", 64, "Access to Visual Basic .NET Object Converter (Eval)")
+            MsgBox("There are no Reports to convert.", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
         Else
             Me.lblPct.Text = "Report: " & strRptRecOld
         End If
@@ -452,10 +439,10 @@ ConvertReports_Err:
         ' does not end the method early.
         Select Case Err.Number
             Case 2601
-                MsgBox("You don't have permission to open Report " & strRptName & ".", 64 + 0, "Access to Visual Basic .NET Object Converter (Eval)")
+                MsgBox("You don't have permission to open Report " & strRptName & ".", MsgBoxStyle.Information, "Access to Visual Basic .NET Object Converter (Eval)")
                 Resume Next
             Case Else
-                MsgBox("ConvertReports_Click() - Error #" & Err.Number & vbCrLf & ErrorToString, 16, "Access to Visual Basic .NET Object Converter (Eval)")
+                MsgBox("ConvertReports_Click() - Error #" & Err.Number & vbCrLf & ErrorToString, MsgBoxStyle.Critical, "Access to Visual Basic .NET Object Converter (Eval)")
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 Resume Next
         End Select
