@@ -502,13 +502,13 @@ Error_Handler:
         Dim strMsg As String
 
         strMsg = ""
-        If Button = 2 Then
+        If Button = VB6.MouseButtonConstants.RightButton Then
             ' SendKeys.Send does not wait for the key to be handled. The help keyword and
             ' navigator set just after are therefore in place when F1 is processed.
             System.Windows.Forms.SendKeys.Send("{F1}")
             With hlpVboc
                 ' With TopicId navigation, the keyword is read as a topic number.
-                .SetHelpKeyword(cmdConvertMac, CStr(420))
+                .SetHelpKeyword(cmdConvertMac, 420)
                 .SetHelpNavigator(cmdConvertMac, System.Windows.Forms.HelpNavigator.TopicId)
             End With
         End If
@@ -739,10 +739,10 @@ Error_Handler:
         Dim strMsg As String
 
         strMsg = ""
-        If Button = 2 Then
+        If Button = VB6.MouseButtonConstants.RightButton Then
             System.Windows.Forms.SendKeys.Send("{F1}")
             With hlpVboc
-                .SetHelpKeyword(cmdConvertMod, CStr(430))
+                .SetHelpKeyword(cmdConvertMod, 430)
                 .SetHelpNavigator(cmdConvertMod, System.Windows.Forms.HelpNavigator.TopicId)
             End With
         End If

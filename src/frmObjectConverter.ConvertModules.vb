@@ -339,7 +339,7 @@ ErrorHandler:
         If Button = VB6.MouseButtonConstants.RightButton Then
             System.Windows.Forms.SendKeys.Send("{F1}")
             With hlpVboc
-                .SetHelpKeyword(Me.cmdConvertObj, CStr(440))
+                .SetHelpKeyword(Me.cmdConvertObj, 440)
                 .SetHelpNavigator(Me.cmdConvertObj, System.Windows.Forms.HelpNavigator.TopicId)
             End With
         End If

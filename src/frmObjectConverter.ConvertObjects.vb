@@ -455,7 +455,7 @@ HandleError:
 		If Button = VB6.MouseButtonConstants.RightButton Then
 			System.Windows.Forms.SendKeys.Send("{F1}")
 			With hlpVboc
-				.SetHelpKeyword(cmdConvertQry, CStr(450))
+				.SetHelpKeyword(cmdConvertQry, 450)
 				.SetHelpNavigator(cmdConvertQry, HelpNavigator.TopicId)
 			End With
 		End If

@@ -375,7 +375,7 @@ ConvertQueries_Err:
 			' are in place when the F1 is processed.
 			SendKeys.Send("{F1}")
 			With hlpVboc
-                .SetHelpKeyword(cmdConvertRpt, CStr(460))
+                .SetHelpKeyword(cmdConvertRpt, 460)
                 .SetHelpNavigator(cmdConvertRpt, System.Windows.Forms.HelpNavigator.TopicId)
 			End With
 		End If
